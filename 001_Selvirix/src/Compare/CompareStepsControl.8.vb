@@ -1,0 +1,333 @@
+Imports TALBETOR
+Imports C1.Win.C1Ribbon
+Imports Selvirix
+
+Namespace Compare
+Partial Friend Class CompareStepsControl
+    Inherits UserControl
+
+
+
+    ''' <summary>
+    ''' Syncs the ribbon with the view for the given step: Step1 is LeftData, Step2 is RightData,
+    ''' Step5 is CompareResults. Steps 3, 4 and any other value return at once and leave every
+    ''' ribbon control as it was.
+    ''' </summary>
+    Friend Sub UpdateRibbonState(ByVal selectedStep As CompareStepsEnum)
+
+
+        Dim data As ucData = Nothing
+        Dim isResults As Boolean = False
+        Select Case selectedStep
+            Case CompareStepsEnum.Step1
+                data = Me.LeftData
+            Case CompareStepsEnum.Step2
+                data = Me.RightData
+            Case CompareStepsEnum.Step5
+                isResults = True
+            Case CompareStepsEnum.Step3
+                Exit Sub
+            Case CompareStepsEnum.Step4
+                Exit Sub
+            Case Else
+                Exit Sub
+        End Select
+
+        If data IsNot Nothing Then
+            ' Ribbon tabs, groups and items are looked up by position, with StringEnum values cast
+            ' to Integer. The ribbon's item order must match those enum values, or inserting a
+            ' control shifts every lookup after it.
+            With MainForm.MainRibbon
+                '--- Table Ribbon Section ---
+                Dim copyGroup As RibbonGroup = .Tabs.Item(CInt(StringEnum.Table)).Groups.Item(CInt(StringEnum.Copy))
+                ' Goes from the Table tab to the Copy group, then the copy menu, then the combo
+                ' inside it. Each level is looked up by index.
+                Dim copyMenu As RibbonMenu = copyGroup.Items.Item(CInt(StringEnum.CopyToClipboard_Menu))
+                Dim copyModeCombo As RibbonComboBox = copyMenu.Items.Item(CInt(StringEnum.CopyToClipboard_Tables))
+                ' The copy mode flows from the ribbon into the view's settings, opposite to the
+                ' toggles below. The cast needs the combo's item order to match
+                ' ClipboardCopyModeEnum's values.
+                data.Settings.DataClipboardCopyMode = CType(copyModeCombo.SelectedIndex, TALBETOR.ClipboardCopyModeEnum)
+
+                Dim treeSortGroup As RibbonGroup = .Tabs.Item(CInt(StringEnum.Table)).Groups.Item(CInt(StringEnum.TreeSort))
+                Dim toggle As RibbonToggleButton
+                If data.Settings.DataTreeAutoExpandCols = True Then
+                    toggle = treeSortGroup.Items.Item(CInt(StringEnum.TreeSortByCols_AutoExpand))
+                    toggle.Pressed = True
+                Else
+                    toggle = treeSortGroup.Items.Item(CInt(StringEnum.TreeSortByCols_AutoExpand))
+                    toggle.Pressed = False
+                End If
+
+                ' Any column sort parameter other than cdtColSort maps to the column-order toggle.
+                If data.Settings.DataTreeColSortParam = DataTreeColSortParamEnum.cdtColSort Then
+                    toggle = treeSortGroup.Items.Item(CInt(StringEnum.TreeSortByCols_SortColNames))
+                    toggle.Pressed = True
+                Else
+                    toggle = treeSortGroup.Items.Item(CInt(StringEnum.TreeSortByCols_SortColOrder))
+                    toggle.Pressed = True
+                End If
+
+                ' A value of 0 means ascending. Any other value, not only 1, presses the
+                ' descending toggle.
+                If data.Settings.DataTreeSortCols = 0 Then
+                    toggle = treeSortGroup.Items.Item(CInt(StringEnum.TreeSortByCols_SortAsc))
+                    toggle.Pressed = True
+                Else
+                    toggle = treeSortGroup.Items.Item(CInt(StringEnum.TreeSortByCols_SortDesc))
+                    toggle.Pressed = True
+                End If
+
+
+                Dim pivotGroup As RibbonGroup = .Tabs.Item(CInt(StringEnum.Table)).Groups.Item(CInt(StringEnum.PivotTable))
+                ' Each known display option presses its own toggle.
+                Select Case data.Settings.TreeValueDisplayOption
+                    Case TreeValueDisplayEnum.MaxValueOnly
+                        toggle = pivotGroup.Items.Item(CInt(StringEnum.PivotTable_ShowMaxValue))
+                        toggle.Pressed = True
+                    Case TreeValueDisplayEnum.MinValueOnly
+                        toggle = pivotGroup.Items.Item(CInt(StringEnum.PivotTable_ShowMinValue))
+                        toggle.Pressed = True
+                    Case TreeValueDisplayEnum.MinMaxValues
+                        toggle = pivotGroup.Items.Item(CInt(StringEnum.PivotTable_ShowMinMaxValue))
+                        toggle.Pressed = True
+
+                    ' An unrecognised display option releases all three value toggles.
+                    Case Else
+                        toggle = pivotGroup.Items.Item(CInt(StringEnum.PivotTable_ShowMaxValue))
+                        toggle.Pressed = False
+                        toggle = pivotGroup.Items.Item(CInt(StringEnum.PivotTable_ShowMinValue))
+                        toggle.Pressed = False
+                        toggle = pivotGroup.Items.Item(CInt(StringEnum.PivotTable_ShowMinMaxValue))
+                        toggle.Pressed = False
+
+                End Select
+
+
+                ' Any value sort parameter other than cdtValSortDates maps to the value-convention
+                ' toggle.
+                If data.Settings.DataTreeValSortParam = DataTreeValSortParamEnum.cdtValSortDates Then
+                    toggle = pivotGroup.Items.Item(CInt(StringEnum.PivotTable_SortByDates))
+                    toggle.Pressed = True
+                Else
+                    toggle = pivotGroup.Items.Item(CInt(StringEnum.PivotTable_SortByValConvention))
+                    toggle.Pressed = True
+                End If
+
+
+                ' A value of 0 means ascending. Any other value presses the descending toggle.
+                If data.Settings.DataTreeSortValues = 0 Then
+                    toggle = pivotGroup.Items.Item(CInt(StringEnum.PivotTable_SortAsc))
+                    toggle.Pressed = True
+                Else
+                    toggle = pivotGroup.Items.Item(CInt(StringEnum.PivotTable_SortDesc))
+                    toggle.Pressed = True
+                End If
+
+
+                ' Here the ribbon control is ConstantValue_DisplayDate, yet it is looked up in the
+                ' pivot group.
+                If data.Settings.DataTreeDateOnly Then
+                    toggle = pivotGroup.Items.Item(CInt(StringEnum.ConstantValue_DisplayDate))
+                    toggle.Pressed = True
+                Else
+                    toggle = pivotGroup.Items.Item(CInt(StringEnum.ConstantValue_DisplayDate))
+                    toggle.Pressed = False
+                End If
+
+                Dim refreshGroup As RibbonGroup = .Tabs.Item(CInt(StringEnum.Table)).Groups.Item(CInt(StringEnum.Refresh))
+                If data.Settings.DataLoadManual = True Then
+                    toggle = refreshGroup.Items.Item(CInt(StringEnum.NewData_ManualRefresh))
+                    toggle.Pressed = True
+                Else
+                    toggle = refreshGroup.Items.Item(CInt(StringEnum.NewData_ManualRefresh))
+                    toggle.Pressed = False
+                End If
+
+
+                Dim layoutGroup As RibbonGroup = .Tabs.Item(CInt(StringEnum.Table)).Groups.Item(CInt(StringEnum.Layout))
+                If data.Settings.TableCellZoom = True Then
+                    toggle = layoutGroup.Items.Item(CInt(StringEnum.Layout_CellZoom))
+                    toggle.Pressed = True
+                Else
+                    toggle = layoutGroup.Items.Item(CInt(StringEnum.Layout_CellZoom))
+                    toggle.Pressed = False
+                End If
+
+                If data.Settings.AutoSizeColumnsOnLoad Then
+                    toggle = layoutGroup.Items.Item(CInt(StringEnum.Layout_AutoSizeTrue))
+                    toggle.Pressed = True
+                Else
+                    toggle = layoutGroup.Items.Item(CInt(StringEnum.Layout_AutoSizeTrue))
+                    toggle.Pressed = False
+                End If
+
+                If data.Settings.ShowRowNumber Then
+                    toggle = layoutGroup.Items.Item(CInt(StringEnum.Layout_RowNumbers))
+                    toggle.Pressed = True
+                Else
+                    toggle = layoutGroup.Items.Item(CInt(StringEnum.Layout_RowNumbers))
+                    toggle.Pressed = False
+                End If
+
+                If data.Settings.TableWordWrap = True Then
+                    toggle = layoutGroup.Items.Item(CInt(StringEnum.Layout_WordwrapTrue))
+                    toggle.Pressed = True
+                Else
+                    toggle = layoutGroup.Items.Item(CInt(StringEnum.Layout_WordwrapTrue))
+                    toggle.Pressed = False
+                End If
+
+                If data.Settings.MultiColumnSort = True Then
+                    toggle = layoutGroup.Items.Item(CInt(StringEnum.Layout_MultiColSort))
+                    toggle.Pressed = True
+                Else
+                    toggle = layoutGroup.Items.Item(CInt(StringEnum.Layout_MultiColSort))
+                    toggle.Pressed = False
+                End If
+            End With
+        ElseIf isResults = True Then
+            ' The results view sets only the copy mode and the Layout toggles. The tree sort,
+            ' pivot and refresh controls keep whatever state the last data step left them in.
+            With MainForm.MainRibbon
+                '--- Table Ribbon Section ---
+                Dim copyGroup As RibbonGroup = .Tabs.Item(CInt(StringEnum.Table)).Groups.Item(CInt(StringEnum.Copy))
+                Dim copyMenu As RibbonMenu = copyGroup.Items.Item(CInt(StringEnum.CopyToClipboard_Menu))
+                Dim copyModeCombo As RibbonComboBox = copyMenu.Items.Item(CInt(StringEnum.CopyToClipboard_Tables))
+                ' The copy mode is written to a property on CompareResults itself, not to a
+                ' Settings object.
+                Me.CompareResults.DataClipboardCopyMode = CType(copyModeCombo.SelectedIndex, TALBETOR.ClipboardCopyModeEnum)
+
+                Dim layoutGroup As RibbonGroup = .Tabs.Item(CInt(StringEnum.Table)).Groups.Item(CInt(StringEnum.Layout))
+                Dim toggle As RibbonToggleButton
+                If Me.CompareResults.TableCellZoom = True Then
+                    toggle = layoutGroup.Items.Item(CInt(StringEnum.Layout_CellZoom))
+                    toggle.Pressed = True
+                Else
+                    toggle = layoutGroup.Items.Item(CInt(StringEnum.Layout_CellZoom))
+                    toggle.Pressed = False
+                End If
+
+                If Me.CompareResults.AutoSizeColumnsOnLoad Then
+                    toggle = layoutGroup.Items.Item(CInt(StringEnum.Layout_AutoSizeTrue))
+                    toggle.Pressed = True
+                Else
+                    toggle = layoutGroup.Items.Item(CInt(StringEnum.Layout_AutoSizeTrue))
+                    toggle.Pressed = False
+                End If
+
+                If Me.CompareResults.ShowRowNumber Then
+                    toggle = layoutGroup.Items.Item(CInt(StringEnum.Layout_RowNumbers))
+                    toggle.Pressed = True
+                Else
+                    toggle = layoutGroup.Items.Item(CInt(StringEnum.Layout_RowNumbers))
+                    toggle.Pressed = False
+                End If
+
+                If Me.CompareResults.TableWordWrap = True Then
+                    toggle = layoutGroup.Items.Item(CInt(StringEnum.Layout_WordwrapTrue))
+                    toggle.Pressed = True
+                Else
+                    toggle = layoutGroup.Items.Item(CInt(StringEnum.Layout_WordwrapTrue))
+                    toggle.Pressed = False
+                End If
+
+                If Me.CompareResults.MultiColumnSort = True Then
+                    toggle = layoutGroup.Items.Item(CInt(StringEnum.Layout_MultiColSort))
+                    toggle.Pressed = True
+                Else
+                    toggle = layoutGroup.Items.Item(CInt(StringEnum.Layout_MultiColSort))
+                    toggle.Pressed = False
+                End If
+            End With
+        End If
+
+    End Sub
+
+    ''' <summary>
+    ''' Forwards the active-view event to the node handler only on Step1 or Step2. On every other
+    ''' step the event is dropped.
+    ''' </summary>
+    Friend Sub HandleActiveViewEvent(ByVal sender As Object, ByVal e As System.EventArgs)
+
+        Select Case Me._currentStep
+            Case CompareStepsEnum.Step1
+                Me.LeftData.OnNodeSelected(sender, e)
+
+            Case CompareStepsEnum.Step2
+                Me.RightData.OnNodeSelected(sender, e)
+
+        End Select
+
+    End Sub
+
+
+    ''' <summary>
+    ''' Runs a ribbon command on the view for the current step, using the same step-to-view mapping
+    ''' as UpdateRibbonState. On Step3, Step4 or an unrecognised command string, nothing happens and
+    ''' no error is raised.
+    ''' </summary>
+    Friend Sub ExecuteRibbonCommand(ByVal command As String)
+
+
+        Dim data As ucData = Nothing
+        Dim isResults As Boolean = False
+        Select Case Me._currentStep
+            Case CompareStepsEnum.Step1
+                data = Me.LeftData
+            Case CompareStepsEnum.Step2
+                data = Me.RightData
+            Case CompareStepsEnum.Step5
+                isResults = True
+            ' Leaves data as Nothing and isResults as False, so neither branch below runs.
+            Case Else
+        End Select
+        If data IsNot Nothing Then
+            ' Both branches accept the same command strings. A command added to one must also be
+            ' added to the other, or it is ignored on that step.
+            Select Case command
+                Case "lcAutoSizeCol"
+                    data.AutoSizeCols()
+                Case "lcAutoSizeRow"
+                    data.AutoSizeRows()
+                Case "lcSortAsc"
+                    data.SortAscending()
+                Case "lcSortDesc"
+                    data.SortDescending()
+                Case "lcRemoveSort"
+                    data.SortRemove()
+                Case "lcRemoveFilter"
+                    data.FilterRemove()
+                Case "lcRemoveTable"
+                    data.RemoveTableLayout()
+                Case "lcRemoveAll"
+                    data.RemoveAllLayouts()
+                Case "lcCopy"
+                    data.CopyDataToClipboard()
+            End Select
+        ElseIf isResults = True Then
+            Select Case command
+                Case "lcAutoSizeCol"
+                    Me.CompareResults.AutoSizeCols()
+                Case "lcAutoSizeRow"
+                    Me.CompareResults.AutoSizeRows()
+                Case "lcSortAsc"
+                    Me.CompareResults.SortAscending()
+                Case "lcSortDesc"
+                    Me.CompareResults.SortDescending()
+                Case "lcRemoveSort"
+                    Me.CompareResults.SortRemove()
+                Case "lcRemoveFilter"
+                    Me.CompareResults.FilterRemove()
+                Case "lcRemoveTable"
+                    Me.CompareResults.RemoveTableLayout()
+                Case "lcRemoveAll"
+                    Me.CompareResults.RemoveAllLayouts()
+                Case "lcCopy"
+                    Me.CompareResults.CopyDataToClipboard()
+            End Select
+        End If
+    End Sub
+
+End Class
+End Namespace

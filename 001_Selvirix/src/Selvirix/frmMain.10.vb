@@ -1,0 +1,259 @@
+Imports System
+Imports System.Data
+Imports System.Drawing
+Imports System.IO
+Imports System.Diagnostics
+Imports System.Text
+
+Namespace Selvirix
+Partial Public Class frmMain
+    Inherits System.Windows.Forms.Form
+
+#Region "Declarations"
+
+    ' Tab Pages
+
+#End Region
+
+#Region "Main Events"
+
+#Region "Events - File"
+
+    Private Sub OpenFileClick(ByVal sender As Object, ByVal e As System.EventArgs)
+        Try
+            ' A locked step blocks opening before the save prompt, so the user is never asked to
+            ' save work that could not then be replaced anyway.
+            If _compareView.IsStepLocked Then
+                MessageBox.Show(_mainResources.GetString("clsUserMessage_FileOpen"), _
+                        _mainResources.GetString("clsUserMessage_FileOpen_Title"), _
+                        MessageBoxButtons.OK, MessageBoxIcon.Warning)
+                Exit Sub
+            End If
+            Dim frm As New OpenFileDialog
+            ' Cancel and Abort both leave the current comparison loaded; any other answer, such as
+            ' Yes or No, goes on to pick a file.
+            Select Case PromptSave(TALBETOR.SaveTypeEnum.Replace)
+                Case Windows.Forms.DialogResult.Cancel
+                Case Windows.Forms.DialogResult.Abort
+                Case Else
+                    frm.Filter = "Comma Separated Value Files (*.csv)|*.csv|All files (*.*)|*.*"
+                    ' FilterIndex is 1-based, so 1 preselects the CSV entry rather than All files.
+                    frm.FilterIndex = 1
+                    ' Puts the process's current directory back once the dialog closes, so
+                    ' relative paths used elsewhere are not moved by the user's browsing.
+                    frm.RestoreDirectory = True
+                    frm.Title = _mainResources.GetString("frmMain.Title.Open") + " - " + _mainResources.GetString("frmMain.Tab.Sample")
+                    If frm.ShowDialog() = Windows.Forms.DialogResult.OK Then
+                        ' Changes the Msgs to user to state a file being opened not a data set
+                        Try
+                            ' The cursor, overlay and tab are set before the load, and the form
+                            ' and view are repainted right away with Update. The load runs on the
+                            ' UI thread, so without this the user would see no change until it
+                            ' finished.
+                            Me.Cursor = System.Windows.Forms.Cursors.WaitCursor
+                            SetOverlayState("status.opening")
+                            Me.MainRibbon.SelectedTab = Me.MainRibbon.Tabs("tabSample")
+                            Me.Invalidate()
+                            Me.Update()
+                            _compareView.Invalidate()
+                            _compareView.Update()
+                            _compareView.LoadComparison(frm.FileName)
+                            _compareView.Invalidate()
+                            _compareView.Update()
+                            ' Reached only if LoadComparison did not throw, so a file that fails
+                            ' to load is never added to the recent list.
+                            AddRecentCompare(frm.FileName)
+                        Catch exp As Exception
+                            ' The key prefix and the full exception text are kept in LastError;
+                            ' the message box shows only exp.Message.
+                            AppGlobal.LastError = "clsUserMessage_FileOpenTitle" & exp.ToString
+                            MessageBox.Show(AppGlobal.ErrorFormat(_errorResources.GetString("display_FormatOpenNewFile"), exp.Message, ""), Application.ProductName + " - " & _errorResources.GetString("frmMain.Dialog.Open"), MessageBoxButtons.OK, MessageBoxIcon.Information)
+                        Finally
+                            ' Resets the Msgs to user to status ready
+                            Me.Cursor = Cursors.Default
+                            SetOverlayState("status.empty")
+                        End Try
+                    End If
+            End Select
+        Catch exp As Exception
+            AppGlobal.LastError = "clsUserMessage_FileOpenTitle" & exp.ToString
+            Dim serr As Windows.Forms.DialogResult = MessageBox.Show(AppGlobal.ErrorFormat(_errorResources.GetString("display_FormatOpenNewFile"), exp.Message, ""), Application.ProductName + " - " & _errorResources.GetString("frmMain.Dialog.Open"), MessageBoxButtons.OK, MessageBoxIcon.Information)
+        End Try
+    End Sub
+
+    Private Sub ShowExplorerClick(ByVal sender As Object, ByVal e As System.EventArgs)
+        Try
+            Me.Cursor = System.Windows.Forms.Cursors.WaitCursor
+            ' The explorer tab is selected before EnsureDataTab runs, so its data is prepared with
+            ' the tab already visible.
+            Me.MainRibbon.Tabs("tabDE").Selected = True
+            _dataExplorer.EnsureDataTab()
+        Catch exp As Exception
+            AppGlobal.LastError = "explorer_private_entrypoint" & exp.ToString
+            Dim serr As Windows.Forms.DialogResult = MessageBox.Show(AppGlobal.ErrorFormat(_errorResources.GetString("explorer_private"), exp.Message, ""), Application.ProductName + " - " & _errorResources.GetString("frmMain.Dialog.Open"), MessageBoxButtons.OK, MessageBoxIcon.Information)
+        Finally
+            ' Runs on success and failure alike, so the wait cursor never stays on.
+            Me.Cursor = System.Windows.Forms.Cursors.Default
+        End Try
+    End Sub
+
+    Private Sub EmptyClickHandlerOne(ByVal sender As Object, ByVal e As System.EventArgs)
+    End Sub
+
+    Private Sub EmptyClickHandlerTwo(ByVal sender As Object, ByVal e As System.EventArgs)
+    End Sub
+
+    Private Sub SaveClick(ByVal sender As Object, ByVal e As System.EventArgs)
+        Try
+            ' Same lock rule as opening a file: nothing is saved while the step is locked.
+            If _compareView.IsStepLocked Then
+                Dim locked As Windows.Forms.DialogResult = MessageBox.Show(_mainResources.GetString("clsUserMessage_FileOpen"), _
+                        _mainResources.GetString("clsUserMessage_FileOpen_Title"), _
+                        MessageBoxButtons.OK, MessageBoxIcon.Warning)
+                Exit Sub
+            End If
+            Dim result As Windows.Forms.DialogResult = PromptSave(TALBETOR.SaveTypeEnum.Normal)
+        Catch exp As Exception
+            AppGlobal.LastError = "save_private" & exp.ToString
+            Dim serr As Windows.Forms.DialogResult = MessageBox.Show(AppGlobal.ErrorFormat(_errorResources.GetString("save_private"), exp.Message, ""), Application.ProductName + " - " & _errorResources.GetString("frmMain.Dialog.Open"), MessageBoxButtons.OK, MessageBoxIcon.Information)
+        End Try
+    End Sub
+
+    Private Sub EmptyClickHandlerThree(ByVal sender As Object, ByVal e As System.EventArgs)
+    End Sub
+
+    Private Sub EmptyClickHandlerFour(ByVal sender As Object, ByVal e As System.EventArgs)
+    End Sub
+
+    Private Sub ExportClick(ByVal sender As Object, ByVal e As System.EventArgs)
+        Try
+            PromptSave(TALBETOR.SaveTypeEnum.SaveAs)
+        Catch exp As Exception
+            AppGlobal.LastError = "display_FileSaveAs_Title" & exp.ToString
+            Dim serr As Windows.Forms.DialogResult = MessageBox.Show(AppGlobal.ErrorFormat(_errorResources.GetString("save_private"), exp.Message, ""), Application.ProductName + " - " & _errorResources.GetString("frmMain.Dialog.Open"), MessageBoxButtons.OK, MessageBoxIcon.Information)
+        End Try
+    End Sub
+
+    Private Sub EmptyClickHandlerFive(ByVal sender As Object, ByVal e As System.EventArgs)
+    End Sub
+
+    Private Sub EmptyClickHandlerSix(ByVal sender As Object, ByVal e As System.EventArgs)
+    End Sub
+
+    Private Sub ReloadClick(ByVal sender As Object, ByVal e As System.EventArgs)
+        Try
+            ' Reload, Save All, Print and Close all route by the selected ribbon tab ID. Only
+            ' "tabDE" and "tabSample" have actions; any other tab just gets an information
+            ' message.
+            Select Case MainRibbon.SelectedTab.ID
+                Case "tabDE"
+                    _dataExplorer.RefreshSelectedTabData()
+                Case "tabSample"
+                    _compareView.LoadStep()
+                Case Else
+                    Dim info As Windows.Forms.DialogResult = MessageBox.Show(_mainResources.GetString("clsUserMessage_NoUndoLast"), _mainResources.GetString("clsUserMessage_NoUndoLast"), MessageBoxButtons.OK, MessageBoxIcon.Information)
+            End Select
+        Catch exp As Exception
+            AppGlobal.LastError = "editundo_private" & exp.ToString
+            Dim serr As Windows.Forms.DialogResult = MessageBox.Show(AppGlobal.ErrorFormat(_errorResources.GetString("editundo_private"), exp.Message, ""), Application.ProductName + " - " & _errorResources.GetString("frmMain.Dialog.Open"), MessageBoxButtons.OK, MessageBoxIcon.Information)
+        End Try
+    End Sub
+
+    Private Sub SaveAllClick(ByVal sender As Object, ByVal e As System.EventArgs)
+        Try
+            Select Case MainRibbon.SelectedTab.ID
+                Case "tabDE"
+                    _dataExplorer.SaveSelectedTabData()
+                Case "tabSample"
+                    _compareView.SaveStep()
+                Case Else
+                    MessageBox.Show(_mainResources.GetString("clsUserMessage_NoUndoLast"), _mainResources.GetString("clsUserMessage_NoUndoLast"), MessageBoxButtons.OK, MessageBoxIcon.Information)
+            End Select
+        Catch exp As Exception
+            AppGlobal.LastError = "saveall_private_entrypoint" & exp.ToString
+            MessageBox.Show(AppGlobal.ErrorFormat(_errorResources.GetString("saveall_private"), exp.Message, ""), Application.ProductName + " - " & _errorResources.GetString("frmMain.Dialog.Open"), MessageBoxButtons.OK, MessageBoxIcon.Information)
+        End Try
+    End Sub
+
+    Private Sub PrintClick(ByVal sender As Object, ByVal e As System.EventArgs)
+        Try
+            ' On the explorer tab this loads the selected tab's data; on the sample tab it
+            ' validates the step.
+            Select Case MainRibbon.SelectedTab.ID
+                Case "tabDE"
+                    _dataExplorer.LoadSelectedTabData()
+                Case "tabSample"
+                    _compareView.ValidateStep()
+                Case Else
+                    Dim info As Windows.Forms.DialogResult = MessageBox.Show(_mainResources.GetString("clsUserMessage_NoUndoLast"), _mainResources.GetString("clsUserMessage_NoUndoLast"), MessageBoxButtons.OK, MessageBoxIcon.Information)
+            End Select
+        Catch exp As Exception
+            AppGlobal.LastError = "fileprint_private" & exp.ToString
+            MessageBox.Show(AppGlobal.ErrorFormat(_errorResources.GetString("filepreview_private"), exp.Message, ""), Application.ProductName + " - " & _errorResources.GetString("frmMain.Dialog.Open"), MessageBoxButtons.OK, MessageBoxIcon.Information)
+        End Try
+    End Sub
+
+    Private Sub CloseClick(ByVal sender As Object, ByVal e As System.EventArgs)
+        Try
+            ' On the explorer tab this resets the selected tab's data; on the sample tab it resets
+            ' the step.
+            Select Case MainRibbon.SelectedTab.ID
+                Case "tabDE"
+                    _dataExplorer.ResetSelectedTabData()
+                Case "tabSample"
+                    _compareView.ResetStep()
+                Case Else
+                    MessageBox.Show(_mainResources.GetString("clsUserMessage_NoUndoLast"), _mainResources.GetString("clsUserMessage_NoUndoLast"), MessageBoxButtons.OK, MessageBoxIcon.Information)
+            End Select
+        Catch exp As Exception
+            AppGlobal.LastError = "close_private_entrypoint" & exp.ToString
+            Dim serr As Windows.Forms.DialogResult = MessageBox.Show(AppGlobal.ErrorFormat(_errorResources.GetString("close_private"), exp.Message, ""), Application.ProductName + " - " & _errorResources.GetString("frmMain.Dialog.Open"), MessageBoxButtons.OK, MessageBoxIcon.Information)
+        End Try
+    End Sub
+
+    Private Sub OpenHelpClick(ByVal sender As Object, ByVal e As System.EventArgs)
+        Try
+            ' A URL passed to Process.Start is opened by the shell in the default browser.
+            Dim helpProcess As Process = Process.Start("https://www.product.example/help")
+        Catch exp As Exception
+            AppGlobal.LastError = "openhelp_private_entrypoint" & exp.ToString
+            MessageBox.Show(AppGlobal.ErrorFormat(_errorResources.GetString("openhelp_private"), exp.Message, ""), Application.ProductName + " - " & _errorResources.GetString("frmMain.Dialog.Open"), MessageBoxButtons.OK, MessageBoxIcon.Information)
+        End Try
+    End Sub
+
+    Private Sub LaunchToolClick(ByVal sender As Object, ByVal e As System.EventArgs)
+        Try
+            ' The companion tool is looked for only beside the running executable. If it is not
+            ' there, control falls through to opening the web page.
+            If File.Exists(Application.StartupPath + "\Tool.exe") Then
+                Try
+                    Dim toolProcess As Process = Process.Start(Application.StartupPath + "\Tool.exe")
+                    ' Leaves before the web fallback below, so a started tool never also opens the
+                    ' browser.
+                    Exit Sub
+                Catch exp As Exception
+                    ' The file exists but would not start, so the user chooses whether to go to
+                    ' the web page instead. Answering No opens nothing.
+                    If MessageBox.Show(_errorResources.GetString("launchtool_private") & " - " & _mainResources.GetString("frmMain.LaunchTool.Missing") & vbCrLf & _mainResources.GetString("frmMain.LaunchTool.OpenWeb"), _mainResources.GetString("frmMain.LaunchTool.Title"), MessageBoxButtons.YesNo, MessageBoxIcon.Question, MessageBoxDefaultButton.Button1) = Windows.Forms.DialogResult.Yes Then
+                        ' If this start also fails, the exception reaches the outer catch and is
+                        ' reported there.
+                        Dim fallbackProcess As Process = Process.Start("https://www.product.example/help")
+                    End If
+                    ' Stops here so the unconditional web start below does not run a second time
+                    ' after the user's choice.
+                    Exit Sub
+                End Try
+            End If
+            Dim webProcess As Process = Process.Start("https://www.product.example/help")
+        Catch exp As Exception
+            AppGlobal.LastError = "launchtool_private_entrypoint" & exp.ToString
+            Dim serr As Windows.Forms.DialogResult = MessageBox.Show(AppGlobal.ErrorFormat(_errorResources.GetString("launchtool_private"), exp.Message, ""), Application.ProductName + " - " & _errorResources.GetString("frmMain.Dialog.Open"), MessageBoxButtons.OK, MessageBoxIcon.Information)
+        End Try
+    End Sub
+
+#End Region
+
+#End Region
+
+End Class
+End Namespace

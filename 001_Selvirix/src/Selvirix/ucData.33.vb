@@ -1,0 +1,6 @@
+Namespace Selvirix
+Partial Public Class ucData
+    Inherits System.Windows.Forms.UserControl
+
+End Class
+End Namespace

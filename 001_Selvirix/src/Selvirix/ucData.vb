@@ -1,0 +1,242 @@
+Imports System.Data.Common
+Imports System.ComponentModel
+Imports System.Data.SqlClient
+
+Imports TALBETOR
+
+Imports C1.Win.C1Chart
+Imports C1.Win.C1TrueDBGrid
+
+
+Imports C1.Win.C1Command
+
+Namespace Selvirix
+<Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
+Partial Public Class ucData
+    Inherits System.Windows.Forms.UserControl
+
+#Region " Windows Form Designer generated code "
+
+    ''' <summary>
+    ''' Parameterless constructor. It creates its own CFormResources and leaves DataSourcesControl's
+    ''' mode and resources unset, because only the overload below assigns them.
+    ''' </summary>
+    Public Sub New()
+        MyBase.New()
+
+        'This call is required by the Windows Form Designer.
+        InitializeComponent()
+
+        'Add any initialization after the InitializeComponent() call
+
+        Me.FormResources = New CFormResources
+        ' FormResources is assigned first so it is already set when ResetDataControls runs.
+        Call ResetDataControls()
+    End Sub
+
+    ''' <summary>
+    ''' ByRef lets this constructor reassign the caller's variable, but it never does. Defaults to
+    ''' trace-portal mode with table restore off.
+    ''' </summary>
+    Public Sub New(ByRef oFormResources As CFormResources, Optional ByVal DataSourceMode As DataSourceModeEnum = DataSourceModeEnum.ConnectionMode_TracePortal, Optional ByVal RestoreSelectedTableMode As Boolean = False)
+        MyBase.New()
+
+        'This call is required by the Windows Form Designer.
+        InitializeComponent()
+
+        'Add any initialization after the InitializeComponent() call
+
+        Me.FormResources = oFormResources
+        ' Stored before ResetDataControls so the reset already sees the restore flag.
+        Me._restoreSelectedTable = RestoreSelectedTableMode
+
+        Call ResetDataControls()
+
+        'localize and assign data source mode
+        _dataSettings.DataControlMode = DataSourceMode
+        ' The child control gets the same mode and the same resources object as this panel, so
+        ' both work from one shared instance.
+        Me.DataSourcesControl.DataSourceMode = DataSourceMode
+        Me.DataSourcesControl.FormResources = oFormResources
+
+    End Sub
+
+    'UserControl overrides dispose to clean up the component list.
+    <System.Diagnostics.DebuggerNonUserCode()> _
+    Protected Overloads Overrides Sub Dispose(ByVal disposing As Boolean)
+        ' Finally guarantees the base class is disposed even if disposing the component container
+        ' throws.
+        Try
+            ' Owned components are released only on an explicit Dispose, not from a finalizer
+            ' call.
+            If disposing Then
+                If Not (_components Is Nothing) Then
+                    _components.Dispose()
+                End If
+            End If
+        Finally
+            MyBase.Dispose(disposing)
+        End Try
+    End Sub
+
+    'Required by the Windows Form Designer
+    Private _components As System.ComponentModel.IContainer
+
+    Friend WithEvents scData1 As System.Windows.Forms.SplitContainer
+    Friend WithEvents tvwData As System.Windows.Forms.TreeView
+    Friend WithEvents pnlMessage As System.Windows.Forms.Panel
+    Friend WithEvents flexData As C1.Win.C1FlexGrid.C1FlexGrid
+    Friend WithEvents lnkInfo As System.Windows.Forms.LinkLabel
+    Friend WithEvents rtfInfo As System.Windows.Forms.RichTextBox
+    Friend WithEvents lblInfo As System.Windows.Forms.Label
+    Friend WithEvents picInfo As System.Windows.Forms.PictureBox
+    Friend WithEvents btnInfoAction As System.Windows.Forms.Button
+    Friend WithEvents prgbrInfo As System.Windows.Forms.ProgressBar
+    Friend WithEvents stbData As C1.Win.C1Ribbon.C1StatusBar
+    Friend WithEvents nbData As C1.Win.C1Command.C1NavBar
+    Friend WithEvents C1NavBarPanel1 As C1.Win.C1Command.C1NavBarPanel
+    Friend WithEvents pgData As System.Windows.Forms.PropertyGrid
+    Friend WithEvents flexRowData As C1.Win.C1FlexGrid.C1FlexGrid
+    Friend WithEvents pnlCols As System.Windows.Forms.Panel
+    Friend WithEvents chklstCols As System.Windows.Forms.CheckedListBox
+    Friend WithEvents tsCols As System.Windows.Forms.ToolStrip
+    Friend WithEvents tcFind As System.Windows.Forms.TabControl
+    Friend WithEvents TabPage1 As System.Windows.Forms.TabPage
+    Friend WithEvents btnFindMarkAll As System.Windows.Forms.Button
+    Friend WithEvents btnFindNext As System.Windows.Forms.Button
+    Friend WithEvents gbFindOptions As System.Windows.Forms.GroupBox
+    Friend WithEvents picMarkColor As System.Windows.Forms.PictureBox
+    Friend WithEvents lnkFindMarkColor As System.Windows.Forms.LinkLabel
+    Friend WithEvents chkFindWrap As System.Windows.Forms.CheckBox
+    Friend WithEvents chkFindMatchWholeWord As System.Windows.Forms.CheckBox
+    Friend WithEvents chkFindMatchCase As System.Windows.Forms.CheckBox
+    Friend WithEvents cboLookIn As System.Windows.Forms.ComboBox
+    Friend WithEvents lblLookIn As System.Windows.Forms.Label
+    Friend WithEvents cboFind As System.Windows.Forms.ComboBox
+    Friend WithEvents lblFindWhat As System.Windows.Forms.Label
+    Friend WithEvents TabPage2 As System.Windows.Forms.TabPage
+    Friend WithEvents txtFindAutoInfo As System.Windows.Forms.TextBox
+    Friend WithEvents tbarFindAutoDelayTime As System.Windows.Forms.TrackBar
+    Friend WithEvents lblFindAutoDelayTime As System.Windows.Forms.Label
+    Friend WithEvents cboFindAutoMode As System.Windows.Forms.ComboBox
+    Friend WithEvents lblFindAutoMode As System.Windows.Forms.Label
+    Friend WithEvents btnFindCopyGridCell As System.Windows.Forms.Button
+    Friend WithEvents btnFindClearMarks As System.Windows.Forms.Button
+    Friend WithEvents btnFindReset As System.Windows.Forms.Button
+    Friend WithEvents colordlgData As System.Windows.Forms.ColorDialog
+    Friend WithEvents DataSourcesControl As ucDataSources
+    Friend WithEvents pnlDataSource As System.Windows.Forms.Panel
+    Friend WithEvents lblDataSource As System.Windows.Forms.Label
+    Friend WithEvents picDataSource As System.Windows.Forms.PictureBox
+    Friend WithEvents btnFindFilter As System.Windows.Forms.Button
+    Friend WithEvents pnlRowData As System.Windows.Forms.Panel
+    Friend WithEvents tsRowData As System.Windows.Forms.ToolStrip
+    Friend WithEvents pnlData As System.Windows.Forms.Panel
+    Friend WithEvents lblDataHeader As System.Windows.Forms.Label
+    Friend WithEvents pnlConnected As System.Windows.Forms.Panel
+    Friend WithEvents lnkChangeDataSourceSettings As System.Windows.Forms.LinkLabel
+    Friend WithEvents lblNavigate As System.Windows.Forms.Label
+    Friend WithEvents layoutExpressions As System.Windows.Forms.TableLayoutPanel
+    Friend WithEvents lblExprStatus As System.Windows.Forms.Label
+    Friend WithEvents txtExprStatus As System.Windows.Forms.TextBox
+    Friend WithEvents lblExprSpec As System.Windows.Forms.Label
+    Friend WithEvents txtExprSpec As System.Windows.Forms.TextBox
+    Friend WithEvents cboExprType As System.Windows.Forms.ComboBox
+    Friend WithEvents lblExprType As System.Windows.Forms.Label
+    Friend WithEvents tsExpr As System.Windows.Forms.ToolStrip
+    Friend WithEvents tvwExpr As System.Windows.Forms.TreeView
+    Friend WithEvents tsExprMenu As System.Windows.Forms.ToolStrip
+    Friend WithEvents pnlTableProfiles As System.Windows.Forms.Panel
+    Friend WithEvents lblProfiles As System.Windows.Forms.Label
+    Friend WithEvents picProfiles As System.Windows.Forms.PictureBox
+    Friend WithEvents tvwProfiles As System.Windows.Forms.TreeView
+    Friend WithEvents tsProfiles As System.Windows.Forms.ToolStrip
+    Friend WithEvents txtSelect As System.Windows.Forms.TextBox
+    Friend WithEvents scDataGrid As System.Windows.Forms.SplitContainer
+    Friend WithEvents txtSQL As System.Windows.Forms.TextBox
+    Friend WithEvents tsEditor As System.Windows.Forms.ToolStrip
+    Friend WithEvents txtSQLMsg As System.Windows.Forms.TextBox
+    Friend WithEvents txtDataSourceInfo As System.Windows.Forms.TextBox
+
+#End Region
+
+#Region " Declarations "
+    Public FormResources As CFormResources
+    Private _dataSettings As TALBETOR.DataSettings
+    ''' <summary>
+    ''' Nothing until data is loaded; code reading these must allow for the empty state.
+    ''' </summary>
+    Private _dataSet As System.Data.DataSet = Nothing
+    Private _dataTable As System.Data.DataTable = Nothing
+    Private _zoomCell As ZoomCell = Nothing
+    Private _toolTip As System.Windows.Forms.ToolTip
+    Private _isDataLoading As Boolean
+    Private _restoreSelectedTable As Boolean = False
+    Private _firstColumnWidth As Integer = -1
+    Private _selectedColumnName As String = ""
+    Private _dataTableType As TALBETOR.DataTableTypeEnum = -1
+    Private _lastFindText As String = ""
+    Private _lastLookInText As String = ""
+    Private _lastFilterText As String = ""
+    ''' <summary>
+    ''' Field initializers run right after MyBase.New and before InitializeComponent, so
+    ''' StringLookup must be usable as soon as the control is constructed.
+    ''' </summary>
+    Private _catalogColumn As String = StringLookup.GetResString(54769)
+    Private _columnKeyName As String = StringLookup.GetResString(54796)
+    Private _tableType As TALBETOR.DataTableTypeEnum = -1
+    Private _catalogName As String = ""
+    Private _schemaName As String = ""
+    Private _tableName As String = ""
+    Private _tableExpressions As TALBETOR.TableExpressions
+    Private _currentExpression As TALBETOR.Expression
+    Private _profile As TALBETOR.Profile
+    Private _highlightedNode As System.Windows.Forms.TreeNode
+    Private _ignoreSelectionChange As Boolean = False
+    Private _isProfileChanging As Boolean = False
+    Private _filterActive As Boolean = False
+    Private _findStatusText As String
+    Private _findMatchCount As Integer = 0
+    Private _isFindWrapped As Boolean = False
+    Private _isAutoFindEnabled As Boolean = True
+    Private _excludeHiddenRows As Boolean = False
+    Private _clipboardCopied As Boolean = False
+    Private _isColumnsVisible As Boolean = False
+    Private _isDeleting As Boolean = False
+    Private _currentIndex As Integer = -1
+    Private _focusedControl As DataFocusControlEnum = DataFocusControlEnum.Data
+
+    ''' <summary>
+    ''' The host window subscribes here to follow the panel's state changes.
+    ''' </summary>
+    Public Event StateChanged As StateChangedEventHandler
+    ''' <summary>
+    ''' These delegates are kept as fields so the same instances stay available after they are
+    ''' created.
+    ''' </summary>
+    Private _dataSourceChangedHandler As DataSourceChangedHandler
+    Private _displayNameChanged As DataSourceHandler
+    Private _expressionChangedHandler As ExpressionChangedHandler
+    Private _profileChangedHandler As DataSettingsHandler
+
+    ''' <summary>
+    ''' Declared WithEvents so its handlers are wired automatically; it stays Nothing until
+    ''' assigned.
+    ''' </summary>
+    Friend WithEvents GetData As System.ComponentModel.BackgroundWorker
+    ''' <summary>
+    ''' Only declared; both stay Nothing until something assigns them.
+    ''' </summary>
+    Friend WithEvents cboCols As C1.Win.C1Ribbon.RibbonComboBox
+    Friend WithEvents numboxRow As C1.Win.C1Ribbon.RibbonNumericBox
+
+    ''' <summary>
+    ''' Created during field initialization, unlike cboCols and numboxRow, so these two always exist
+    ''' before the constructor body runs.
+    ''' </summary>
+    Private WithEvents ColsComboBox As New C1.Win.C1Ribbon.RibbonComboBox()
+    Private WithEvents RowNumberBox As New C1.Win.C1Ribbon.RibbonNumericBox()
+#End Region
+
+End Class
+End Namespace
