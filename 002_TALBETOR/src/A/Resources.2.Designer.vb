@@ -2,7 +2,6 @@ Namespace A
 
     Partial Friend Class Resources
 
-        Private Shared resourceCulture As Global.System.Globalization.CultureInfo
 
         Friend Shared ReadOnly Property OpeningCompare() As String
             Get

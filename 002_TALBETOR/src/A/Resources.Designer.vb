@@ -7,7 +7,6 @@ Namespace A
 
     Partial Friend Class Resources
 
-        Private Shared resourceCulture As Global.System.Globalization.CultureInfo
 
         Friend Shared ReadOnly Property MapCompareData() As String
             Get

@@ -5,25 +5,25 @@ Namespace A
     <Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Resources.Tools.StronglyTypedResourceBuilder", "4.0.0.0"), _
      Global.System.Diagnostics.DebuggerNonUserCodeAttribute(), _
      Global.Microsoft.VisualBasic.HideModuleNameAttribute()> _
-    Friend Module Resources
+    Partial Friend Class Resources
 
         ''' <summary>
         ''' Created on the first read of ResourceManager and then reused for every lookup made
         ''' through this module.
         ''' </summary>
-        Private resourceMan As Global.System.Resources.ResourceManager
+        Private Shared resourceMan As Global.System.Resources.ResourceManager
 
         ''' <summary>
         ''' Stays Nothing unless Culture is set. While it is Nothing, lookups resolve against the
         ''' calling thread's CurrentUICulture.
         ''' </summary>
-        Private resourceCulture As Global.System.Globalization.CultureInfo
+        Private Shared resourceCulture As Global.System.Globalization.CultureInfo
 
         '''<summary>
         '''  Returns the cached ResourceManager instance used by this class.
         '''</summary>
         <Global.System.ComponentModel.EditorBrowsableAttribute(Global.System.ComponentModel.EditorBrowsableState.Advanced)> _
-        Friend ReadOnly Property ResourceManager() As Global.System.Resources.ResourceManager
+        Friend Shared ReadOnly Property ResourceManager() As Global.System.Resources.ResourceManager
             Get
                 ' The manager is built only when it is first needed, so the resource set is not
                 ' loaded until a text is requested.
@@ -43,7 +43,7 @@ Namespace A
         '''  resource lookups using this strongly typed resource class.
         '''</summary>
         <Global.System.ComponentModel.EditorBrowsableAttribute(Global.System.ComponentModel.EditorBrowsableState.Advanced)> _
-        Friend Property Culture() As Global.System.Globalization.CultureInfo
+        Friend Shared Property Culture() As Global.System.Globalization.CultureInfo
             Get
                 Return resourceCulture
             End Get
@@ -51,5 +51,5 @@ Namespace A
                 resourceCulture = value
             End Set
         End Property
-    End Module
+    End Class
 End Namespace

@@ -23,6 +23,25 @@ Public Class CCompare
     Private c_DuplicateKeysCol As String = "Has_Duplicate_Key"
     Private c_MissingKeysCol As String = "Missing_Key"
     Private c_OneToManyKeysCol As String = "One_To_Many_Key"
+    Private Const c_True As String = "TRUE"
+    Private Const c_False As String = "FALSE"
+    Private Const c_Source1Col As String = CompareMap.DD_COLNAME
+    Private Const c_Source2Col As String = CompareMap.MAP_COLNAME
+    Private Const c_ColOrdinalCol As String = CompareMap.COMPAREMAP_KEY
+    Private Const c_ColTypeCol As String = CompareMap.DATACOL_KEY
+    Private Const c_Exclude As String = "0"
+    Private Const c_TempLinkChar As String = "§"
+    Private Const c_EqualResults As String = "Equal_Results"
+    Private Const c_Source1OnlyResults As String = "Source1_Only_Results"
+    Private Const c_Source2OnlyResults As String = "Source2_Only_Results"
+    Private Const c_Summary As String = "Summary"
+    Private Const c_DescriptionKey As String = "Description"
+    Private Const c_ValueKey As String = "Value"
+    Private Const c_HierarchicalData As String = "Hierarchical_Data"
+    Private Const c_DataKeyCol As String = "Data_Key"
+    Private Const c_DataColCol As String = "Data_Column"
+    Private Const c_Source1DataCol As String = "Source1_Data"
+    Private Const c_Source2DataCol As String = "Source2_Data"
 
     Public Sub New()
         CompareResults = New CCompareResults
@@ -976,7 +995,7 @@ Public Class CCompare
             Dim dcMissingKeysCol As New DataColumn(c_MissingKeysCol, GetType(Boolean))
             dcMissingKeysCol.Caption = "UI_Compare_Missing_Key"
             If Not _CompareSettings.AllowMissingKeys Then
-                dcMissingKeysCol.Expression = "CHARINDEX('" & c_Link & c_DataKeysCol & c_Link & "', " & c_DataKeysCol & " = '" & strDataKeys & " Like '" & c_TempLinkChar & "'"
+                dcMissingKeysCol.Expression = c_DataKeysCol & " = '" & strDataKeys & "' OR " & c_DataKeysCol & " LIKE '*" & c_TempLinkChar & c_TempLinkChar & "*'"
             Else
                 ' With missing keys allowed the flag is a plain False column, so no row is ever
                 ' left out of duplicate grouping or reported as Error for a missing key.
@@ -1075,10 +1094,9 @@ Public Class CCompare
                 .AllowDelete = True
                 .AllowEdit = True
                 .AllowNew = True
-                ' Map rows whose c_SourceCol value equals c_Exclude are left out; the rest are
-                ' taken in c_ColOrdinalCol order, so both sources build their keys from the same
-                ' columns in the same order.
-                .RowFilter = c_SourceCol & Chr(32) & "!=" & Chr(32) & "'" & c_Exclude & "'"
+                ' Only the map rows flagged as key columns are taken, in c_ColOrdinalCol order, so
+                ' both sources build their keys from the same columns in the same order.
+                .RowFilter = c_ColTypeCol & " = '" & CompareMap.MAPPED_YES & "'"
                 .RowStateFilter = DataViewRowState.CurrentRows
                 .Sort = c_ColOrdinalCol
             End With
@@ -1088,10 +1106,10 @@ Public Class CCompare
             For Each drData In drvXptRows
                 Select Case SourceTable
                     Case 1
-                        strXptColumn = strXptColumn & "ISNULL(CAST([" & drData.Item(c_Source1Col).ToString & "] as varchar)," & Chr(32) & "'" & c_TempLinkChar & c_TempLinkChar & "'" & Chr(32) & ")" & Chr(32) & "+ " & Chr(34) & strKeyDelimiterLocal & Chr(34) & " + " & Chr(32)
+                        strXptColumn = strXptColumn & "ISNULL(CONVERT([" & drData.Item(c_Source1Col).ToString & "], 'System.String')," & Chr(32) & "'" & c_TempLinkChar & c_TempLinkChar & "'" & Chr(32) & ")" & Chr(32) & "+ " & Chr(39) & strKeyDelimiterLocal & Chr(39) & " + " & Chr(32)
 
                     Case 2
-                        strXptColumn = strXptColumn & "ISNULL(CAST([" & drData.Item(c_Source2Col).ToString & "] as varchar)," & Chr(32) & "'" & c_TempLinkChar & c_TempLinkChar & "'" & Chr(32) & ")" & Chr(32) & "+ " & Chr(34) & strKeyDelimiterLocal & Chr(34) & " + " & Chr(32)
+                        strXptColumn = strXptColumn & "ISNULL(CONVERT([" & drData.Item(c_Source2Col).ToString & "], 'System.String')," & Chr(32) & "'" & c_TempLinkChar & c_TempLinkChar & "'" & Chr(32) & ")" & Chr(32) & "+ " & Chr(39) & strKeyDelimiterLocal & Chr(39) & " + " & Chr(32)
                 End Select
                 strTextKey = strTextKey & strKeyDelimiterLocal
             Next
@@ -1102,7 +1120,7 @@ Public Class CCompare
                 ' The fixed count matches the joining text appended after each column, adjusted
                 ' for the delimiter's length; if that appended text changes, this count has to
                 ' change with it.
-                strXptColumn = strXptColumn.Substring(0, strXptColumn.Length - 7 - strKeyDelimiterLocal.Length)
+                strXptColumn = strXptColumn.Substring(0, strXptColumn.Length - 9 - strKeyDelimiterLocal.Length)
                 ' One delimiter was added per key column, so the last is dropped: three key
                 ' columns with "|" leave "||".
                 strTextKey = strTextKey.Substring(0, strTextKey.Length - strKeyDelimiterLocal.Length)

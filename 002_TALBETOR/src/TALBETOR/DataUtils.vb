@@ -84,7 +84,7 @@ Public Class DataUtils
                         With .Columns.Add("Name")
                         End With
                         .Columns.Add("AssemblyQualifiedName")
-                        .Rows.Add("MySql.Data.MySqlClient", "MySql.Data.MySqlClient.MySqlClientFactory", "MySql Data Provider", "MySql.Data.MySqlClient.MySqlClientFactory, MySql.Data, Version=5.0.9.0, Culture=neutral, PublicKeyToken=c5687fc88969c44d")
+                        .Rows.Add("MySql.Data.MySqlClient", "MySql.Data.MySqlClient.MySqlClientFactory", "MySql Data Provider", "MySql.Data.MySqlClient.MySqlClientFactory, MySql.Data, Version=6.9.12.0, Culture=neutral, PublicKeyToken=c5687fc88969c44d")
                     End With
                     dbProviderFactory = DbProviderFactories.GetFactory(MySqlUtils.Rows(0))
                 Case ConnectionTypeEnum.OLE
@@ -155,7 +155,7 @@ Public Class DataUtils
                         With .Columns.Add("Name")
                         End With
                         .Columns.Add("AssemblyQualifiedName")
-                        .Rows.Add("MySql.Data.MySqlClient", "MySql.Data.MySqlClient.MySqlClientFactory", "MySql Data Provider", "MySql.Data.MySqlClient.MySqlClientFactory, MySql.Data, Version=5.0.9.0, Culture=neutral, PublicKeyToken=c5687fc88969c44d")
+                        .Rows.Add("MySql.Data.MySqlClient", "MySql.Data.MySqlClient.MySqlClientFactory", "MySql Data Provider", "MySql.Data.MySqlClient.MySqlClientFactory, MySql.Data, Version=6.9.12.0, Culture=neutral, PublicKeyToken=c5687fc88969c44d")
                     End With
                     dbProviderFactory = DbProviderFactories.GetFactory(MySqlUtils.Rows(0))
                 Case ConnectionTypeEnum.OLE
@@ -217,7 +217,7 @@ Public Class DataUtils
                         With .Columns.Add("Name")
                         End With
                         .Columns.Add("AssemblyQualifiedName")
-                        .Rows.Add("MySql.Data.MySqlClient", "MySql.Data.MySqlClient.MySqlClientFactory", "MySql Data Provider", "MySql.Data.MySqlClient.MySqlClientFactory, MySql.Data, Version=5.0.9.0, Culture=neutral, PublicKeyToken=c5687fc88969c44d")
+                        .Rows.Add("MySql.Data.MySqlClient", "MySql.Data.MySqlClient.MySqlClientFactory", "MySql Data Provider", "MySql.Data.MySqlClient.MySqlClientFactory, MySql.Data, Version=6.9.12.0, Culture=neutral, PublicKeyToken=c5687fc88969c44d")
                     End With
                     dbProviderFactory = DbProviderFactories.GetFactory(MySqlUtils.Rows(0))
                 Case ConnectionTypeEnum.OLE
@@ -276,7 +276,7 @@ Public Class DataUtils
                         With .Columns.Add("Name")
                         End With
                         .Columns.Add("AssemblyQualifiedName")
-                        .Rows.Add("MySql.Data.MySqlClient", "MySql.Data.MySqlClient.MySqlClientFactory", "MySql Data Provider", "MySql.Data.MySqlClient.MySqlClientFactory, MySql.Data, Version=5.0.9.0, Culture=neutral, PublicKeyToken=c5687fc88969c44d")
+                        .Rows.Add("MySql.Data.MySqlClient", "MySql.Data.MySqlClient.MySqlClientFactory", "MySql Data Provider", "MySql.Data.MySqlClient.MySqlClientFactory, MySql.Data, Version=6.9.12.0, Culture=neutral, PublicKeyToken=c5687fc88969c44d")
                     End With
                     dbProviderFactory = DbProviderFactories.GetFactory(MySqlUtils.Rows(0))
                 Case ConnectionTypeEnum.OLE
@@ -321,7 +321,7 @@ Public Class DataUtils
                         With .Columns.Add("Name")
                         End With
                         .Columns.Add("AssemblyQualifiedName")
-                        .Rows.Add("MySql.Data.MySqlClient", "MySql.Data.MySqlClient.MySqlClientFactory", "MySql Data Provider", "MySql.Data.MySqlClient.MySqlClientFactory, MySql.Data, Version=5.0.9.0, Culture=neutral, PublicKeyToken=c5687fc88969c44d")
+                        .Rows.Add("MySql.Data.MySqlClient", "MySql.Data.MySqlClient.MySqlClientFactory", "MySql Data Provider", "MySql.Data.MySqlClient.MySqlClientFactory, MySql.Data, Version=6.9.12.0, Culture=neutral, PublicKeyToken=c5687fc88969c44d")
                     End With
                     dbProviderFactory = DbProviderFactories.GetFactory(MySqlUtils.Rows(0))
                 Case ConnectionTypeEnum.OLE
@@ -1644,7 +1644,7 @@ Public Class DataUtils
                     With .Columns.Add("Name")
                     End With
                     .Columns.Add("AssemblyQualifiedName")
-                    .Rows.Add("MySql.Data.MySqlClient", "MySql.Data.MySqlClient.MySqlClientFactory", "MySql Data Provider", "MySql.Data.MySqlClient.MySqlClientFactory, MySql.Data, Version=5.0.9.0, Culture=neutral, PublicKeyToken=c5687fc88969c44d")
+                    .Rows.Add("MySql.Data.MySqlClient", "MySql.Data.MySqlClient.MySqlClientFactory", "MySql Data Provider", "MySql.Data.MySqlClient.MySqlClientFactory, MySql.Data, Version=6.9.12.0, Culture=neutral, PublicKeyToken=c5687fc88969c44d")
                 End With
                 dbProviderFactory = DbProviderFactories.GetFactory(MySqlUtils.Rows(0))
             Case ConnectionTypeEnum.OLE

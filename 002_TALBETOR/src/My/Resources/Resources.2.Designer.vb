@@ -106,12 +106,6 @@ Namespace My.Resources
             End Get
         End Property
         
-        Friend Shared ReadOnly Property ConfirmPassword() As String
-            Get
-                Return ResourceManager.GetString("ConfirmPassword", resourceCulture)
-            End Get
-        End Property
-        
         Friend Shared ReadOnly Property Connect() As String
             Get
                 Return ResourceManager.GetString("Connect", resourceCulture)

@@ -1,0 +1,8 @@
+#!/usr/bin/env bash
+# Builds everything (stubs, library, program, tests) and runs the tests under Mono.
+set -eo pipefail
+cd "$(dirname "$0")"
+dotnet build Selvirix.slnx -nologo -v q -clp:ErrorsOnly
+RUNNER="$(dotnet nuget locals global-packages -l | sed 's/^global-packages: //')/xunit.runner.console/2.9.3/tools/net48/xunit.console.exe"
+export MONO_IOMAP=all
+xvfb-run -a mono "$RUNNER" tests/bin/Debug/net48/Tests.dll -noshadow -parallel none "$@"
