@@ -2,6 +2,7 @@
 # Builds everything (stubs, library, program, tests) and runs the tests under Mono.
 set -eo pipefail
 cd "$(dirname "$0")"
+tests/db/setup.sh
 dotnet build Selvirix.slnx -nologo -v q -clp:ErrorsOnly
 RUNNER="$(dotnet nuget locals global-packages -l | sed 's/^global-packages: //')/xunit.runner.console/2.9.3/tools/net48/xunit.console.exe"
 export MONO_IOMAP=all

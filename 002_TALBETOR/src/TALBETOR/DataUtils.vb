@@ -66,7 +66,6 @@ Public Class DataUtils
         Try
             Dim xTableList As New ArrayList
             Dim connection As DbConnection
-            Dim oleDbConnection As New OleDbConnection
             Dim dataTable As DataTable, restrictions(3) As String, _
                 dataRow As DataRow, dbProviderFactory As DbProviderFactory
             Select Case DataSource.ConnectionType
@@ -84,7 +83,7 @@ Public Class DataUtils
                         With .Columns.Add("Name")
                         End With
                         .Columns.Add("AssemblyQualifiedName")
-                        .Rows.Add("MySql.Data.MySqlClient", "MySql.Data.MySqlClient.MySqlClientFactory", "MySql Data Provider", "MySql.Data.MySqlClient.MySqlClientFactory, MySql.Data, Version=6.9.12.0, Culture=neutral, PublicKeyToken=c5687fc88969c44d")
+                        .Rows.Add("MySql.Data.MySqlClient", "MySql.Data.MySqlClient.MySqlClientFactory", "MySql Data Provider", "MySql.Data.MySqlClient.MySqlClientFactory, MySql.Data, Version=26.10.0.0, Culture=neutral, PublicKeyToken=c5687fc88969c44d")
                     End With
                     dbProviderFactory = DbProviderFactories.GetFactory(MySqlUtils.Rows(0))
                 Case ConnectionTypeEnum.OLE
@@ -155,7 +154,7 @@ Public Class DataUtils
                         With .Columns.Add("Name")
                         End With
                         .Columns.Add("AssemblyQualifiedName")
-                        .Rows.Add("MySql.Data.MySqlClient", "MySql.Data.MySqlClient.MySqlClientFactory", "MySql Data Provider", "MySql.Data.MySqlClient.MySqlClientFactory, MySql.Data, Version=6.9.12.0, Culture=neutral, PublicKeyToken=c5687fc88969c44d")
+                        .Rows.Add("MySql.Data.MySqlClient", "MySql.Data.MySqlClient.MySqlClientFactory", "MySql Data Provider", "MySql.Data.MySqlClient.MySqlClientFactory, MySql.Data, Version=26.10.0.0, Culture=neutral, PublicKeyToken=c5687fc88969c44d")
                     End With
                     dbProviderFactory = DbProviderFactories.GetFactory(MySqlUtils.Rows(0))
                 Case ConnectionTypeEnum.OLE
@@ -217,7 +216,7 @@ Public Class DataUtils
                         With .Columns.Add("Name")
                         End With
                         .Columns.Add("AssemblyQualifiedName")
-                        .Rows.Add("MySql.Data.MySqlClient", "MySql.Data.MySqlClient.MySqlClientFactory", "MySql Data Provider", "MySql.Data.MySqlClient.MySqlClientFactory, MySql.Data, Version=6.9.12.0, Culture=neutral, PublicKeyToken=c5687fc88969c44d")
+                        .Rows.Add("MySql.Data.MySqlClient", "MySql.Data.MySqlClient.MySqlClientFactory", "MySql Data Provider", "MySql.Data.MySqlClient.MySqlClientFactory, MySql.Data, Version=26.10.0.0, Culture=neutral, PublicKeyToken=c5687fc88969c44d")
                     End With
                     dbProviderFactory = DbProviderFactories.GetFactory(MySqlUtils.Rows(0))
                 Case ConnectionTypeEnum.OLE
@@ -244,7 +243,7 @@ Public Class DataUtils
                     dsSchemaCollections.Tables.Add(connection.GetSchema("Views"))
                 Case ConnectionTypeEnum.MySQL
                     dsSchemaCollections.Tables.Add(connection.GetSchema("Views"))
-                    dsSchemaCollections.Tables.Add(connection.GetSchema("TableName"))
+                    dsSchemaCollections.Tables.Add(connection.GetSchema("ViewColumns"))
                 Case ConnectionTypeEnum.ODBC
                     Select Case DataSource.DatabaseType
                         Case DatabaseTypeEnum.MySQL
@@ -276,7 +275,7 @@ Public Class DataUtils
                         With .Columns.Add("Name")
                         End With
                         .Columns.Add("AssemblyQualifiedName")
-                        .Rows.Add("MySql.Data.MySqlClient", "MySql.Data.MySqlClient.MySqlClientFactory", "MySql Data Provider", "MySql.Data.MySqlClient.MySqlClientFactory, MySql.Data, Version=6.9.12.0, Culture=neutral, PublicKeyToken=c5687fc88969c44d")
+                        .Rows.Add("MySql.Data.MySqlClient", "MySql.Data.MySqlClient.MySqlClientFactory", "MySql Data Provider", "MySql.Data.MySqlClient.MySqlClientFactory, MySql.Data, Version=26.10.0.0, Culture=neutral, PublicKeyToken=c5687fc88969c44d")
                     End With
                     dbProviderFactory = DbProviderFactories.GetFactory(MySqlUtils.Rows(0))
                 Case ConnectionTypeEnum.OLE
@@ -306,7 +305,6 @@ Public Class DataUtils
         Try
             Dim xTableList As New ArrayList
             Dim connection As DbConnection
-            Dim oleDbConnection As New OleDbConnection
             Dim dataTable As DataTable, restrictions(3) As String, _
                 dataRow As DataRow, dbProviderFactory As DbProviderFactory
             Select Case DataSource.ConnectionType
@@ -321,7 +319,7 @@ Public Class DataUtils
                         With .Columns.Add("Name")
                         End With
                         .Columns.Add("AssemblyQualifiedName")
-                        .Rows.Add("MySql.Data.MySqlClient", "MySql.Data.MySqlClient.MySqlClientFactory", "MySql Data Provider", "MySql.Data.MySqlClient.MySqlClientFactory, MySql.Data, Version=6.9.12.0, Culture=neutral, PublicKeyToken=c5687fc88969c44d")
+                        .Rows.Add("MySql.Data.MySqlClient", "MySql.Data.MySqlClient.MySqlClientFactory", "MySql Data Provider", "MySql.Data.MySqlClient.MySqlClientFactory, MySql.Data, Version=26.10.0.0, Culture=neutral, PublicKeyToken=c5687fc88969c44d")
                     End With
                     dbProviderFactory = DbProviderFactories.GetFactory(MySqlUtils.Rows(0))
                 Case ConnectionTypeEnum.OLE
@@ -997,7 +995,7 @@ Public Class DataUtils
                         Return "DATE(" + strSql + ") = STR_TO_DATE(" _
                             + String.Format("'{0:yyyy-MM-dd}'", CDate(ValueData.ColValue)) + ",'%Y-%m-%d')"
                     Else
-                        Return strSql + " >= STR_TO_DATE(" _
+                        Return strSql + " = STR_TO_DATE(" _
                             + String.Format("'{0:yyyy-MM-dd HH:mm:ss}'", CDate(ValueData.ColValue)) + ",'%Y-%m-%d %H:%i:%s')"
                     End If
                 Case DataSourceTypeEnum.Oracle
@@ -1039,7 +1037,7 @@ Public Class DataUtils
                                 Return "DATE(" + strSql + ") = STR_TO_DATE(" _
                                     + String.Format("'{0:yyyy-MM-dd}'", CDate(ValueData.ColValue)) + ",'%Y-%m-%d')"
                             Else
-                                Return strSql + " >= STR_TO_DATE(" _
+                                Return strSql + " = STR_TO_DATE(" _
                                     + String.Format("'{0:yyyy-MM-dd HH:mm:ss}'", CDate(ValueData.ColValue)) + ",'%Y-%m-%d %H:%i:%s')"
                             End If
                         Case DatabaseTypeEnum.Oracle
@@ -1644,7 +1642,7 @@ Public Class DataUtils
                     With .Columns.Add("Name")
                     End With
                     .Columns.Add("AssemblyQualifiedName")
-                    .Rows.Add("MySql.Data.MySqlClient", "MySql.Data.MySqlClient.MySqlClientFactory", "MySql Data Provider", "MySql.Data.MySqlClient.MySqlClientFactory, MySql.Data, Version=6.9.12.0, Culture=neutral, PublicKeyToken=c5687fc88969c44d")
+                    .Rows.Add("MySql.Data.MySqlClient", "MySql.Data.MySqlClient.MySqlClientFactory", "MySql Data Provider", "MySql.Data.MySqlClient.MySqlClientFactory, MySql.Data, Version=26.10.0.0, Culture=neutral, PublicKeyToken=c5687fc88969c44d")
                 End With
                 dbProviderFactory = DbProviderFactories.GetFactory(MySqlUtils.Rows(0))
             Case ConnectionTypeEnum.OLE
