@@ -71,13 +71,13 @@ Partial Friend Class CompareStepsControl
                 Case TALBETOR.CompareStepsEnum.Output
                     Select Case stepStatus
                         Case TALBETOR.CompareStepStatusEnum.Valid
-                            ' The Output step takes its images from Images32, not imgStd32 like
+                            ' The Output step takes its images from img32, not imgStd32 like
                             ' the two sources.
-                            FourthStepButton.Image = .Images32.Images(ResourceLookup.GetString(22133))
+                            FourthStepButton.Image = .img32.Images(ResourceLookup.GetString(22133))
                         Case TALBETOR.CompareStepStatusEnum.Invalid
-                            FourthStepButton.Image = .Images32.Images(ResourceLookup.GetString(22108))
+                            FourthStepButton.Image = .img32.Images(ResourceLookup.GetString(22108))
                         Case Else
-                            FourthStepButton.Image = .Images32.Images(ResourceLookup.GetString(20884))
+                            FourthStepButton.Image = .img32.Images(ResourceLookup.GetString(20884))
                     End Select
             End Select
         End With

@@ -62,37 +62,6 @@ Partial Friend Class CompareStepsControl
     'Required by the Windows Form Designer
     Private _components As System.ComponentModel.IContainer
 
-    ''' <summary>
-    ''' Handles clauses follow these WithEvents fields, so reassigning a field moves its event
-    ''' handlers to the new control.
-    ''' </summary>
-    Friend WithEvents _stepSplitContainer As System.Windows.Forms.SplitContainer
-    Friend WithEvents _compareStartPanel As System.Windows.Forms.Panel
-    Friend WithEvents _previousStepButton As System.Windows.Forms.Button
-    Friend WithEvents _nextStepButton As System.Windows.Forms.Button
-    Friend WithEvents _selectSource1Button As System.Windows.Forms.Button
-    Friend WithEvents _startCompareButton As System.Windows.Forms.Button
-    Friend WithEvents _viewResultsButton As System.Windows.Forms.Button
-    Friend WithEvents _compareDataButton As System.Windows.Forms.Button
-    Friend WithEvents _mapDataButton As System.Windows.Forms.Button
-    Friend WithEvents _selectSource2Button As System.Windows.Forms.Button
-    Friend WithEvents _headerPanel As System.Windows.Forms.Panel
-    Friend WithEvents _headerLabel As System.Windows.Forms.Label
-    Friend WithEvents _headerPictureBox As System.Windows.Forms.PictureBox
-    Friend WithEvents _compareSource1Panel As System.Windows.Forms.Panel
-    Friend WithEvents _compareDataErrorProvider As System.Windows.Forms.ErrorProvider
-    Friend WithEvents _startPictureBox As System.Windows.Forms.PictureBox
-    Friend WithEvents _instructionsLabel As System.Windows.Forms.Label
-    Friend WithEvents _instructionsTextBox As System.Windows.Forms.TextBox
-    Friend WithEvents _symbolsPanel As System.Windows.Forms.Panel
-    Friend WithEvents _stepErrorLabel As System.Windows.Forms.Label
-    Friend WithEvents _stepReadyLabel As System.Windows.Forms.Label
-    Friend WithEvents _stepErrorPictureBox As System.Windows.Forms.PictureBox
-    Friend WithEvents _stepReadyPictureBox As System.Windows.Forms.PictureBox
-    Friend WithEvents _symbolsLabel As System.Windows.Forms.Label
-    Friend WithEvents _stepStatusTextBox As System.Windows.Forms.TextBox
-    Friend WithEvents _currentStepLabel As System.Windows.Forms.Label
-    Friend WithEvents _stepToolTip As System.Windows.Forms.ToolTip
 
     ''' <summary>
     ''' The constructor does not set these references, so each stays Nothing until it is assigned

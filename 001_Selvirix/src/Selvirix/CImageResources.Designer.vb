@@ -5,11 +5,11 @@ Namespace Selvirix
 Public Class CImageResources
     Public imgStd16 As ImageList
     Public imgStd32 As ImageList
-    Public Images16 As ImageList
+    Public img16 As ImageList
 
 
-    Public Images24 As ImageList
-    Public Images32 As ImageList
+    Public img24 As ImageList
+    Public img32 As ImageList
 
 
 
@@ -32,7 +32,7 @@ Public Class CImageResources
 
     Private Sub AddTreeViewImages()
         With Me._imgTreeView
-            .Images.Add("depTable", Me.Images16.Images("zObjectRed"))
+            .Images.Add("depTable", Me.img16.Images("zObjectRed"))
 
             .Images.Add("depVal", Me.imgStd16.Images("depVal"))
 
@@ -49,7 +49,7 @@ Public Class CImageResources
             .Images.Add("zuser24", Me.imgStd16.Images("zuser24"))
 
             .Images.Add("star_empty", Me.imgStd16.Images("star_empty"))
-            .Images.Add("star_full", Me.Images16.Images("star_full"))
+            .Images.Add("star_full", Me.img16.Images("star_full"))
 
 
             .Images.Add("inactiveuser", Me.imgStd16.Images("inactiveuser"))
@@ -59,7 +59,7 @@ Public Class CImageResources
 
             .Images.Add("jaldarelCard", Me.imgStd16.Images("jaldarelCard"))
 
-            .Images.Add("jaldarelObjectTable", Me.Images16.Images("jaldarelObjectTable"))
+            .Images.Add("jaldarelObjectTable", Me.img16.Images("jaldarelObjectTable"))
 
             .Images.Add("jaldarelObjectTables", Me.imgStd16.Images("jaldarelObjectTables"))
 
@@ -67,11 +67,11 @@ Public Class CImageResources
 
             .Images.Add("zfocus", Me.imgStd16.Images("zfocus"))
             .Images.Add("relation", Me.imgStd16.Images("relation"))
-            .Images.Add("datamodel", Me.Images16.Images("datamodel"))
+            .Images.Add("datamodel", Me.img16.Images("datamodel"))
 
-            .Images.Add("jaldarelSelections", Me.Images16.Images("jaldarelSelections"))
+            .Images.Add("jaldarelSelections", Me.img16.Images("jaldarelSelections"))
 
-            .Images.Add("Selection", Me.Images16.Images("Selection"))
+            .Images.Add("Selection", Me.img16.Images("Selection"))
 
             .Images.Add("jaldarelDatamodels", Me.imgStd16.Images("jaldarelDatamodels"))
 

@@ -10,42 +10,6 @@ Partial Public Class frmMain
 
 #Region "Member Variables"
     Private _components As System.ComponentModel.IContainer
-    Friend WithEvents _ribbonMain As C1.Win.C1Ribbon.C1Ribbon
-    Friend WithEvents _applicationMenu As C1.Win.C1Ribbon.RibbonApplicationMenu
-    Friend WithEvents _configToolBar As C1.Win.C1Ribbon.RibbonConfigToolBar
-    Friend WithEvents _quickAccessToolbar As C1.Win.C1Ribbon.RibbonQat
-    Friend WithEvents _ribbonTab As C1.Win.C1Ribbon.RibbonTab
-    Friend WithEvents _ribbonGroup As C1.Win.C1Ribbon.RibbonGroup
-    Friend WithEvents _imageList16Std As System.Windows.Forms.ImageList
-    Friend WithEvents _imageList32Std As System.Windows.Forms.ImageList
-    Friend WithEvents _imageList16 As System.Windows.Forms.ImageList
-    Friend WithEvents _imageList24 As System.Windows.Forms.ImageList
-    Friend WithEvents _imageList32 As System.Windows.Forms.ImageList
-    Friend WithEvents _statusBar As C1.Win.C1Ribbon.C1StatusBar
-    Friend WithEvents _mainPanel As System.Windows.Forms.Panel
-    Friend WithEvents _topicBar As C1.Win.C1Command.C1TopicBar
-    Friend WithEvents _homeSplitContainer As System.Windows.Forms.SplitContainer
-    Friend WithEvents _processMsgPanel As System.Windows.Forms.Panel
-    Friend WithEvents _processMsgLabel2 As System.Windows.Forms.Label
-    Friend WithEvents _processMsgLabel1 As System.Windows.Forms.Label
-    Friend WithEvents _featureLayoutPanel As System.Windows.Forms.TableLayoutPanel
-    Friend WithEvents _featureTitleLabel As System.Windows.Forms.Label
-    Friend WithEvents _infoButton1 As ucInfoButton
-    Friend WithEvents _infoButton2 As ucInfoButton
-    Friend WithEvents _infoButton14 As ucInfoButton
-    Friend WithEvents _infoButton13 As ucInfoButton
-    Friend WithEvents _infoButton12 As ucInfoButton
-    Friend WithEvents _infoButton11 As ucInfoButton
-    Friend WithEvents _infoButton10 As ucInfoButton
-    Friend WithEvents _infoButton9 As ucInfoButton
-    Friend WithEvents _infoButton8 As ucInfoButton
-    Friend WithEvents _infoButton7 As ucInfoButton
-    Friend WithEvents _infoButton6 As ucInfoButton
-    Friend WithEvents _infoButton5 As ucInfoButton
-    Friend WithEvents _infoButton4 As ucInfoButton
-    Friend WithEvents _infoButton3 As ucInfoButton
-    Friend WithEvents _transparentMessageControl As ucTransparentControl
-    Friend WithEvents _infoButton15 As ucInfoButton
 
     ''' <summary>
     ''' Field initializers run before the constructor body, so both resource managers exist before

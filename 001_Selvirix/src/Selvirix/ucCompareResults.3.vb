@@ -92,7 +92,7 @@ Partial Public Class ucCompareResults
         ' shown.
         ResultTree.Nodes.Clear()
 
-        Me._statusLabel2.Text = _formResources.MainResources.GetString(StringLookup.GetText(47635))
+        Me._detailStatusLabel.Text = _formResources.MainResources.GetString(StringLookup.GetText(47635))
         Me.StatusLabel1.Text = _formResources.MainResources.GetString(StringLookup.GetText(47666))
         Me.StatusLabel2.Text = _formResources.MainResources.GetString(StringLookup.GetText(47693))
         Me.StatusLabel3.Text = _formResources.MainResources.GetString(StringLookup.GetText(47732))

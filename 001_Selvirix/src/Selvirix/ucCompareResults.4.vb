@@ -5,22 +5,15 @@ Namespace Selvirix
 Partial Public Class ucCompareResults
     Inherits UserControl
 
-    Private _isComparing As Boolean
-    Private _canCompare As Boolean
-    Friend _formResources As CFormResources
-    Friend Document As CompareStepsControl
-    Private _isKeyDelimiterChanged As Boolean
 
     Friend WithEvents ReportUnequalCheck As System.Windows.Forms.CheckBox
     Friend WithEvents ReportSource1OnlyCheck As System.Windows.Forms.CheckBox
     Friend WithEvents ReportSource2OnlyCheck As System.Windows.Forms.CheckBox
     Friend WithEvents KeyDelimiterBox As System.Windows.Forms.ComboBox
     Friend WithEvents ReportEqualCheck As System.Windows.Forms.CheckBox
-    Friend WithEvents ResultTree As System.Windows.Forms.TreeView
     Friend WithEvents ReportErrorsCheck As System.Windows.Forms.CheckBox
     Friend WithEvents Source2ConvertEmptyToNullCheck As System.Windows.Forms.CheckBox
     Friend WithEvents Source1ConvertEmptyToNullCheck As System.Windows.Forms.CheckBox
-    Friend WithEvents ResultGrid As C1.Win.C1FlexGrid.C1FlexGrid
     Friend WithEvents AllowMissingKeysCheck As System.Windows.Forms.CheckBox
 
     Public Sub SetShowRowNumber(ByVal ShowRowNumber As Boolean)

@@ -16,7 +16,6 @@ Partial Public Class ucCompareResults
     Friend WithEvents LogBox As System.Windows.Forms.TextBox
     Friend WithEvents StatusLabel2 As System.Windows.Forms.Label
     Friend WithEvents ItemProgress As System.Windows.Forms.ProgressBar
-    Friend WithEvents ReportErrorsCheck As System.Windows.Forms.CheckBox
 
 #End Region
 

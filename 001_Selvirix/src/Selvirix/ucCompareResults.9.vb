@@ -9,8 +9,7 @@ Partial Public Class ucCompareResults
     Friend WithEvents _sourceLabel As System.Windows.Forms.Label
     Friend WithEvents _targetLabel As System.Windows.Forms.Label
     Friend WithEvents _detailSplitter As System.Windows.Forms.SplitContainer
-    Friend WithEvents _statusLabel2 As System.Windows.Forms.Label
-    Friend WithEvents AllowMissingKeysCheck As System.Windows.Forms.CheckBox
+    Friend WithEvents _detailStatusLabel As System.Windows.Forms.Label
 
     Private Sub PaintResultCell(ByVal sender As Object, ByVal e As OwnerDrawCellEventArgs)
         Try
@@ -102,7 +101,7 @@ Partial Public Class ucCompareResults
             HeaderLabel.BackColor = System.Drawing.SystemColors.ControlLight
             _targetLabel.BackColor = System.Drawing.SystemColors.ControlLight
             _sourceLabel.BackColor = System.Drawing.SystemColors.ControlLight
-            _statusLabel2.BackColor = System.Drawing.SystemColors.ControlLight
+            _detailStatusLabel.BackColor = System.Drawing.SystemColors.ControlLight
             _mainSplitter.Panel2.BackColor = System.Drawing.SystemColors.ControlLight
             _detailSplitter.Panel2.BackColor = System.Drawing.SystemColors.ControlLight
         Else
@@ -113,7 +112,7 @@ Partial Public Class ucCompareResults
             HeaderLabel.BackColor = SummaryLabel.BackColor
             _targetLabel.BackColor = SummaryLabel.BackColor
             _sourceLabel.BackColor = SummaryLabel.BackColor
-            _statusLabel2.BackColor = SummaryLabel.BackColor
+            _detailStatusLabel.BackColor = SummaryLabel.BackColor
             _mainSplitter.Panel2.BackColor = System.Windows.Forms.ControlPaint.LightLight(_mainSplitter.BackColor)
             _detailSplitter.Panel2.BackColor = _mainSplitter.Panel2.BackColor
         End If

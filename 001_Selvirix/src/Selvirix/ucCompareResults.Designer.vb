@@ -57,7 +57,7 @@ Partial Class ucCompareResults
         Me.StatusLabel2 = New System.Windows.Forms.Label()
         Me.lbStatusBarLines1 = New System.Windows.Forms.Label()
         Me.OverallProgress = New System.Windows.Forms.ProgressBar()
-        Me._statusLabel2 = New System.Windows.Forms.Label()
+        Me._detailStatusLabel = New System.Windows.Forms.Label()
         Me.btncomp = New System.Windows.Forms.Button()
         Me.ActionButton = New System.Windows.Forms.Button()
         Me.Panel4.SuspendLayout()
@@ -560,7 +560,7 @@ Partial Class ucCompareResults
         Me._detailSplitter.Panel1.Controls.Add(Me.StatusLabel2)
         Me._detailSplitter.Panel1.Controls.Add(Me.lbStatusBarLines1)
         Me._detailSplitter.Panel1.Controls.Add(Me.OverallProgress)
-        Me._detailSplitter.Panel1.Controls.Add(Me._statusLabel2)
+        Me._detailSplitter.Panel1.Controls.Add(Me._detailStatusLabel)
         '
         '_detailSplitter.Panel2
         '
@@ -632,17 +632,17 @@ Partial Class ucCompareResults
         Me.OverallProgress.Size = New System.Drawing.Size(528, 24)
         Me.OverallProgress.TabIndex = 205
         '
-        '_statusLabel2
+        '_detailStatusLabel
         '
-        Me._statusLabel2.BackColor = System.Drawing.SystemColors.ControlLight
-        Me._statusLabel2.Dock = System.Windows.Forms.DockStyle.Top
-        Me._statusLabel2.Font = New System.Drawing.Font(Global.My.Resources.Resources.GlobalFont, 14.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
-        Me._statusLabel2.Location = New System.Drawing.Point(0, 0)
-        Me._statusLabel2.Name = "lbStatusBarLines2"
-        Me._statusLabel2.Size = New System.Drawing.Size(566, 24)
-        Me._statusLabel2.TabIndex = 201
-        Me._statusLabel2.Text = "Сравнения"
-        Me._statusLabel2.TextAlign = System.Drawing.ContentAlignment.MiddleLeft
+        Me._detailStatusLabel.BackColor = System.Drawing.SystemColors.ControlLight
+        Me._detailStatusLabel.Dock = System.Windows.Forms.DockStyle.Top
+        Me._detailStatusLabel.Font = New System.Drawing.Font(Global.My.Resources.Resources.GlobalFont, 14.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me._detailStatusLabel.Location = New System.Drawing.Point(0, 0)
+        Me._detailStatusLabel.Name = "lbStatusBarLines2"
+        Me._detailStatusLabel.Size = New System.Drawing.Size(566, 24)
+        Me._detailStatusLabel.TabIndex = 201
+        Me._detailStatusLabel.Text = "Сравнения"
+        Me._detailStatusLabel.TextAlign = System.Drawing.ContentAlignment.MiddleLeft
         '
         'btncomp
         '

@@ -6,57 +6,6 @@ Partial Public Class ucCompareResults
     'Required by the Windows Form Designer
     Private _components As System.ComponentModel.IContainer
 
-    Friend WithEvents pnlResults As System.Windows.Forms.Panel
-    Friend WithEvents btnCompare As System.Windows.Forms.Button
-    Friend WithEvents scOptions As System.Windows.Forms.SplitContainer
-    Friend WithEvents pnlOutputOptions As System.Windows.Forms.Panel
-    Friend WithEvents lblStatusHeader As System.Windows.Forms.Label
-    Friend WithEvents pnlCompareOptions As System.Windows.Forms.Panel
-    Friend WithEvents chkReportUnequal As System.Windows.Forms.CheckBox
-    Friend WithEvents chkReportSource1Only As System.Windows.Forms.CheckBox
-    Friend WithEvents chkReportSource2Only As System.Windows.Forms.CheckBox
-    Friend WithEvents lblCompareOptions As System.Windows.Forms.Label
-    Friend WithEvents pnlCompareDirection As System.Windows.Forms.Panel
-    Friend WithEvents lblCompareDirectionMsg As System.Windows.Forms.Label
-    Friend WithEvents lblSelectCompareDirection As System.Windows.Forms.Label
-    Friend WithEvents btnSelectCompareDirection As System.Windows.Forms.Button
-    Friend WithEvents pnlSource2 As System.Windows.Forms.Panel
-    Friend WithEvents lblOptions2 As System.Windows.Forms.Label
-    Friend WithEvents lblDataSource2Header As System.Windows.Forms.Label
-    Friend WithEvents picSource2 As System.Windows.Forms.PictureBox
-    Friend WithEvents pnlSource1 As System.Windows.Forms.Panel
-    Friend WithEvents lblOptions1 As System.Windows.Forms.Label
-    Friend WithEvents lblDataSource1Header As System.Windows.Forms.Label
-    Friend WithEvents picSource1 As System.Windows.Forms.PictureBox
-    Friend WithEvents cboKeyDelimiter As System.Windows.Forms.ComboBox
-    Friend WithEvents lblKeyDelimiter As System.Windows.Forms.Label
-    Friend WithEvents scCompareProgress As System.Windows.Forms.SplitContainer
-    Friend WithEvents btnCompareCancel As System.Windows.Forms.Button
-    Friend WithEvents lblCompareProgress As System.Windows.Forms.Label
-    Friend WithEvents btnComparePause As System.Windows.Forms.Button
-    Friend WithEvents pbCompare As System.Windows.Forms.ProgressBar
-    Friend WithEvents txtCompareStatus As System.Windows.Forms.TextBox
-    Friend WithEvents lblCompareItemProgress As System.Windows.Forms.Label
-    Friend WithEvents lblCompareTotalProgress As System.Windows.Forms.Label
-    Friend WithEvents lblCompareStatus As System.Windows.Forms.Label
-    Friend WithEvents pbCompareItem As System.Windows.Forms.ProgressBar
-    Friend WithEvents chkReportEqual As System.Windows.Forms.CheckBox
-    Friend WithEvents scResults As System.Windows.Forms.SplitContainer
-    Friend WithEvents tvwResults As System.Windows.Forms.TreeView
-    Friend WithEvents chkReportErrors As System.Windows.Forms.CheckBox
-    Friend WithEvents chkConvertSource2EmptyToNull As System.Windows.Forms.CheckBox
-    Friend WithEvents chkConvertSource1EmptyToNull As System.Windows.Forms.CheckBox
-    Friend WithEvents chrResults As C1.Win.C1Chart.C1Chart
-    Friend WithEvents btnStatusResults As System.Windows.Forms.Button
-    Friend WithEvents pnlStatus As System.Windows.Forms.Panel
-    Friend WithEvents btnStatus As System.Windows.Forms.Button
-    Friend WithEvents txtStatus As System.Windows.Forms.TextBox
-    Friend WithEvents lblStatus As System.Windows.Forms.Label
-    Friend WithEvents flexResults As C1.Win.C1FlexGrid.C1FlexGrid
-    Friend WithEvents cboLabelSource2 As System.Windows.Forms.ComboBox
-    Friend WithEvents lblLabelSource2 As System.Windows.Forms.Label
-    Friend WithEvents cboLabelSource1 As System.Windows.Forms.ComboBox
-    Friend WithEvents lblLabelSource1 As System.Windows.Forms.Label
     Friend WithEvents chkAllowMissingKeys As System.Windows.Forms.CheckBox
 
 #Region " Class Declarations "

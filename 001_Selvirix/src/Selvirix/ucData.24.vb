@@ -6,7 +6,6 @@ Partial Public Class ucData
 
     Friend WithEvents ExpressionNameTextBox As System.Windows.Forms.TextBox
     Friend WithEvents ExpressionToolStrip As System.Windows.Forms.ToolStrip
-    Friend Property ActiveSource As TALBETOR.CDataSource
 
 #Region "Layout Methods"
 

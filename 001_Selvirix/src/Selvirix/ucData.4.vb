@@ -16,7 +16,6 @@ Imports TALBETOR.Data
 Imports System.Drawing.Drawing2D
 Imports System.Drawing.Printing
 
-Imports A = Selvirix
 Imports B = Selvirix.ucData
 
 Namespace Selvirix

@@ -3,7 +3,6 @@ Partial Public Class ucData
     Inherits System.Windows.Forms.UserControl
 
     Friend WithEvents SearchBox As System.Windows.Forms.TextBox
-    Friend Property ActiveSource As TALBETOR.CDataSource
 
 
     Private Sub BuildSourceTree()

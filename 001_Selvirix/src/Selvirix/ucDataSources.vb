@@ -8,81 +8,6 @@ Partial Public Class ucDataSources
     'Required by the Windows Form Designer
     Private _components As System.ComponentModel.IContainer
 
-    Friend WithEvents _showPasswordCheckBox As System.Windows.Forms.CheckBox
-    Friend WithEvents _sourcePasswordConfirmTextBox As System.Windows.Forms.TextBox
-    Friend WithEvents _sourcePasswordTextBox As System.Windows.Forms.TextBox
-    Friend WithEvents _confirmPasswordLabel As System.Windows.Forms.Label
-    Friend WithEvents _enterPasswordLabel As System.Windows.Forms.Label
-    Friend WithEvents _passwordProtectCheckBox As System.Windows.Forms.CheckBox
-    Friend WithEvents _dataSourceTypeLabel As System.Windows.Forms.Label
-    Friend WithEvents _sourceFilePanel As System.Windows.Forms.Panel
-    Friend WithEvents _sourceFileBrowseButton As System.Windows.Forms.Button
-    Friend WithEvents _sourceFileLogonPanel As System.Windows.Forms.Panel
-    Friend WithEvents _sourceFilePwdTextBox As System.Windows.Forms.TextBox
-    Friend WithEvents _sourceFileUserTextBox As System.Windows.Forms.TextBox
-    Friend WithEvents _sourceFilePasswordLabel As System.Windows.Forms.Label
-    Friend WithEvents _sourceFileUsernameLabel As System.Windows.Forms.Label
-    Friend WithEvents _sourceFileEnterInfoLabel As System.Windows.Forms.Label
-    Friend WithEvents _sourceFilenameLabel As System.Windows.Forms.Label
-    Friend WithEvents _sourceFileHeaderLabel As System.Windows.Forms.Label
-    Friend WithEvents _sourceCustomPanel As System.Windows.Forms.Panel
-    Friend WithEvents _connectionStringLabel As System.Windows.Forms.Label
-    Friend WithEvents _sourceCustomConnectionStringTextBox As System.Windows.Forms.TextBox
-    Friend WithEvents _customSpecifyConnectionLabel As System.Windows.Forms.Label
-    Friend WithEvents _sourceSqlPanel As System.Windows.Forms.Panel
-    Friend WithEvents _sqlServerRefreshButton As System.Windows.Forms.Button
-    Friend WithEvents _sourceSqlServerComboBox As System.Windows.Forms.ComboBox
-    Friend WithEvents _sqlServerEnterDatabaseLabel As System.Windows.Forms.Label
-    Friend WithEvents _sourceSqlLogonUserPwdRadio As System.Windows.Forms.RadioButton
-    Friend WithEvents _sourceSqlLogonNtRadio As System.Windows.Forms.RadioButton
-    Friend WithEvents _sourceSqlPasswordTextBox As System.Windows.Forms.TextBox
-    Friend WithEvents _sourceSqlUserTextBox As System.Windows.Forms.TextBox
-    Friend WithEvents _sqlServerPasswordLabel As System.Windows.Forms.Label
-    Friend WithEvents _sqlServerUserLabel As System.Windows.Forms.Label
-    Friend WithEvents _sqlEnterInfoLabel As System.Windows.Forms.Label
-    Friend WithEvents _sqlSelectServerLabel As System.Windows.Forms.Label
-    Friend WithEvents _sqlHeaderLabel As System.Windows.Forms.Label
-    Friend WithEvents _sourceOraclePanel As System.Windows.Forms.Panel
-    Friend WithEvents _oracleDatabaseLabel As System.Windows.Forms.Label
-    Friend WithEvents _oraclePasswordTextBox As System.Windows.Forms.TextBox
-    Friend WithEvents _oracleUserTextBox As System.Windows.Forms.TextBox
-    Friend WithEvents _oraclePasswordLabel As System.Windows.Forms.Label
-    Friend WithEvents _oracleUsernameLabel As System.Windows.Forms.Label
-    Friend WithEvents _oracleHeaderLabel As System.Windows.Forms.Label
-    Friend WithEvents _displayNameTextBox As System.Windows.Forms.TextBox
-    Friend WithEvents _readOnlyCheckBox As System.Windows.Forms.CheckBox
-    Friend WithEvents _errorProvider As System.Windows.Forms.ErrorProvider
-    Friend WithEvents _sourceSqlDatabaseComboBox As System.Windows.Forms.ComboBox
-    Friend WithEvents _oracleDatabaseComboBox As System.Windows.Forms.ComboBox
-    Friend WithEvents _sourceFilenameComboBox As System.Windows.Forms.ComboBox
-    Friend WithEvents _dataSourceToolStrip As System.Windows.Forms.ToolStrip
-    Friend WithEvents _dataSourceTypesListBox As System.Windows.Forms.ListBox
-    Friend WithEvents _splitContainer As System.Windows.Forms.SplitContainer
-    Friend WithEvents _fileOptionsPanel As System.Windows.Forms.Panel
-    Friend WithEvents _fileHeaderCheckBox As System.Windows.Forms.CheckBox
-    Friend WithEvents _dataProvidersListBox As System.Windows.Forms.ListBox
-    Friend WithEvents _dataProviderLabel As System.Windows.Forms.Label
-    Friend WithEvents _displayNameCheckBox As System.Windows.Forms.CheckBox
-    Friend WithEvents _connectionTemplatesPanel As System.Windows.Forms.Panel
-    Friend WithEvents _pasteTemplateButton As System.Windows.Forms.Button
-    Friend WithEvents _connectionTemplatesListBox As System.Windows.Forms.ListBox
-    Friend WithEvents _templatesLabel As System.Windows.Forms.Label
-    Friend WithEvents _sourceMySqlPanel As System.Windows.Forms.Panel
-    Friend WithEvents _mySqlDatabaseLabel As System.Windows.Forms.Label
-    Friend WithEvents _mySqlPasswordTextBox As System.Windows.Forms.TextBox
-    Friend WithEvents _mySqlUsernameTextBox As System.Windows.Forms.TextBox
-    Friend WithEvents _mySqlPasswordLabel As System.Windows.Forms.Label
-    Friend WithEvents _mySqlUsernameLabel As System.Windows.Forms.Label
-    Friend WithEvents _mySqlHeaderLabel As System.Windows.Forms.Label
-    Friend WithEvents _mySqlPortInfoLabel As System.Windows.Forms.Label
-    Friend WithEvents _mySqlPortTextBox As System.Windows.Forms.TextBox
-    Friend WithEvents _mySqlPortCheckBox As System.Windows.Forms.CheckBox
-    Friend WithEvents _mySqlDatabaseTextBox As System.Windows.Forms.TextBox
-    Friend WithEvents _mySqlServerTextBox As System.Windows.Forms.TextBox
-    Friend WithEvents _mySqlServerLabel As System.Windows.Forms.Label
-    Friend WithEvents _sourceOracleLogonUserPwdRadio As System.Windows.Forms.RadioButton
-    Friend WithEvents _sourceOracleLogonSecureRadio As System.Windows.Forms.RadioButton
-    Friend WithEvents _oracleEnterInfoLabel As System.Windows.Forms.Label
 
 #Region "Public fields"
     Public FormResources As CFormResources
@@ -107,8 +32,9 @@ Partial Public Class ucDataSources
 #End Region
 
 #Region "Events"
+    Public Delegate Sub ConnectDataSourceEventHandler(ByRef oDataSource As CDataSource)
     Public Event ConnectDataSource As ConnectDataSourceEventHandler
-    Public Event StateChanged As StateChangedEventHandler
+    Public Event StateChanged As ucData.StateChangedEventHandler
 #End Region
 
 #Region "Private fields"
