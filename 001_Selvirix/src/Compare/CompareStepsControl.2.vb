@@ -102,7 +102,7 @@ Partial Friend Class CompareStepsControl
             ' the current step.
             Select Case _compareSettings.StepStatus(_currentStep)
 
-                Case CompareStepStatusEnum.cssNotReady
+                Case CompareStepStatusEnum.StepClear
 
                     MessageBox.Show(FormResources.MainResources.GetString(""), FormResources.MainResources.GetString(""), MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
 
@@ -111,12 +111,12 @@ Partial Friend Class CompareStepsControl
                     ' not remain.
                     Select Case _currentStep
 
-                        Case CompareStepsEnum.csSource1, CompareStepsEnum.csSource2
+                        Case CompareStepsEnum.DataSource1, CompareStepsEnum.DataSource2
 
                             StatusBox.Text = FormResources.MainResources.GetString("")
                             StatusBox.Visible = True
 
-                        Case CompareStepsEnum.csMapData
+                        Case CompareStepsEnum.MapData
 
                             StatusBox.Text = FormResources.MainResources.GetString("")
                             StatusBox.Visible = True
@@ -127,12 +127,12 @@ Partial Friend Class CompareStepsControl
 
                     End Select
 
-                Case CompareStepStatusEnum.cssReady
+                Case CompareStepStatusEnum.StepValidated
 
                     Dim tDialogResult As DialogResult = MessageBox.Show(FormResources.MainResources.GetString(""), FormResources.MainResources.GetString(""), MessageBoxButtons.OK, MessageBoxIcon.Information)
                     StatusBox.Visible = False
 
-                Case CompareStepStatusEnum.cssError
+                Case CompareStepStatusEnum.StepHasErrors
 
                     Dim tDialogResult As DialogResult = MessageBox.Show(FormResources.MainResources.GetString(""), FormResources.MainResources.GetString(""), MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
                     ' In the error case, the status box shows the step's own message from the
@@ -167,15 +167,15 @@ Partial Friend Class CompareStepsControl
 
         Select Case ActiveStep
 
-            Case CompareStepsEnum.csSource1
+            Case CompareStepsEnum.DataSource1
 
                 Call LeftData.ExportGridView()
 
-            Case CompareStepsEnum.csSource2
+            Case CompareStepsEnum.DataSource2
 
                 Call RightData.ExportGridView()
 
-            Case CompareStepsEnum.csResults
+            Case CompareStepsEnum.ViewResults
 
                 Call CompareResults.ExportGrid()
 
@@ -199,15 +199,15 @@ Partial Friend Class CompareStepsControl
 
         Select Case ActiveStep
 
-            Case CompareStepsEnum.csSource1
+            Case CompareStepsEnum.DataSource1
 
                 Call LeftData.ExportGridViewResult()
 
-            Case CompareStepsEnum.csSource2
+            Case CompareStepsEnum.DataSource2
 
                 Call RightData.ExportGridViewResult()
 
-            Case CompareStepsEnum.csResults
+            Case CompareStepsEnum.ViewResults
 
                 Call CompareResults.ExportGridAndGetResult()
 
@@ -228,15 +228,15 @@ Partial Friend Class CompareStepsControl
 
         Select Case ActiveStep
 
-            Case CompareStepsEnum.csSource1
+            Case CompareStepsEnum.DataSource1
 
                 Call LeftData.ExportGridCells()
 
-            Case CompareStepsEnum.csSource2
+            Case CompareStepsEnum.DataSource2
 
                 Call RightData.ExportGridCells()
 
-            Case CompareStepsEnum.csResults
+            Case CompareStepsEnum.ViewResults
 
                 Call CompareResults.ExportGridOrWarn()
 
@@ -257,15 +257,15 @@ Partial Friend Class CompareStepsControl
 
         Select Case ActiveStep
 
-            Case CompareStepsEnum.csSource1
+            Case CompareStepsEnum.DataSource1
 
                 Call LeftData.ExportTableDataSet()
 
-            Case CompareStepsEnum.csSource2
+            Case CompareStepsEnum.DataSource2
 
                 Call RightData.ExportTableDataSet()
 
-            Case CompareStepsEnum.csResults
+            Case CompareStepsEnum.ViewResults
 
                 Call CompareResults.ExportDataTable()
 

@@ -50,8 +50,8 @@ Partial Friend Class CompareStepsControl
         LeftStatusIcon.Image = FormResources.ImageResources.imgStd16.Images("32_Properties.png")
 
         'Create User controls
-        LeftData = New Selvirix.ucData(FormResources, TALBETOR.DataSourceModeEnum.brivaNor, True)
-        RightData = New Selvirix.ucData(FormResources, TALBETOR.DataSourceModeEnum.brivaNor, True)
+        LeftData = New Selvirix.ucData(FormResources, TALBETOR.DataSourceModeEnum.External, True)
+        RightData = New Selvirix.ucData(FormResources, TALBETOR.DataSourceModeEnum.External, True)
 
 
         'Hide from view until initialized

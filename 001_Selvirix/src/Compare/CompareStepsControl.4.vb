@@ -38,7 +38,7 @@ Partial Friend Class CompareStepsControl
 
         Try
             Select Case newStep
-                Case CompareStepsEnum.Summary
+                Case CompareStepsEnum.Start
                     FirstStepButton.BackColor = Color.FromArgb(255, 192, 128)
 
                     HeaderPictureBox.Image = FormResources.ImageResources.img32.Images.Item("imgSummary")
@@ -66,7 +66,7 @@ Partial Friend Class CompareStepsControl
 
                     _currentStep = newStep
 
-                Case CompareStepsEnum.BefData
+                Case CompareStepsEnum.DataSource1
                     SaveButton.BackColor = Color.FromArgb(255, 192, 128)
 
                     HeaderPictureBox.Image = FormResources.ImageResources.imgStd32.Images.Item("imgStepData")
@@ -89,10 +89,10 @@ Partial Friend Class CompareStepsControl
                     ' ChildError shows the message stored for the step, and SessionRequired shows
                     ' the shared resource text. Any other status hides the box.
                     Select Case _compareSettings.StepStatus(newStep)
-                        Case CompareStepStatusEnum.ChildError
+                        Case CompareStepStatusEnum.StepHasErrors
                             StatusBox.Text = _compareSettings.StepStatusMsg(newStep)
                             StatusBox.Visible = True
-                        Case CompareStepStatusEnum.SessionRequired
+                        Case CompareStepStatusEnum.StepDisabled
                             StatusBox.Text = FormResources.MainResources.GetString("Cr_ChildStepStatus_SessionRequired")
                             StatusBox.Visible = True
                         Case Else
@@ -104,7 +104,7 @@ Partial Friend Class CompareStepsControl
 
                     _currentStep = newStep
 
-                Case CompareStepsEnum.AftData
+                Case CompareStepsEnum.DataSource2
                     RefreshButton.BackColor = Color.FromArgb(255, 192, 128)
 
                     HeaderPictureBox.Image = FormResources.ImageResources.imgStd32.Images.Item("imgStepAllocate")
@@ -125,10 +125,10 @@ Partial Friend Class CompareStepsControl
                     Me.FirstSelection = ""
                     Me.SecondSelection = ""
                     Select Case _compareSettings.StepStatus(newStep)
-                        Case CompareStepStatusEnum.ChildError
+                        Case CompareStepStatusEnum.StepHasErrors
                             StatusBox.Text = _compareSettings.StepStatusMsg(newStep)
                             StatusBox.Visible = True
-                        Case CompareStepStatusEnum.SessionRequired
+                        Case CompareStepStatusEnum.StepDisabled
                             StatusBox.Text = FormResources.MainResources.GetString("Cr_ChildStepStatus_SessionRequired")
                             StatusBox.Visible = True
                         Case Else
@@ -138,7 +138,7 @@ Partial Friend Class CompareStepsControl
 
                     _currentStep = newStep
 
-                Case CompareStepsEnum.SyncMode
+                Case CompareStepsEnum.MapData
                     FourthStepButton.BackColor = Color.FromArgb(255, 192, 128)
 
                     HeaderPictureBox.Image = FormResources.ImageResources.img32.Images.Item("imgSyncMode")
@@ -160,10 +160,10 @@ Partial Friend Class CompareStepsControl
                     StatusBox.Visible = False
                     Me.SecondSelection = ""
                     Select Case _compareSettings.StepStatus(newStep)
-                        Case CompareStepStatusEnum.ChildError
+                        Case CompareStepStatusEnum.StepHasErrors
                             StatusBox.Text = _compareSettings.StepStatusMsg(newStep)
                             StatusBox.Visible = True
-                        Case CompareStepStatusEnum.SessionRequired
+                        Case CompareStepStatusEnum.StepDisabled
                             StatusBox.Text = FormResources.MainResources.GetString("Cr_ChildStepStatus_SessionRequired")
                             StatusBox.Visible = True
                         Case Else
@@ -175,20 +175,20 @@ Partial Friend Class CompareStepsControl
 
                     _currentStep = newStep
 
-                Case CompareStepsEnum.Results
+                Case CompareStepsEnum.CompareData
                     ' Coming from a data step after the item has changed, Results is reached by
                     ' way of SyncMode: the control moves to SyncMode, re-runs it, and goes on to
                     ' Results only if that run succeeds. Otherwise it stays on SyncMode. The inner
                     ' calls start from BefData, AftData or SyncMode, so they never take this
                     ' branch again.
-                    If _compareSettings.StepStatus(CompareStepsEnum.SyncMode) = CompareStepStatusEnum.RunOK Then
+                    If _compareSettings.StepStatus(CompareStepsEnum.MapData) = CompareStepStatusEnum.StepValidated Then
                         Select Case Me._itemState
                             Case Selvirix.ItemStateEnum.NewChanged, Selvirix.ItemStateEnum.OpenedChanged, Selvirix.ItemStateEnum.Changed
                                 Select Case Me._currentStep
-                                    Case CompareStepsEnum.BefData, CompareStepsEnum.AftData
-                                        NavigateToStep(CompareStepsEnum.SyncMode)
-                                        If (TryRunStep(CompareStepsEnum.SyncMode, False, True)) Then
-                                            NavigateToStep(CompareStepsEnum.Results)
+                                    Case CompareStepsEnum.DataSource1, CompareStepsEnum.DataSource2
+                                        NavigateToStep(CompareStepsEnum.MapData)
+                                        If (TryRunStep(CompareStepsEnum.MapData, False, True)) Then
+                                            NavigateToStep(CompareStepsEnum.CompareData)
                                         End If
                                         Exit Sub
                                 End Select
@@ -223,9 +223,9 @@ Partial Friend Class CompareStepsControl
 
                     ' The close-session action is enabled only when results exist.
                     If CompareResults.Results Is Nothing Then
-                        Me.CompareResults.ActionCloseSession.Enabled = False
+                        Me.CompareResults.button1.Enabled = False
                     Else
-                        Me.CompareResults.ActionCloseSession.Enabled = True
+                        Me.CompareResults.button1.Enabled = True
                     End If
 
                     ' ShowStatus receives 2 when CheckReadyToCompare(False) passes and 1
@@ -235,26 +235,26 @@ Partial Friend Class CompareStepsControl
                     Else
                         Me.CompareResults.ShowStatus(1, "")
                     End If
-                Case CompareStepsEnum.Report
+                Case CompareStepsEnum.ViewResults
                     ' Report is reachable only after Results has run OK. When it is refused,
                     ' _currentStep stays as it was, so its button is highlighted again because
                     ' every highlight was cleared above.
-                    If _compareSettings.StepStatus(CompareStepsEnum.Results) <> CompareStepStatusEnum.RunOK Then
+                    If _compareSettings.StepStatus(CompareStepsEnum.CompareData) <> CompareStepStatusEnum.StepValidated Then
                         If warnOnChange Then
                             MessageBox.Show(FormResources.MainResources.GetString("Msg_CompareResultsRequired"),
                                             FormResources.MainResources.GetString("Dlg_Information"),
                                             MessageBoxButtons.OK, MessageBoxIcon.Information)
                         End If
                         Select Case _currentStep
-                            Case CompareStepsEnum.Summary
+                            Case CompareStepsEnum.Start
                                 FirstStepButton.BackColor = Color.FromArgb(255, 192, 128)
-                            Case CompareStepsEnum.BefData
+                            Case CompareStepsEnum.DataSource1
                                 SaveButton.BackColor = Color.FromArgb(255, 192, 128)
-                            Case CompareStepsEnum.AftData
+                            Case CompareStepsEnum.DataSource2
                                 RefreshButton.BackColor = Color.FromArgb(255, 192, 128)
-                            Case CompareStepsEnum.SyncMode
+                            Case CompareStepsEnum.MapData
                                 FourthStepButton.BackColor = Color.FromArgb(255, 192, 128)
-                            Case CompareStepsEnum.Results
+                            Case CompareStepsEnum.CompareData
                                 CompareDataButton.BackColor = Color.FromArgb(255, 192, 128)
                         End Select
                         Exit Sub

@@ -16,12 +16,12 @@ Partial Friend Class CompareStepsControl
         RightData.Visible = False
         StatusBox.Visible = False
 
-        UpdateStepIcon(CompareStepsEnum.Data1, CompareStepStatusEnum.NotRun)
-        UpdateStepIcon(CompareStepsEnum.Data2, CompareStepStatusEnum.NotRun)
-        UpdateStepIcon(CompareStepsEnum.Key1, CompareStepStatusEnum.NotRun)
-        UpdateStepIcon(CompareStepsEnum.Key2, CompareStepStatusEnum.NotRun)
-        UpdateStepIcon(CompareStepsEnum.Compare, CompareStepStatusEnum.NotRun)
-        UpdateStepIcon(CompareStepsEnum.Results, CompareStepStatusEnum.NotRun)
+        UpdateStepIcon(CompareStepsEnum.Start, CompareStepStatusEnum.StepClear)
+        UpdateStepIcon(CompareStepsEnum.DataSource1, CompareStepStatusEnum.StepClear)
+        UpdateStepIcon(CompareStepsEnum.DataSource2, CompareStepStatusEnum.StepClear)
+        UpdateStepIcon(CompareStepsEnum.MapData, CompareStepStatusEnum.StepClear)
+        UpdateStepIcon(CompareStepsEnum.CompareData, CompareStepStatusEnum.StepClear)
+        UpdateStepIcon(CompareStepsEnum.ViewResults, CompareStepStatusEnum.StepClear)
 
         ' Fresh settings drop every step status and message from the previous comparison.
         _compareSettings = New CCompareSettings
@@ -41,7 +41,7 @@ Partial Friend Class CompareStepsControl
         ' -1 matches no step, so the navigation below starts with no current step.
         _currentStep = -1
 
-        NavigateToStep(CompareStepsEnum.Data1, True)
+        NavigateToStep(CompareStepsEnum.Start, True)
 
     End Sub
 
@@ -77,54 +77,54 @@ Partial Friend Class CompareStepsControl
     ''' Every step button follows the same pattern: the full exception text goes to LastError, and
     ''' the user sees only the message.
     ''' </summary>
-    Private Sub RunFirstStep(ByVal sender As Object, ByVal e As System.EventArgs) Handles Step1Button.Click
+    Private Sub RunFirstStep(ByVal sender As Object, ByVal e As System.EventArgs) Handles FirstStepButton.Click
         Try
-            NavigateToStep(CompareStepsEnum.Data1, True)
+            NavigateToStep(CompareStepsEnum.Start, True)
         Catch ex As Exception
             Selvirix.AppGlobal.LastError = ResourceLookup.GetString(43852) & ex.ToString
             Dim dlgResult As DialogResult = MessageBox.Show(Selvirix.AppGlobal.ErrorFormat(FormResources.ErrorResources.GetString(ResourceLookup.GetString(43901)), ex.Message, ""), Application.ProductName & ResourceLookup.GetString(1967) & FormResources.ErrorResources.GetString(ResourceLookup.GetString(4793)), MessageBoxButtons.OK, MessageBoxIcon.Information)
         End Try
     End Sub
 
-    Private Sub RunSecondStep(ByVal sender As Object, ByVal e As System.EventArgs) Handles Step2Button.Click
+    Private Sub RunSecondStep(ByVal sender As Object, ByVal e As System.EventArgs) Handles SaveButton.Click
         Try
-            NavigateToStep(CompareStepsEnum.Data2, True)
+            NavigateToStep(CompareStepsEnum.DataSource1, True)
         Catch ex As Exception
             Selvirix.AppGlobal.LastError = ResourceLookup.GetString(43852) & ex.ToString
             Dim dlgResult As DialogResult = MessageBox.Show(Selvirix.AppGlobal.ErrorFormat(FormResources.ErrorResources.GetString(ResourceLookup.GetString(43901)), ex.Message, ""), Application.ProductName & ResourceLookup.GetString(1967) & FormResources.ErrorResources.GetString(ResourceLookup.GetString(4793)), MessageBoxButtons.OK, MessageBoxIcon.Information)
         End Try
     End Sub
 
-    Private Sub RunThirdStep(ByVal sender As Object, ByVal e As System.EventArgs) Handles Step3Button.Click
+    Private Sub RunThirdStep(ByVal sender As Object, ByVal e As System.EventArgs) Handles RefreshButton.Click
         Try
-            NavigateToStep(CompareStepsEnum.Key1, True)
+            NavigateToStep(CompareStepsEnum.DataSource2, True)
         Catch ex As Exception
             Selvirix.AppGlobal.LastError = ResourceLookup.GetString(43852) & ex.ToString
             MessageBox.Show(Selvirix.AppGlobal.ErrorFormat(FormResources.ErrorResources.GetString(ResourceLookup.GetString(43901)), ex.Message, ""), Application.ProductName & ResourceLookup.GetString(1967) & FormResources.ErrorResources.GetString(ResourceLookup.GetString(4793)), MessageBoxButtons.OK, MessageBoxIcon.Information)
         End Try
     End Sub
 
-    Private Sub RunFourthStep(ByVal sender As Object, ByVal e As System.EventArgs) Handles Step4Button.Click
+    Private Sub RunFourthStep(ByVal sender As Object, ByVal e As System.EventArgs) Handles FourthStepButton.Click
         Try
-            NavigateToStep(CompareStepsEnum.Key2, True)
+            NavigateToStep(CompareStepsEnum.MapData, True)
         Catch ex As Exception
             Selvirix.AppGlobal.LastError = ResourceLookup.GetString(43852) & ex.ToString
             Dim dlgResult As DialogResult = MessageBox.Show(Selvirix.AppGlobal.ErrorFormat(FormResources.ErrorResources.GetString(ResourceLookup.GetString(43901)), ex.Message, ""), Application.ProductName & ResourceLookup.GetString(1967) & FormResources.ErrorResources.GetString(ResourceLookup.GetString(4793)), MessageBoxButtons.OK, MessageBoxIcon.Information)
         End Try
     End Sub
 
-    Private Sub RunFifthStep(ByVal sender As Object, ByVal e As System.EventArgs) Handles Step5Button.Click
+    Private Sub RunFifthStep(ByVal sender As Object, ByVal e As System.EventArgs) Handles CompareDataButton.Click
         Try
-            NavigateToStep(CompareStepsEnum.Compare, True)
+            NavigateToStep(CompareStepsEnum.CompareData, True)
         Catch ex As Exception
             Selvirix.AppGlobal.LastError = ResourceLookup.GetString(43852) & ex.ToString
             Dim dlgResult As DialogResult = MessageBox.Show(Selvirix.AppGlobal.ErrorFormat(FormResources.ErrorResources.GetString(ResourceLookup.GetString(43901)), ex.Message, ""), Application.ProductName & ResourceLookup.GetString(1967) & FormResources.ErrorResources.GetString(ResourceLookup.GetString(4793)), MessageBoxButtons.OK, MessageBoxIcon.Information)
         End Try
     End Sub
 
-    Private Sub RunSixthStep(ByVal sender As Object, ByVal e As System.EventArgs) Handles Step6Button.Click
+    Private Sub RunSixthStep(ByVal sender As Object, ByVal e As System.EventArgs) Handles CloseButton.Click
         Try
-            NavigateToStep(CompareStepsEnum.Results, True)
+            NavigateToStep(CompareStepsEnum.ViewResults, True)
         Catch ex As Exception
             Selvirix.AppGlobal.LastError = ResourceLookup.GetString(43852) & ex.ToString
             Dim dlgResult As DialogResult = MessageBox.Show(Selvirix.AppGlobal.ErrorFormat(FormResources.ErrorResources.GetString(ResourceLookup.GetString(43901)), ex.Message, ""), Application.ProductName & ResourceLookup.GetString(1967) & FormResources.ErrorResources.GetString(ResourceLookup.GetString(4793)), MessageBoxButtons.OK, MessageBoxIcon.Information)
@@ -132,9 +132,9 @@ Partial Friend Class CompareStepsControl
     End Sub
 
     ''' <summary>
-    ''' Validates the step being left rather than the one named: Data2 checks the left source, Key1
-    ''' the right source and Key2 the key matching. Data1 is always valid, Compare always returns
-    ''' False, and Results returns the default False.
+    ''' Validates the step being left: DataSource1 checks the left source, DataSource2 the right
+    ''' source and MapData the key matching. Start is always valid, CompareData always returns
+    ''' False, and ViewResults returns the default False.
     ''' </summary>
     Private Function TryRunStep(ByVal compareStep As CompareStepsEnum, Optional ByVal fromFile As Boolean = False, Optional ByVal showMsg As Boolean = True) As Boolean
         Dim context As Integer
@@ -143,11 +143,11 @@ Partial Friend Class CompareStepsControl
 
         With _compareSettings
             Select Case compareStep
-                Case CompareStepsEnum.Data1
-                    .StepStatus(CompareStepsEnum.Data1) = CompareStepStatusEnum.Valid
+                Case CompareStepsEnum.Start
+                    .StepStatus(CompareStepsEnum.Start) = CompareStepStatusEnum.StepValidated
                     Return True
 
-                Case CompareStepsEnum.Data2
+                Case CompareStepsEnum.DataSource1
                     ' On a manual step the current settings and table are taken from the control.
                     ' From a file the settings are already in _compareSettings, and the table is
                     ' taken only once loading has finished.
@@ -177,30 +177,30 @@ Partial Friend Class CompareStepsControl
                             End If
                         End If
                         If res = True Then
-                            _compareSettings.StepStatus(CompareStepsEnum.Data2) = CompareStepStatusEnum.Valid
-                            _compareSettings.StepStatusMsg(CompareStepsEnum.Data2) = ""
-                            UpdateStepIcon(CompareStepsEnum.Data2, CompareStepStatusEnum.Valid)
+                            _compareSettings.StepStatus(CompareStepsEnum.DataSource1) = CompareStepStatusEnum.StepValidated
+                            _compareSettings.StepStatusMsg(CompareStepsEnum.DataSource1) = ""
+                            UpdateStepIcon(CompareStepsEnum.DataSource1, CompareStepStatusEnum.StepValidated)
                             Return True
                         Else
-                            _compareSettings.StepStatus(CompareStepsEnum.Data2) = CompareStepStatusEnum.NotLoaded
-                            _compareSettings.StepStatusMsg(CompareStepsEnum.Data2) = FormResources.MainResources.GetString(ResourceLookup.GetString(43946))
-                            UpdateStepIcon(CompareStepsEnum.Data2, CompareStepStatusEnum.NotLoaded)
+                            _compareSettings.StepStatus(CompareStepsEnum.DataSource1) = CompareStepStatusEnum.StepHasErrors
+                            _compareSettings.StepStatusMsg(CompareStepsEnum.DataSource1) = FormResources.MainResources.GetString(ResourceLookup.GetString(43946))
+                            UpdateStepIcon(CompareStepsEnum.DataSource1, CompareStepStatusEnum.StepHasErrors)
                             Return False
                         End If
                     Else
-                        _compareSettings.StepStatus(CompareStepsEnum.Data2) = CompareStepStatusEnum.NotLoaded
+                        _compareSettings.StepStatus(CompareStepsEnum.DataSource1) = CompareStepStatusEnum.StepHasErrors
                         ' Different messages separate a valid source with no selected table from a
                         ' source that is missing or invalid.
                         If LeftData.ActiveSource IsNot Nothing AndAlso LeftData.ActiveSource.Valid = True Then
-                            _compareSettings.StepStatusMsg(CompareStepsEnum.Data2) = FormResources.MainResources.GetString(ResourceLookup.GetString(44003))
+                            _compareSettings.StepStatusMsg(CompareStepsEnum.DataSource1) = FormResources.MainResources.GetString(ResourceLookup.GetString(44003))
                         Else
-                            _compareSettings.StepStatusMsg(CompareStepsEnum.Data2) = FormResources.MainResources.GetString(ResourceLookup.GetString(42809))
+                            _compareSettings.StepStatusMsg(CompareStepsEnum.DataSource1) = FormResources.MainResources.GetString(ResourceLookup.GetString(42809))
                         End If
-                        UpdateStepIcon(CompareStepsEnum.Data2, CompareStepStatusEnum.NotLoaded)
+                        UpdateStepIcon(CompareStepsEnum.DataSource1, CompareStepStatusEnum.StepHasErrors)
                         Return False
                     End If
 
-                Case CompareStepsEnum.Key1
+                Case CompareStepsEnum.DataSource2
                     If fromFile = False Then
                         _compareSettings.DataSettings2 = RightData.Settings
                         _compareSettings.DataTable2 = RightData.FilteredTable
@@ -225,45 +225,45 @@ Partial Friend Class CompareStepsControl
                             End If
                         End If
                         If res = True Then
-                            _compareSettings.StepStatus(CompareStepsEnum.Key1) = CompareStepStatusEnum.Valid
-                            _compareSettings.StepStatusMsg(CompareStepsEnum.Key1) = ""
-                            UpdateStepIcon(CompareStepsEnum.Key1, CompareStepStatusEnum.Valid)
+                            _compareSettings.StepStatus(CompareStepsEnum.DataSource2) = CompareStepStatusEnum.StepValidated
+                            _compareSettings.StepStatusMsg(CompareStepsEnum.DataSource2) = ""
+                            UpdateStepIcon(CompareStepsEnum.DataSource2, CompareStepStatusEnum.StepValidated)
                             Return True
                         Else
-                            _compareSettings.StepStatus(CompareStepsEnum.Key1) = CompareStepStatusEnum.NotLoaded
-                            _compareSettings.StepStatusMsg(CompareStepsEnum.Key1) = FormResources.MainResources.GetString(ResourceLookup.GetString(43946))
-                            UpdateStepIcon(CompareStepsEnum.Key1, CompareStepStatusEnum.NotLoaded)
+                            _compareSettings.StepStatus(CompareStepsEnum.DataSource2) = CompareStepStatusEnum.StepHasErrors
+                            _compareSettings.StepStatusMsg(CompareStepsEnum.DataSource2) = FormResources.MainResources.GetString(ResourceLookup.GetString(43946))
+                            UpdateStepIcon(CompareStepsEnum.DataSource2, CompareStepStatusEnum.StepHasErrors)
                             Return True
                         End If
                     Else
-                        _compareSettings.StepStatus(CompareStepsEnum.Key1) = CompareStepStatusEnum.NotLoaded
+                        _compareSettings.StepStatus(CompareStepsEnum.DataSource2) = CompareStepStatusEnum.StepHasErrors
                         If RightData.ActiveSource IsNot Nothing AndAlso RightData.ActiveSource.Valid = True Then
-                            _compareSettings.StepStatusMsg(CompareStepsEnum.Key1) = FormResources.MainResources.GetString(ResourceLookup.GetString(44003))
+                            _compareSettings.StepStatusMsg(CompareStepsEnum.DataSource2) = FormResources.MainResources.GetString(ResourceLookup.GetString(44003))
                         Else
-                            _compareSettings.StepStatusMsg(CompareStepsEnum.Key1) = FormResources.MainResources.GetString(ResourceLookup.GetString(42809))
+                            _compareSettings.StepStatusMsg(CompareStepsEnum.DataSource2) = FormResources.MainResources.GetString(ResourceLookup.GetString(42809))
                         End If
-                        UpdateStepIcon(CompareStepsEnum.Key1, CompareStepStatusEnum.NotLoaded)
+                        UpdateStepIcon(CompareStepsEnum.DataSource2, CompareStepStatusEnum.StepHasErrors)
                         Return True
                     End If
 
-                Case CompareStepsEnum.Key2
+                Case CompareStepsEnum.MapData
                     ' The status comes from MatchView, and msg is stored only when that status is
                     ' not Valid.
-                    _compareSettings.StepStatus(CompareStepsEnum.Key2) = MatchView.ComputeCompareStatus(msg)
-                    UpdateStepIcon(CompareStepsEnum.Key2, _compareSettings.StepStatus(CompareStepsEnum.Key2))
-                    If _compareSettings.StepStatus(CompareStepsEnum.Key2) = CompareStepStatusEnum.Valid Then
-                        _compareSettings.StepStatusMsg(CompareStepsEnum.Key2) = ""
+                    _compareSettings.StepStatus(CompareStepsEnum.MapData) = MatchView.ComputeCompareStatus(msg)
+                    UpdateStepIcon(CompareStepsEnum.MapData, _compareSettings.StepStatus(CompareStepsEnum.MapData))
+                    If _compareSettings.StepStatus(CompareStepsEnum.MapData) = CompareStepStatusEnum.StepValidated Then
+                        _compareSettings.StepStatusMsg(CompareStepsEnum.MapData) = ""
                         Return True
                     Else
-                        _compareSettings.StepStatusMsg(CompareStepsEnum.Key2) = msg
+                        _compareSettings.StepStatusMsg(CompareStepsEnum.MapData) = msg
                         Return False
                     End If
 
-                Case CompareStepsEnum.Compare
-                    UpdateStepIcon(CompareStepsEnum.Compare, CompareStepStatusEnum.NotRun)
+                Case CompareStepsEnum.CompareData
+                    UpdateStepIcon(CompareStepsEnum.CompareData, CompareStepStatusEnum.StepClear)
                     Return False
-                Case CompareStepsEnum.Results
-                    UpdateStepIcon(CompareStepsEnum.Results, CompareStepStatusEnum.NotRun)
+                Case CompareStepsEnum.ViewResults
+                    UpdateStepIcon(CompareStepsEnum.ViewResults, CompareStepStatusEnum.StepClear)
             End Select
         End With
     End Function
@@ -277,17 +277,12 @@ Partial Friend Class CompareStepsControl
 
         Select Case dataSource.DataSourceType
             Case _
-                    DataSourceTypeEnum.AzureSQLDB, _
-                    DataSourceTypeEnum.MicrosoftSQLServer, _
-                    DataSourceTypeEnum.MicrosoftSQLServerAzure, _
-                    DataSourceTypeEnum.MicrosoftSQLServerVersion1_0, _
-                    DataSourceTypeEnum.MicrosoftSQLServerVersion6_0, _
-                    DataSourceTypeEnum.MicrosoftSQLServerVersion7_0, _
-                    DataSourceTypeEnum.SQLLite
-                dataSource.ValidationMessage = DataUtils.IsConnectionValid(dataSource.ConnectString, ConnectionTypeEnum.Database)
+                    DataSourceTypeEnum.SQLServer, _
+                    DataSourceTypeEnum.SQLite
+                dataSource.ValidationMessage = DataUtils.IsConnectionValid(dataSource.ConnectString, dataSource.ConnectionType)
                 If dataSource.ValidationMessage = String.Empty Then dataSource.Valid = True Else dataSource.Valid = False
             Case _
-                    DataSourceTypeEnum.AccessDB, _
+                    DataSourceTypeEnum.Access, _
                     DataSourceTypeEnum.Excel
                 If File.Exists(dataSource.ConnectString) = False Then dataSource.Valid = False Else dataSource.Valid = True
         End Select
@@ -342,22 +337,22 @@ Partial Friend Class CompareStepsControl
 
         ' fromFile is True so the loaded settings are kept and only the tables are taken. Messages
         ' are suppressed during the load.
-        If TryRunStep(CompareStepsEnum.Data2, True, False) = False Then allValid = False
-        If TryRunStep(CompareStepsEnum.Key1, True, False) = False Then allValid = False
+        If TryRunStep(CompareStepsEnum.DataSource1, True, False) = False Then allValid = False
+        If TryRunStep(CompareStepsEnum.DataSource2, True, False) = False Then allValid = False
 
         ' Key matching is restored and checked only when both sources passed, since it needs both
         ' tables.
         If allValid = True Then
             MatchView.LoadCompareSteps()
-            If TryRunStep(CompareStepsEnum.Key2, True, False) = False Then allValid = False
+            If TryRunStep(CompareStepsEnum.MapData, True, False) = False Then allValid = False
         End If
 
         ' A fully valid file opens at the Compare step. Otherwise the user is sent back to the
         ' first step to fix the sources.
         If allValid = True Then
-            NavigateToStep(CompareStepsEnum.Compare, True)
+            NavigateToStep(CompareStepsEnum.CompareData, True)
         Else
-            NavigateToStep(CompareStepsEnum.Data1, True)
+            NavigateToStep(CompareStepsEnum.Start, True)
         End If
 
         UpdateItemState(Selvirix.ItemStateEnum.Opened)
@@ -383,8 +378,8 @@ Partial Friend Class CompareStepsControl
 
         ' When the user is on the key step, its status and message are recomputed so the file
         ' stores the current matching state. The result itself is not used.
-        If _currentStep = CompareStepsEnum.Key2 Then
-            Dim result As Boolean = TryRunStep(CompareStepsEnum.Key2, False, True)
+        If _currentStep = CompareStepsEnum.MapData Then
+            Dim result As Boolean = TryRunStep(CompareStepsEnum.MapData, False, True)
         End If
 
         ' StreamWriter overwrites any existing file of that name.

@@ -48,33 +48,33 @@ Partial Friend Class CompareStepsControl
             ' Source1 drives SaveButton, Source2 drives RefreshButton and Output drives
             ' FourthStepButton. Any other step leaves every icon unchanged.
             Select Case compareStep
-                Case TALBETOR.CompareStepsEnum.Source1
+                Case TALBETOR.CompareStepsEnum.DataSource1
                     Select Case stepStatus
-                        Case TALBETOR.CompareStepStatusEnum.Valid
+                        Case TALBETOR.CompareStepStatusEnum.StepValidated
                             SaveButton.Image = .imgStd32.Images(ResourceLookup.GetString(19002))
-                        Case TALBETOR.CompareStepStatusEnum.Invalid
+                        Case TALBETOR.CompareStepStatusEnum.StepHasErrors
                             SaveButton.Image = .imgStd32.Images(ResourceLookup.GetString(18971))
                         ' Every status other than Valid or Invalid shows this neutral image,
                         ' including Missing, NotChecked and Failed.
                         Case Else
                             SaveButton.Image = .imgStd32.Images(ResourceLookup.GetString(16948))
                     End Select
-                Case TALBETOR.CompareStepsEnum.Source2
+                Case TALBETOR.CompareStepsEnum.DataSource2
                     Select Case stepStatus
-                        Case TALBETOR.CompareStepStatusEnum.Valid
+                        Case TALBETOR.CompareStepStatusEnum.StepValidated
                             RefreshButton.Image = .imgStd32.Images(ResourceLookup.GetString(19064))
-                        Case TALBETOR.CompareStepStatusEnum.Invalid
+                        Case TALBETOR.CompareStepStatusEnum.StepHasErrors
                             RefreshButton.Image = .imgStd32.Images(ResourceLookup.GetString(19033))
                         Case Else
                             RefreshButton.Image = .imgStd32.Images(ResourceLookup.GetString(16992))
                     End Select
-                Case TALBETOR.CompareStepsEnum.Output
+                Case TALBETOR.CompareStepsEnum.MapData
                     Select Case stepStatus
-                        Case TALBETOR.CompareStepStatusEnum.Valid
+                        Case TALBETOR.CompareStepStatusEnum.StepValidated
                             ' The Output step takes its images from img32, not imgStd32 like
                             ' the two sources.
                             FourthStepButton.Image = .img32.Images(ResourceLookup.GetString(22133))
-                        Case TALBETOR.CompareStepStatusEnum.Invalid
+                        Case TALBETOR.CompareStepStatusEnum.StepHasErrors
                             FourthStepButton.Image = .img32.Images(ResourceLookup.GetString(22108))
                         Case Else
                             FourthStepButton.Image = .img32.Images(ResourceLookup.GetString(20884))
@@ -86,10 +86,10 @@ Partial Friend Class CompareStepsControl
 
     Friend Sub OnStepChanged(currentStep As TALBETOR.CompareStepsEnum)
         Select Case currentStep
-            Case TALBETOR.CompareStepsEnum.Source1
+            Case TALBETOR.CompareStepsEnum.DataSource1
 
 
-            Case TALBETOR.CompareStepsEnum.Source2
+            Case TALBETOR.CompareStepsEnum.DataSource2
 
 
         End Select
@@ -105,33 +105,33 @@ Partial Friend Class CompareStepsControl
         Dim report As String = String.Empty
 
         With _compareSettings
-            Select Case .StepStatus(TALBETOR.CompareStepsEnum.Source1)
-                Case TALBETOR.CompareStepStatusEnum.Valid
-                Case TALBETOR.CompareStepStatusEnum.Missing
+            Select Case .StepStatus(TALBETOR.CompareStepsEnum.DataSource1)
+                Case TALBETOR.CompareStepStatusEnum.StepValidated
+                Case TALBETOR.CompareStepStatusEnum.StepClear
                     report &= ResourceLookup.GetString(44034) & FormResources.MainResources.GetString(ResourceLookup.GetString(43385)) & ResourceLookup.GetString(1967) & FormResources.MainResources.GetString(ResourceLookup.GetString(44039)) & Environment.NewLine
                 ' Failed and Invalid share one message here, although the step icon shows Failed
                 ' with the neutral image.
-                Case TALBETOR.CompareStepStatusEnum.Failed, TALBETOR.CompareStepStatusEnum.Invalid
+                Case TALBETOR.CompareStepStatusEnum.StepHasErrors, TALBETOR.CompareStepStatusEnum.StepHasErrors
                     report &= ResourceLookup.GetString(44034) & FormResources.MainResources.GetString(ResourceLookup.GetString(43385)) & ResourceLookup.GetString(1967) & FormResources.MainResources.GetString(ResourceLookup.GetString(44056)) & Environment.NewLine
-                Case TALBETOR.CompareStepStatusEnum.NotChecked
+                Case TALBETOR.CompareStepStatusEnum.StepChanged
                     report &= ResourceLookup.GetString(44034) & FormResources.MainResources.GetString(ResourceLookup.GetString(43385)) & ResourceLookup.GetString(1967) & FormResources.MainResources.GetString(ResourceLookup.GetString(44093)) & Environment.NewLine
             End Select
-            Select Case .StepStatus(TALBETOR.CompareStepsEnum.Source2)
-                Case TALBETOR.CompareStepStatusEnum.Valid
-                Case TALBETOR.CompareStepStatusEnum.Missing
+            Select Case .StepStatus(TALBETOR.CompareStepsEnum.DataSource2)
+                Case TALBETOR.CompareStepStatusEnum.StepValidated
+                Case TALBETOR.CompareStepStatusEnum.StepClear
                     report &= ResourceLookup.GetString(44034) & FormResources.MainResources.GetString(ResourceLookup.GetString(43408)) & ResourceLookup.GetString(1967) & FormResources.MainResources.GetString(ResourceLookup.GetString(44039)) & Environment.NewLine
-                Case TALBETOR.CompareStepStatusEnum.Failed, TALBETOR.CompareStepStatusEnum.Invalid
+                Case TALBETOR.CompareStepStatusEnum.StepHasErrors, TALBETOR.CompareStepStatusEnum.StepHasErrors
                     report &= ResourceLookup.GetString(44034) & FormResources.MainResources.GetString(ResourceLookup.GetString(43408)) & ResourceLookup.GetString(1967) & FormResources.MainResources.GetString(ResourceLookup.GetString(44056)) & Environment.NewLine
-                Case TALBETOR.CompareStepStatusEnum.NotChecked
+                Case TALBETOR.CompareStepStatusEnum.StepChanged
                     report &= ResourceLookup.GetString(44034) & FormResources.MainResources.GetString(ResourceLookup.GetString(43408)) & ResourceLookup.GetString(1967) & FormResources.MainResources.GetString(ResourceLookup.GetString(44093)) & Environment.NewLine
             End Select
-            Select Case .StepStatus(TALBETOR.CompareStepsEnum.Output)
-                Case TALBETOR.CompareStepStatusEnum.Valid
-                Case TALBETOR.CompareStepStatusEnum.Missing
+            Select Case .StepStatus(TALBETOR.CompareStepsEnum.MapData)
+                Case TALBETOR.CompareStepStatusEnum.StepValidated
+                Case TALBETOR.CompareStepStatusEnum.StepClear
                     report &= ResourceLookup.GetString(44034) & FormResources.MainResources.GetString(ResourceLookup.GetString(44126)) & ResourceLookup.GetString(1967) & FormResources.MainResources.GetString(ResourceLookup.GetString(44039)) & Environment.NewLine
-                Case TALBETOR.CompareStepStatusEnum.Failed, TALBETOR.CompareStepStatusEnum.Invalid
+                Case TALBETOR.CompareStepStatusEnum.StepHasErrors, TALBETOR.CompareStepStatusEnum.StepHasErrors
                     report &= ResourceLookup.GetString(44034) & FormResources.MainResources.GetString(ResourceLookup.GetString(44126)) & ResourceLookup.GetString(1967) & FormResources.MainResources.GetString(ResourceLookup.GetString(44056)) & Environment.NewLine
-                Case TALBETOR.CompareStepStatusEnum.NotChecked
+                Case TALBETOR.CompareStepStatusEnum.StepChanged
                     report &= ResourceLookup.GetString(44034) & FormResources.MainResources.GetString(ResourceLookup.GetString(44126)) & ResourceLookup.GetString(1967) & FormResources.MainResources.GetString(ResourceLookup.GetString(44093)) & Environment.NewLine
             End Select
         End With
@@ -154,13 +154,13 @@ Partial Friend Class CompareStepsControl
         ' Reads only the stored statuses and never re-validates. NotChecked counts as not ready,
         ' the same as Missing or Invalid.
         With _compareSettings
-            If .StepStatus(TALBETOR.CompareStepsEnum.Source1) <> TALBETOR.CompareStepStatusEnum.Valid Then
+            If .StepStatus(TALBETOR.CompareStepsEnum.DataSource1) <> TALBETOR.CompareStepStatusEnum.StepValidated Then
                 Return False
             End If
-            If .StepStatus(TALBETOR.CompareStepsEnum.Source2) <> TALBETOR.CompareStepStatusEnum.Valid Then
+            If .StepStatus(TALBETOR.CompareStepsEnum.DataSource2) <> TALBETOR.CompareStepStatusEnum.StepValidated Then
                 Return False
             End If
-            If .StepStatus(TALBETOR.CompareStepsEnum.Output) <> TALBETOR.CompareStepStatusEnum.Valid Then
+            If .StepStatus(TALBETOR.CompareStepsEnum.MapData) <> TALBETOR.CompareStepStatusEnum.StepValidated Then
                 Return False
             End If
         End With
@@ -175,38 +175,38 @@ Partial Friend Class CompareStepsControl
     ''' <returns>True if step is valid</returns>
     Friend Function ValidateStep(stepToCheck As TALBETOR.CompareStepsEnum) As Boolean
         Select Case stepToCheck
-            Case TALBETOR.CompareStepsEnum.Source1
+            Case TALBETOR.CompareStepsEnum.DataSource1
                 ' The null check must come before the DataSource access below, or a missing source
                 ' would throw instead of being reported as Missing.
                 If _compareSettings.DataSettings1 Is Nothing Then
                     ' The stored status and the icon are updated together so the report and the
                     ' buttons agree.
-                    _compareSettings.StepStatus(TALBETOR.CompareStepsEnum.Source1) = TALBETOR.CompareStepStatusEnum.Missing
-                    UpdateStepIcon(TALBETOR.CompareStepsEnum.Source1, TALBETOR.CompareStepStatusEnum.Missing)
+                    _compareSettings.StepStatus(TALBETOR.CompareStepsEnum.DataSource1) = TALBETOR.CompareStepStatusEnum.StepClear
+                    UpdateStepIcon(TALBETOR.CompareStepsEnum.DataSource1, TALBETOR.CompareStepStatusEnum.StepClear)
                     Return False
                 End If
                 If _compareSettings.DataSettings1.DataSource.Valid = False Then
-                    _compareSettings.StepStatus(TALBETOR.CompareStepsEnum.Source1) = TALBETOR.CompareStepStatusEnum.Invalid
-                    UpdateStepIcon(TALBETOR.CompareStepsEnum.Source1, TALBETOR.CompareStepStatusEnum.Invalid)
+                    _compareSettings.StepStatus(TALBETOR.CompareStepsEnum.DataSource1) = TALBETOR.CompareStepStatusEnum.StepHasErrors
+                    UpdateStepIcon(TALBETOR.CompareStepsEnum.DataSource1, TALBETOR.CompareStepStatusEnum.StepHasErrors)
                     Return False
                 End If
                 ' Valid is recorded only after both checks pass.
-                _compareSettings.StepStatus(TALBETOR.CompareStepsEnum.Source1) = TALBETOR.CompareStepStatusEnum.Valid
-                UpdateStepIcon(TALBETOR.CompareStepsEnum.Source1, TALBETOR.CompareStepStatusEnum.Valid)
+                _compareSettings.StepStatus(TALBETOR.CompareStepsEnum.DataSource1) = TALBETOR.CompareStepStatusEnum.StepValidated
+                UpdateStepIcon(TALBETOR.CompareStepsEnum.DataSource1, TALBETOR.CompareStepStatusEnum.StepValidated)
                 Return True
-            Case TALBETOR.CompareStepsEnum.Source2
+            Case TALBETOR.CompareStepsEnum.DataSource2
                 If _compareSettings.DataSettings2 Is Nothing Then
-                    _compareSettings.StepStatus(TALBETOR.CompareStepsEnum.Source2) = TALBETOR.CompareStepStatusEnum.Missing
-                    UpdateStepIcon(TALBETOR.CompareStepsEnum.Source2, TALBETOR.CompareStepStatusEnum.Missing)
+                    _compareSettings.StepStatus(TALBETOR.CompareStepsEnum.DataSource2) = TALBETOR.CompareStepStatusEnum.StepClear
+                    UpdateStepIcon(TALBETOR.CompareStepsEnum.DataSource2, TALBETOR.CompareStepStatusEnum.StepClear)
                     Return False
                 End If
                 If _compareSettings.DataSettings2.DataSource.Valid = False Then
-                    _compareSettings.StepStatus(TALBETOR.CompareStepsEnum.Source2) = TALBETOR.CompareStepStatusEnum.Invalid
-                    UpdateStepIcon(TALBETOR.CompareStepsEnum.Source2, TALBETOR.CompareStepStatusEnum.Invalid)
+                    _compareSettings.StepStatus(TALBETOR.CompareStepsEnum.DataSource2) = TALBETOR.CompareStepStatusEnum.StepHasErrors
+                    UpdateStepIcon(TALBETOR.CompareStepsEnum.DataSource2, TALBETOR.CompareStepStatusEnum.StepHasErrors)
                     Return False
                 End If
-                _compareSettings.StepStatus(TALBETOR.CompareStepsEnum.Source2) = TALBETOR.CompareStepStatusEnum.Valid
-                UpdateStepIcon(TALBETOR.CompareStepsEnum.Source2, TALBETOR.CompareStepStatusEnum.Valid)
+                _compareSettings.StepStatus(TALBETOR.CompareStepsEnum.DataSource2) = TALBETOR.CompareStepStatusEnum.StepValidated
+                UpdateStepIcon(TALBETOR.CompareStepsEnum.DataSource2, TALBETOR.CompareStepStatusEnum.StepValidated)
                 Return True
 
 
@@ -238,7 +238,7 @@ Partial Friend Class CompareStepsControl
     Friend Sub RunComparison(Optional showMessage As Boolean = True)
         Dim compare As New TALBETOR.CCompare(_compareSettings)
 
-        Dim status As TALBETOR.CompareStepStatusEnum = TALBETOR.CompareStepStatusEnum.NotChecked
+        Dim status As TALBETOR.CompareStepStatusEnum = TALBETOR.CompareStepStatusEnum.StepChanged
 
         Try
             CompareResults.ExportView = ucCompareResults.CompareState.Moved

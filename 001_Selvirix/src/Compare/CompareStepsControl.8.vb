@@ -19,15 +19,15 @@ Partial Friend Class CompareStepsControl
         Dim data As ucData = Nothing
         Dim isResults As Boolean = False
         Select Case selectedStep
-            Case CompareStepsEnum.Step1
+            Case CompareStepsEnum.DataSource1
                 data = Me.LeftData
-            Case CompareStepsEnum.Step2
+            Case CompareStepsEnum.DataSource2
                 data = Me.RightData
-            Case CompareStepsEnum.Step5
+            Case CompareStepsEnum.ViewResults
                 isResults = True
-            Case CompareStepsEnum.Step3
+            Case CompareStepsEnum.MapData
                 Exit Sub
-            Case CompareStepsEnum.Step4
+            Case CompareStepsEnum.CompareData
                 Exit Sub
             Case Else
                 Exit Sub
@@ -60,7 +60,7 @@ Partial Friend Class CompareStepsControl
                 End If
 
                 ' Any column sort parameter other than cdtColSort maps to the column-order toggle.
-                If data.Settings.DataTreeColSortParam = DataTreeColSortParamEnum.cdtColSort Then
+                If data.Settings.DataTreeColSortParam = DataTreeColSortParamEnum.Name Then
                     toggle = treeSortGroup.Items.Item(CInt(StringEnum.TreeSortByCols_SortColNames))
                     toggle.Pressed = True
                 Else
@@ -82,13 +82,13 @@ Partial Friend Class CompareStepsControl
                 Dim pivotGroup As RibbonGroup = .Tabs.Item(CInt(StringEnum.Table)).Groups.Item(CInt(StringEnum.PivotTable))
                 ' Each known display option presses its own toggle.
                 Select Case data.Settings.TreeValueDisplayOption
-                    Case TreeValueDisplayEnum.MaxValueOnly
+                    Case TreeValueDisplayEnum.ValueWithCount
                         toggle = pivotGroup.Items.Item(CInt(StringEnum.PivotTable_ShowMaxValue))
                         toggle.Pressed = True
-                    Case TreeValueDisplayEnum.MinValueOnly
+                    Case TreeValueDisplayEnum.ValueWithCountAndTotal
                         toggle = pivotGroup.Items.Item(CInt(StringEnum.PivotTable_ShowMinValue))
                         toggle.Pressed = True
-                    Case TreeValueDisplayEnum.MinMaxValues
+                    Case TreeValueDisplayEnum.ValueWithPercentage
                         toggle = pivotGroup.Items.Item(CInt(StringEnum.PivotTable_ShowMinMaxValue))
                         toggle.Pressed = True
 
@@ -106,7 +106,7 @@ Partial Friend Class CompareStepsControl
 
                 ' Any value sort parameter other than cdtValSortDates maps to the value-convention
                 ' toggle.
-                If data.Settings.DataTreeValSortParam = DataTreeValSortParamEnum.cdtValSortDates Then
+                If data.Settings.DataTreeValSortParam = DataTreeValSortParamEnum.Name Then
                     toggle = pivotGroup.Items.Item(CInt(StringEnum.PivotTable_SortByDates))
                     toggle.Pressed = True
                 Else
@@ -251,10 +251,10 @@ Partial Friend Class CompareStepsControl
     Friend Sub HandleActiveViewEvent(ByVal sender As Object, ByVal e As System.EventArgs)
 
         Select Case Me._currentStep
-            Case CompareStepsEnum.Step1
+            Case CompareStepsEnum.DataSource1
                 Me.LeftData.OnNodeSelected(sender, e)
 
-            Case CompareStepsEnum.Step2
+            Case CompareStepsEnum.DataSource2
                 Me.RightData.OnNodeSelected(sender, e)
 
         End Select
@@ -273,11 +273,11 @@ Partial Friend Class CompareStepsControl
         Dim data As ucData = Nothing
         Dim isResults As Boolean = False
         Select Case Me._currentStep
-            Case CompareStepsEnum.Step1
+            Case CompareStepsEnum.DataSource1
                 data = Me.LeftData
-            Case CompareStepsEnum.Step2
+            Case CompareStepsEnum.DataSource2
                 data = Me.RightData
-            Case CompareStepsEnum.Step5
+            Case CompareStepsEnum.ViewResults
                 isResults = True
             ' Leaves data as Nothing and isResults as False, so neither branch below runs.
             Case Else

@@ -26,11 +26,11 @@ Partial Class CompareStepsControl
         Dim isSummary As Boolean = False
 
         Select Case _currentStep
-            Case TALBETOR.CompareStepsEnum.Step1Load
+            Case TALBETOR.CompareStepsEnum.DataSource1
                 data = LeftData
-            Case TALBETOR.CompareStepsEnum.Step2Load
+            Case TALBETOR.CompareStepsEnum.DataSource2
                 data = RightData
-            Case TALBETOR.CompareStepsEnum.Summary
+            Case TALBETOR.CompareStepsEnum.ViewResults
                 isSummary = True
         End Select
 
@@ -48,98 +48,98 @@ Partial Class CompareStepsControl
                 Case ResourceLookup.GetString(30575)
 
                     If optionValue = True Then
-                        data.Settings.DataTreeColSortParam = DataTreeColSortParamEnum.SortByColName
+                        data.Settings.DataTreeColSortParam = DataTreeColSortParamEnum.Name
                     Else
-                        data.Settings.DataTreeColSortParam = DataTreeColSortParamEnum.SortByColIndex
+                        data.Settings.DataTreeColSortParam = DataTreeColSortParamEnum.Position
                     End If
 
                 Case ResourceLookup.GetString(30667)
 
                     If optionValue = True Then
-                        data.Settings.DataTreeColSortParam = DataTreeColSortParamEnum.SortByColIndex
+                        data.Settings.DataTreeColSortParam = DataTreeColSortParamEnum.Position
                     Else
-                        data.Settings.DataTreeColSortParam = DataTreeColSortParamEnum.SortByColName
+                        data.Settings.DataTreeColSortParam = DataTreeColSortParamEnum.Name
                     End If
 
                 Case ResourceLookup.GetString(30818)
 
                     If optionValue = True Then
-                        data.Settings.DataTreeSortCols = SortDirectionEnum.PreClick
+                        data.Settings.DataTreeSortCols = SortDirectionEnum.Ascending
                     Else
-                        data.Settings.DataTreeSortCols = SortDirectionEnum.PostClick
+                        data.Settings.DataTreeSortCols = SortDirectionEnum.Descending
                     End If
 
                 Case ResourceLookup.GetString(30912)
 
                     If optionValue = True Then
-                        data.Settings.DataTreeSortCols = SortDirectionEnum.PostClick
+                        data.Settings.DataTreeSortCols = SortDirectionEnum.Descending
                     Else
-                        data.Settings.DataTreeSortCols = SortDirectionEnum.PreClick
+                        data.Settings.DataTreeSortCols = SortDirectionEnum.Ascending
                     End If
 
                 Case ResourceLookup.GetString(31096)
 
                     If optionValue = True Then
-                        data.Settings.TreeValueDisplayOption = TreeValueDisplayEnum.Auto
+                        data.Settings.TreeValueDisplayOption = TreeValueDisplayEnum.ValueWithCount
                     Else
                         ' Clearing an option reverts to LeftTextRightNumber only while that option
                         ' is the active one. If TextOnly is active, clearing Auto leaves TextOnly
                         ' in place.
-                        If data.Settings.TreeValueDisplayOption = TreeValueDisplayEnum.Auto Then
-                            data.Settings.TreeValueDisplayOption = TreeValueDisplayEnum.LeftTextRightNumber
+                        If data.Settings.TreeValueDisplayOption = TreeValueDisplayEnum.ValueWithCount Then
+                            data.Settings.TreeValueDisplayOption = TreeValueDisplayEnum.ValueOnly
                         End If
                     End If
 
                 Case ResourceLookup.GetString(31170)
 
                     If optionValue = True Then
-                        data.Settings.TreeValueDisplayOption = TreeValueDisplayEnum.TextOnly
+                        data.Settings.TreeValueDisplayOption = TreeValueDisplayEnum.ValueWithCountAndTotal
                     Else
-                        If data.Settings.TreeValueDisplayOption = TreeValueDisplayEnum.TextOnly Then
-                            data.Settings.TreeValueDisplayOption = TreeValueDisplayEnum.LeftTextRightNumber
+                        If data.Settings.TreeValueDisplayOption = TreeValueDisplayEnum.ValueWithCountAndTotal Then
+                            data.Settings.TreeValueDisplayOption = TreeValueDisplayEnum.ValueOnly
                         End If
                     End If
 
                 Case ResourceLookup.GetString(31280)
 
                     If optionValue = True Then
-                        data.Settings.TreeValueDisplayOption = TreeValueDisplayEnum.IgnoreValues
+                        data.Settings.TreeValueDisplayOption = TreeValueDisplayEnum.ValueWithPercentage
                     Else
-                        If data.Settings.TreeValueDisplayOption = TreeValueDisplayEnum.IgnoreValues Then
-                            data.Settings.TreeValueDisplayOption = TreeValueDisplayEnum.LeftTextRightNumber
+                        If data.Settings.TreeValueDisplayOption = TreeValueDisplayEnum.ValueWithPercentage Then
+                            data.Settings.TreeValueDisplayOption = TreeValueDisplayEnum.ValueOnly
                         End If
                     End If
 
                 Case ResourceLookup.GetString(31528)
 
                     If optionValue = True Then
-                        data.Settings.DataTreeValSortParam = DataTreeValSortParamEnum.SortByValueName
+                        data.Settings.DataTreeValSortParam = DataTreeValSortParamEnum.Name
                     Else
-                        data.Settings.DataTreeValSortParam = DataTreeValSortParamEnum.SortByValueIndex
+                        data.Settings.DataTreeValSortParam = DataTreeValSortParamEnum.Count
                     End If
 
                 Case ResourceLookup.GetString(31608)
 
                     If optionValue = True Then
-                        data.Settings.DataTreeValSortParam = DataTreeValSortParamEnum.SortByValueIndex
+                        data.Settings.DataTreeValSortParam = DataTreeValSortParamEnum.Count
                     Else
-                        data.Settings.DataTreeValSortParam = DataTreeValSortParamEnum.SortByValueName
+                        data.Settings.DataTreeValSortParam = DataTreeValSortParamEnum.Name
                     End If
 
                 Case ResourceLookup.GetString(31737)
 
                     If optionValue = True Then
-                        data.Settings.DataTreeSortValues = SortDirectionEnum.PreClick
+                        data.Settings.DataTreeSortValues = SortDirectionEnum.Ascending
                     Else
-                        data.Settings.DataTreeSortValues = SortDirectionEnum.PostClick
+                        data.Settings.DataTreeSortValues = SortDirectionEnum.Descending
                     End If
 
                 Case ResourceLookup.GetString(31839)
 
                     If optionValue = True Then
-                        data.Settings.DataTreeSortValues = SortDirectionEnum.PostClick
+                        data.Settings.DataTreeSortValues = SortDirectionEnum.Descending
                     Else
-                        data.Settings.DataTreeSortValues = SortDirectionEnum.PreClick
+                        data.Settings.DataTreeSortValues = SortDirectionEnum.Ascending
                     End If
 
                 Case ResourceLookup.GetString(31366)
@@ -218,11 +218,11 @@ Partial Class CompareStepsControl
         Dim isSummary As Boolean = False
 
         Select Case _currentStep
-            Case TALBETOR.CompareStepsEnum.Step1Load
+            Case TALBETOR.CompareStepsEnum.DataSource1
                 data = LeftData
-            Case TALBETOR.CompareStepsEnum.Step2Load
+            Case TALBETOR.CompareStepsEnum.DataSource2
                 data = RightData
-            Case TALBETOR.CompareStepsEnum.Summary
+            Case TALBETOR.CompareStepsEnum.ViewResults
                 isSummary = True
         End Select
 

@@ -21,7 +21,7 @@ Partial Friend Class CompareStepsControl
     ''' <summary>
     ''' A new control always opens on the start step.
     ''' </summary>
-    Private _currentStep As CompareStepsEnum = CompareStepsEnum.CompareStart
+    Private _currentStep As CompareStepsEnum = CompareStepsEnum.Start
 
     Private _compareSettings As New CCompareSettings
 

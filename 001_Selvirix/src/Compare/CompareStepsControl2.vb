@@ -617,7 +617,7 @@ Partial Friend Class CompareStepsControl2
         If pDSID = 1 Then
             ' A dropdown is loaded only once its dataset step is Complete. Otherwise its source is
             ' cleared, which makes every name on that side show yellow and fail the status check.
-            If Editor.CompareSettings.StepStatus(CompareStepsEnum.DS1Loaded) = CompareStepStatusEnum.Complete Then
+            If Editor.CompareSettings.StepStatus(CompareStepsEnum.DataSource1) = CompareStepStatusEnum.StepValidated Then
                 pDataTable = BuildDropdownTable(Editor.CompareSettings.DataTable1)
             Else
                 pDataTable = Nothing
@@ -636,7 +636,7 @@ Partial Friend Class CompareStepsControl2
                 Me.DropdownCols1Control.DataSource = Nothing
             End If
         ElseIf pDSID = 2 Then
-            If Editor.CompareSettings.StepStatus(CompareStepsEnum.DS2Loaded) = CompareStepStatusEnum.Complete Then
+            If Editor.CompareSettings.StepStatus(CompareStepsEnum.DataSource2) = CompareStepStatusEnum.StepValidated Then
                 pDataTable = BuildDropdownTable(Editor.CompareSettings.DataTable2)
             Else
                 pDataTable = Nothing
@@ -953,9 +953,9 @@ Partial Friend Class CompareStepsControl2
         End If
 
         If bHasError Then
-            Return CompareStepStatusEnum.Changed
+            Return CompareStepStatusEnum.StepHasErrors
         Else
-            Return CompareStepStatusEnum.Complete
+            Return CompareStepStatusEnum.StepValidated
         End If
 
     End Function

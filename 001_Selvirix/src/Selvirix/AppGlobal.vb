@@ -67,6 +67,13 @@ Namespace Selvirix
         End Function
 
         ''' <summary>
+        ''' Returns the name of the calling method.
+        ''' </summary>
+        Public Shared Function sFunctionName(<System.Runtime.CompilerServices.CallerMemberName()> Optional ByVal MemberName As String = "") As String
+            Return MemberName
+        End Function
+
+        ''' <summary>
         ''' Sorts a query's selected filters in order of when they were added.
         ''' </summary>
         ''' <param name="x">The first filter being compared.</param>
@@ -184,7 +191,7 @@ Namespace Selvirix
                 Select Case SourceType
                     ' Unknown types get the Excel dialog, because the next Select has no case for
                     ' them.
-                    Case DataSourceTypeEnum.UnknownDataSource
+                    Case DataSourceTypeEnum.Unknown
                         SourceType = DataSourceTypeEnum.Excel
                 End Select
 
@@ -197,7 +204,7 @@ Namespace Selvirix
                         dlgOpen.Filter = " Files (*.mdb, *.accdb; *.xls; *.xlsx)|*.mdb;*.accdb;*.xls;*.xlsx|All Files (*.*)|*.*"
                         dlgOpen.FilterIndex = 3
 
-                    Case DataSourceTypeEnum.CommaDelimited, DataSourceTypeEnum.TabDelimited
+                    Case DataSourceTypeEnum.Text
                         dlgOpen.Title = rMain.GetString("FileOpen_Token2") ' "Select Text File Source"
                         dlgOpen.Filter = " Files (*.csv; *.txt)|*.csv;*.txt|All Files (*.*)|*.*"
                         dlgOpen.FilterIndex = 3

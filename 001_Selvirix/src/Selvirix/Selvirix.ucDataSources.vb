@@ -45,52 +45,52 @@ Partial Public Class ucDataSources
         OraclePanel.Visible = False
         OraclePanel.Dock = DockStyle.None
         SecurityPanel.Visible = False
-        ' Only the Excel and Paradox cases show SecurityPanel. MySQL and Delimited have no panel
+        ' Only the Access and SavedTransform cases show SecurityPanel. MySQL and Text have no panel
         ' here, so they leave all panels hidden.
         Select Case selectedItem.DataSourceType
-            Case TALBETOR.DataSourceTypeEnum.Excel2007
+            Case TALBETOR.DataSourceTypeEnum.Access
                 DetailPanel.Visible = True
                 DetailPanel.Dock = DockStyle.Fill
                 LayoutCredentialRows()
                 SecurityPanel.Visible = True
                 ConnectionLabel.Text = FormResources.MainResources.GetString("c0b7fb57d662d8d0f4d2cf193159aafc0")
-            Case TALBETOR.DataSourceTypeEnum.Excel2003
+            Case TALBETOR.DataSourceTypeEnum.Access97_2003
                 DetailPanel.Visible = True
                 DetailPanel.Dock = DockStyle.Fill
                 LayoutCredentialRows()
                 SecurityPanel.Visible = True
                 ConnectionLabel.Text = FormResources.MainResources.GetString("c0b7fb57d662d8d0f4d2cf193159aafc0")
-            Case TALBETOR.DataSourceTypeEnum.CustomOLEDB
+            Case TALBETOR.DataSourceTypeEnum.ConnectString
                 ConnectStringPanel.Visible = True
                 ConnectStringPanel.Dock = DockStyle.Fill
-            Case TALBETOR.DataSourceTypeEnum.DBase3
+            Case TALBETOR.DataSourceTypeEnum.Excel
                 DetailPanel.Visible = True
                 DetailPanel.Dock = DockStyle.Fill
                 ConnectionLabel.Text = FormResources.MainResources.GetString("c0b7fb57d662d8d0f4d2cf193159aafc3")
-            Case TALBETOR.DataSourceTypeEnum.DQuery
+            Case TALBETOR.DataSourceTypeEnum.Excel97_2003
                 DetailPanel.Visible = True
                 DetailPanel.Dock = DockStyle.Fill
                 ConnectionLabel.Text = FormResources.MainResources.GetString("c0b7fb57d662d8d0f4d2cf193159aafc3")
             Case TALBETOR.DataSourceTypeEnum.Oracle
                 OraclePanel.Visible = True
                 OraclePanel.Dock = DockStyle.Fill
-            Case TALBETOR.DataSourceTypeEnum.Paradox
+            Case TALBETOR.DataSourceTypeEnum.SavedTransform
                 DetailPanel.Visible = True
                 DetailPanel.Dock = DockStyle.Fill
-                ' Paradox collapses the username row and keeps only the password.
+                ' SavedTransform collapses the username row and keeps only the password.
                 LayoutCredentialRows(True)
                 SecurityPanel.Visible = True
                 ConnectionLabel.Text = FormResources.MainResources.GetString("c0b7fb57d662d8d0f4d2cf193159aafc6")
-            Case TALBETOR.DataSourceTypeEnum.MSSQLServer
+            Case TALBETOR.DataSourceTypeEnum.SQLServer
                 FilePanel.Visible = True
                 FilePanel.Dock = DockStyle.Fill
-            Case TALBETOR.DataSourceTypeEnum.MSAccess
+            Case TALBETOR.DataSourceTypeEnum.XML
                 DetailPanel.Visible = True
                 DetailPanel.Dock = DockStyle.Fill
                 ConnectionLabel.Text = FormResources.MainResources.GetString("c0b7fb57d662d8d0f4d2cf193159aafc4")
-            Case TALBETOR.DataSourceTypeEnum.Delimited
+            Case TALBETOR.DataSourceTypeEnum.Text
                 'not much to do here maintain for change
-            Case (TALBETOR.DataSourceTypeEnum.DelimitedDirectory)
+            Case (TALBETOR.DataSourceTypeEnum.Freehand)
                 ' The button is looked up by its key. The cast requires that item to be a
                 ' ToolStripButton.
                 CType(ActionToolStrip.Items.Item("c0b560249f730e7fea180756c93f767cf"), ToolStripButton).Visible = False
@@ -111,10 +111,10 @@ Partial Public Class ucDataSources
         Try
             MyBase.Cursor = System.Windows.Forms.Cursors.WaitCursor
             ' Field checks run first, so the existence check only ever sees complete fields.
-            If Not ValidateFields() Then
+            If Not IsControlsValid() Then
                 Return
             End If
-            If ValidateDataSourceExists() Then
+            If ValidateDataSource() Then
                 Dim result As DialogResult =
                     MessageBox.Show(FormResources.MainResources.GetString("c0b604c5d91bc5a00912b0b0bdc22b175"), Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Information)
                 Return
@@ -140,18 +140,18 @@ Partial Public Class ucDataSources
 
             ' On failed field checks the source is marked invalid. Listeners are also sent
             ' Nothing, so no invalid connection is kept.
-            If Not ValidateFields() Then
+            If Not IsControlsValid() Then
                 oDataSource.Valid = False  'make sure no invalid connections end up in the system
                 RaiseEvent ConnectDataSource(Nothing)
                 Return
             End If
             ' State is set to Saved before the existence check. It stays Saved even when the
-            ' Create path returns below.
+            ' Internal-mode path returns below.
             oDataSource.State = TALBETOR.ObjectStateEnum.Saved
-            If Not ValidateDataSourceExists() Then
-                ' A failed existence check blocks the save only in Create mode. In other modes the
+            If Not ValidateDataSource() Then
+                ' A failed existence check blocks the save only in Internal mode. In other modes the
                 ' save goes on.
-                If _dataSourceMode = TALBETOR.DataSourceModeEnum.Create Then
+                If _dataSourceMode = TALBETOR.DataSourceModeEnum.Internal Then
                     RaiseEvent ConnectDataSource(Nothing)
                     Dim result As DialogResult =
                         MessageBox.Show(oDataSource.ValidationMessage(), Application.ProductName, MessageBoxButtons.OK)
@@ -173,19 +173,19 @@ Partial Public Class ucDataSources
         Try
             ValidationErrorProvider.Clear()
             ' Only the fields of the current type are cleared. Types not listed, such as
-            ' DelimitedDirectory, clear nothing but still run the steps below.
+            ' Freehand, clear nothing but still run the steps below.
             Select Case oDataSource.DataSourceType
-                Case TALBETOR.DataSourceTypeEnum.Excel2007,
-                    TALBETOR.DataSourceTypeEnum.Excel2003,
-                    TALBETOR.DataSourceTypeEnum.DBase3,
-                    TALBETOR.DataSourceTypeEnum.DQuery,
-                    TALBETOR.DataSourceTypeEnum.MSAccess,
-                    TALBETOR.DataSourceTypeEnum.Paradox,
-                    TALBETOR.DataSourceTypeEnum.Delimited
+                Case TALBETOR.DataSourceTypeEnum.Access,
+                    TALBETOR.DataSourceTypeEnum.Access97_2003,
+                    TALBETOR.DataSourceTypeEnum.Excel,
+                    TALBETOR.DataSourceTypeEnum.Excel97_2003,
+                    TALBETOR.DataSourceTypeEnum.XML,
+                    TALBETOR.DataSourceTypeEnum.SavedTransform,
+                    TALBETOR.DataSourceTypeEnum.Text
                     FileNameBox.Text = String.Empty
                     AliasTextBox.Text = String.Empty
                     DescriptionTextBox.Text = String.Empty
-                Case TALBETOR.DataSourceTypeEnum.CustomOLEDB  'custom
+                Case TALBETOR.DataSourceTypeEnum.ConnectString  'custom
                     ConnectStringBox.Text = String.Empty
                 Case TALBETOR.DataSourceTypeEnum.MySQL  'mysql
                     UserTextBox.Text = String.Empty
@@ -199,7 +199,7 @@ Partial Public Class ucDataSources
                     NameTextBox.Text = String.Empty
                     ' Oracle resets to the credentials login option.
                     CredentialsRadio.Checked = True
-                Case TALBETOR.DataSourceTypeEnum.MSSQLServer  'mssql
+                Case TALBETOR.DataSourceTypeEnum.SQLServer  'mssql
                     SqlServerComboBox.Text = String.Empty
                     SqlDatabaseComboBox.Text = String.Empty
                     LookupKeyTextBox.Text = String.Empty
@@ -261,13 +261,13 @@ Partial Public Class ucDataSources
                     End With
                 End If
                 Select Case oDataSource.DataSourceType
-                    Case TALBETOR.DataSourceTypeEnum.Excel2007,
-                        TALBETOR.DataSourceTypeEnum.Excel2003,
-                        TALBETOR.DataSourceTypeEnum.DBase3,
-                        TALBETOR.DataSourceTypeEnum.DQuery,
-                        TALBETOR.DataSourceTypeEnum.MSAccess,
-                        TALBETOR.DataSourceTypeEnum.Paradox,
-                        TALBETOR.DataSourceTypeEnum.Delimited
+                    Case TALBETOR.DataSourceTypeEnum.Access,
+                        TALBETOR.DataSourceTypeEnum.Access97_2003,
+                        TALBETOR.DataSourceTypeEnum.Excel,
+                        TALBETOR.DataSourceTypeEnum.Excel97_2003,
+                        TALBETOR.DataSourceTypeEnum.XML,
+                        TALBETOR.DataSourceTypeEnum.SavedTransform,
+                        TALBETOR.DataSourceTypeEnum.Text
                         ' The settings object must be of the class matching DataSourceType, or
                         ' CType throws. The Catch below then wraps that error in an
                         ' ApplicationException.
@@ -280,7 +280,7 @@ Partial Public Class ucDataSources
                         SecurityPanel.Visible = fileSettings.HasSecurity
                         ReadOnlyCheckBox.Checked = fileSettings.HasHeader
                         fileSettings = Nothing
-                    Case TALBETOR.DataSourceTypeEnum.CustomOLEDB  'custom 
+                    Case TALBETOR.DataSourceTypeEnum.ConnectString  'custom 
                         Dim customSettings As TALBETOR.CDataSourceCustom = CType(oDataSource.DataSourceSettings, TALBETOR.CDataSourceCustom)
                         ConnectStringBox.Text = customSettings.ConnectString
                         customSettings = Nothing
@@ -318,7 +318,7 @@ Partial Public Class ucDataSources
                             NameTextBox.Text = oracle.Password
                         End If
                         oracle = Nothing
-                    Case TALBETOR.DataSourceTypeEnum.MSSQLServer  'mssql
+                    Case TALBETOR.DataSourceTypeEnum.SQLServer  'mssql
                         Dim sqlSettings As TALBETOR.CDataSourceSQL = CType(oDataSource.DataSourceSettings, TALBETOR.CDataSourceSQL)
                         DatabaseSourceRadioButton.Checked = sqlSettings.UseNTLogin
                         SqlServerComboBox.Text = sqlSettings.Server

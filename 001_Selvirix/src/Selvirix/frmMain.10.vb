@@ -32,7 +32,7 @@ Partial Public Class frmMain
             Dim frm As New OpenFileDialog
             ' Cancel and Abort both leave the current comparison loaded; any other answer, such as
             ' Yes or No, goes on to pick a file.
-            Select Case PromptSave(TALBETOR.SaveTypeEnum.Replace)
+            Select Case PromptSave(TALBETOR.SaveTypeEnum.Request)
                 Case Windows.Forms.DialogResult.Cancel
                 Case Windows.Forms.DialogResult.Abort
                 Case Else
@@ -86,7 +86,7 @@ Partial Public Class frmMain
             Me.Cursor = System.Windows.Forms.Cursors.WaitCursor
             ' The explorer tab is selected before EnsureDataTab runs, so its data is prepared with
             ' the tab already visible.
-            Me.MainRibbon.Tabs("tabDE").Selected = True
+            Me.MainRibbon.Tabs(StringLookup.Decode(28682)).Selected = True
             _dataExplorer.EnsureDataTab()
         Catch exp As Exception
             AppGlobal.LastError = "explorer_private_entrypoint" & exp.ToString
@@ -112,7 +112,7 @@ Partial Public Class frmMain
                         MessageBoxButtons.OK, MessageBoxIcon.Warning)
                 Exit Sub
             End If
-            Dim result As Windows.Forms.DialogResult = PromptSave(TALBETOR.SaveTypeEnum.Normal)
+            Dim result As Windows.Forms.DialogResult = PromptSave(TALBETOR.SaveTypeEnum.Save)
         Catch exp As Exception
             AppGlobal.LastError = "save_private" & exp.ToString
             Dim serr As Windows.Forms.DialogResult = MessageBox.Show(AppGlobal.ErrorFormat(_errorResources.GetString("save_private"), exp.Message, ""), Application.ProductName + " - " & _errorResources.GetString("frmMain.Dialog.Open"), MessageBoxButtons.OK, MessageBoxIcon.Information)
@@ -146,7 +146,7 @@ Partial Public Class frmMain
             ' "tabDE" and "tabSample" have actions; any other tab just gets an information
             ' message.
             Select Case MainRibbon.SelectedTab.ID
-                Case "tabDE"
+                Case StringLookup.Decode(28682)
                     _dataExplorer.RefreshSelectedTabData()
                 Case "tabSample"
                     _compareView.LoadStep()
@@ -162,7 +162,7 @@ Partial Public Class frmMain
     Private Sub SaveAllClick(ByVal sender As Object, ByVal e As System.EventArgs)
         Try
             Select Case MainRibbon.SelectedTab.ID
-                Case "tabDE"
+                Case StringLookup.Decode(28682)
                     _dataExplorer.SaveSelectedTabData()
                 Case "tabSample"
                     _compareView.SaveStep()
@@ -180,7 +180,7 @@ Partial Public Class frmMain
             ' On the explorer tab this loads the selected tab's data; on the sample tab it
             ' validates the step.
             Select Case MainRibbon.SelectedTab.ID
-                Case "tabDE"
+                Case StringLookup.Decode(28682)
                     _dataExplorer.LoadSelectedTabData()
                 Case "tabSample"
                     _compareView.ValidateStep()
@@ -198,7 +198,7 @@ Partial Public Class frmMain
             ' On the explorer tab this resets the selected tab's data; on the sample tab it resets
             ' the step.
             Select Case MainRibbon.SelectedTab.ID
-                Case "tabDE"
+                Case StringLookup.Decode(28682)
                     _dataExplorer.ResetSelectedTabData()
                 Case "tabSample"
                     _compareView.ResetStep()

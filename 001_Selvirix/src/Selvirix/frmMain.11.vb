@@ -16,9 +16,9 @@ Partial Public Class frmMain
             CheckLicense(_licenseState, True)
             If _licenseState = LicenseStateEnum.License Then
                 Me.Text = Application.ProductName
-                CType(MainRibbon.ApplicationMenu.LeftPaneItems("File"), C1.Win.C1Ribbon.RibbonSplitButton).Items("Data Source Properties").Visible = False
-                MainRibbon.Tabs("HOME").Groups("Data Source").Items("Credentials").Visible = False
-                MainRibbon.Tabs("HOME").Groups("Data Source").Items("APIToggle").Visible = False
+                CType(MainRibbon.ApplicationMenu.LeftPaneItems(StringLookup.Decode(27503)), C1.Win.C1Ribbon.RibbonSplitButton).Items(StringLookup.Decode(27599)).Visible = False
+                MainRibbon.Tabs(StringLookup.Decode(28182)).Groups(StringLookup.Decode(28589)).Items(StringLookup.Decode(28616)).Visible = False
+                MainRibbon.Tabs(StringLookup.Decode(28182)).Groups(StringLookup.Decode(28589)).Items(StringLookup.Decode(28659)).Visible = False
             End If
         Catch ex As Exception
             LastError = "ApplyLicenseRestrictions error: " & ex.ToString
@@ -109,9 +109,9 @@ Partial Public Class frmMain
                 MessageBox.Show(_mainResources.GetString("UnexpectedErrorText2"), _mainResources.GetString("ErrorMessage"), MessageBoxButtons.OK, MessageBoxIcon.Information)
                 Return
             End If
-            If My.Forms.ErrorReportForm.FormResources Is Nothing Then
-                My.Forms.ErrorReportForm.FormResources = New CFormResources
-                With My.Forms.ErrorReportForm.FormResources
+            If My.Forms.frmLastError._formResources Is Nothing Then
+                My.Forms.frmLastError._formResources = New CFormResources
+                With My.Forms.frmLastError._formResources
                     .MainResources = _mainResources
                     .ErrorResources = _errorResources
                     .ImageResources.img16 = Images16
@@ -119,6 +119,7 @@ Partial Public Class frmMain
                     .ImageResources.img32 = Images32
                     .ImageResources.imgStd16 = ImageListPrimary
                     .ImageResources.imgStd32 = ImageListSecondary
+                    .ApplicatonSettings = _appSettings
                 End With
             End If
             Dim ProductTypeString As String
@@ -130,10 +131,10 @@ Partial Public Class frmMain
                 Case Else
                     ProductTypeString = "Unregistered"
             End Select
-            My.Forms.ErrorReportForm.Icon = Icon
-            My.Forms.ErrorReportForm.ProductType = ProductTypeString
-            My.Forms.ErrorReportForm.DetailsTextBox.Text = String.Format("App Version: {0}" & vbCrLf, My.Application.Info.Version.ToString) & ProductTypeString & vbCrLf & String.Format("OS Version: {0}", Environment.OSVersion.VersionString.ToString) & vbCrLf & String.Format("Processor Count: {0}", Environment.ProcessorCount.ToString) & vbCrLf & String.Format("64Bit OS: {0}", Environment.Is64BitOperatingSystem.ToString) & vbCrLf & String.Format("Last Error: {0}", LastError.ToString)
-            My.Forms.ErrorReportForm.ShowDialog()
+            My.Forms.frmLastError.Icon = Icon
+            My.Forms.frmLastError.ProductType = ProductTypeString
+            My.Forms.frmLastError.ErrorTextBox.Text = String.Format("App Version: {0}" & vbCrLf, My.Application.Info.Version.ToString) & ProductTypeString & vbCrLf & String.Format("OS Version: {0}", Environment.OSVersion.VersionString.ToString) & vbCrLf & String.Format("Processor Count: {0}", Environment.ProcessorCount.ToString) & vbCrLf & String.Format("64Bit OS: {0}", Environment.Is64BitOperatingSystem.ToString) & vbCrLf & String.Format("Last Error: {0}", LastError.ToString)
+            My.Forms.frmLastError.ShowDialog()
         Catch ex As Exception
             LastError = "ShowErrorDetails error: " & ex.ToString
             Dim res As DialogResult = MessageBox.Show(ErrorFormat(_errorResources.GetString("UnexpectedError"), ex.Message, ""), Application.ProductName & " " & _errorResources.GetString("Error"), MessageBoxButtons.OK, MessageBoxIcon.Information)
@@ -167,8 +168,8 @@ Partial Public Class frmMain
         Try
             Static _cachedText As String = ""
             Dim ofd As New OpenFileDialog
-            If CType(MainRibbon.Tabs("HOME").Groups("Sidebar").Items("ShowSidebar"), C1.Win.C1Ribbon.RibbonToggleButton).Pressed = True Then
-                CType(MainRibbon.Tabs("HOME").Groups("Sidebar").Items("ShowSidebar"), C1.Win.C1Ribbon.RibbonToggleButton).Pressed = False
+            If CType(MainRibbon.Tabs(StringLookup.Decode(28182)).Groups(StringLookup.Decode(28282)).Items(StringLookup.Decode(28499)), C1.Win.C1Ribbon.RibbonToggleButton).Pressed = True Then
+                CType(MainRibbon.Tabs(StringLookup.Decode(28182)).Groups(StringLookup.Decode(28282)).Items(StringLookup.Decode(28499)), C1.Win.C1Ribbon.RibbonToggleButton).Pressed = False
             End If
             If _appSettings.MainForm.RecentDataSources.Count > 0 Then
                 If MessageBox.Show(_mainResources.GetString("NewDataSourceText"), _mainResources.GetString("NewDataSourceTitle"), MessageBoxButtons.YesNo, MessageBoxIcon.Warning, MessageBoxDefaultButton.Button2) = Windows.Forms.DialogResult.No Then

@@ -51,7 +51,7 @@ Partial Public Class frmMain
                     HomeSplitter.Visible = True
                     ' The compare view's step state is cleared while Home is shown and is rebuilt
                     ' from ActiveStep when the Compare tab is selected again.
-                    _compareView.ApplyStepState(CompareStepsEnum.None)
+                    _compareView.ApplyStepState(CompareStepsEnum.Unknown)
                     _activeItem = ActiveItemEnum.Home
                 Case ActiveItemEnum.DataExplorer
                     _dataExplorer.Visible = True
@@ -184,13 +184,13 @@ Partial Public Class frmMain
                         Select Case linkOptions.DataSource.DataSourceType
                             Case DataSourceTypeEnum.Access
                                 link.ImageIndex = Images16.Images.IndexOfKey(Compare.StringLookup.GetText(21316))
-                            Case DataSourceTypeEnum.OleDB
+                            Case DataSourceTypeEnum.ConnectString
                                 link.ImageIndex = Images16.Images.IndexOfKey(Compare.StringLookup.GetText(21432))
-                            Case DataSourceTypeEnum.MSSql
+                            Case DataSourceTypeEnum.SQLServer
                                 link.ImageIndex = Images16.Images.IndexOfKey(Compare.StringLookup.GetText(21340))
                             Case DataSourceTypeEnum.Excel
                                 link.ImageIndex = Images16.Images.IndexOfKey(Compare.StringLookup.GetText(21355))
-                            Case DataSourceTypeEnum.Csv
+                            Case DataSourceTypeEnum.Text
                                 link.ImageIndex = Images16.Images.IndexOfKey(Compare.StringLookup.GetText(21327))
                             Case DataSourceTypeEnum.Xml
                                 link.ImageIndex = Images16.Images.IndexOfKey(Compare.StringLookup.GetText(21415))

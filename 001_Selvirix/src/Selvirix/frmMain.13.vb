@@ -18,7 +18,7 @@ Namespace Selvirix
 
             Dim dlgFile As SaveFileDialog = New SaveFileDialog()
 
-            If saveType = SaveTypeEnum.CheckModified Then
+            If saveType = SaveTypeEnum.Request Then
                 Select Case _compareView.ItemState
                     ' In any other item state the flow goes on to prompt or save.
                     Case ItemStateEnum.Unknown, ItemStateEnum.New, ItemStateEnum.Opened, ItemStateEnum.Saved
@@ -28,7 +28,7 @@ Namespace Selvirix
             End If
 
             'if already have a filename just save it
-            If saveType = SaveTypeEnum.SaveAllCore And _compareView.Title <> "" Then
+            If saveType = SaveTypeEnum.Save And _compareView.Title <> "" Then
                 ' A titled comparison is saved in place without a prompt, and the recent
                 ' comparisons list is left unchanged.
                 _compareView.SaveComparison(_compareView.Title)
@@ -36,7 +36,7 @@ Namespace Selvirix
             End If
 
             Select Case saveType
-                Case SaveTypeEnum.SaveAllCore, SaveTypeEnum.SaveAsCopy
+                Case SaveTypeEnum.Save, SaveTypeEnum.SaveAs
                     rtnVal = DialogResult.Yes
                 Case Else
                     If _compareView.Title = "" Then
@@ -50,7 +50,7 @@ Namespace Selvirix
 
             If rtnVal = DialogResult.Yes Then
                 'only get a file again if there is no filespec meaning newly untitled document
-                If saveType <> SaveTypeEnum.SaveAsCopy And _compareView.Title <> "" Then
+                If saveType <> SaveTypeEnum.SaveAs And _compareView.Title <> "" Then
                     _compareView.SaveComparison(_compareView.Title)
                     Return DialogResult.Yes
                 End If
@@ -69,9 +69,9 @@ Namespace Selvirix
                 dlgFile.RestoreDirectory = True
 
                 Select Case saveType
-                    Case SaveTypeEnum.SaveAllCore
+                    Case SaveTypeEnum.Save
                         strItemName = _mainResources.GetString("tmDatasheet") & ErrMsgAddth & _mainResources.GetString("tmDataDoc")
-                    Case SaveTypeEnum.SaveAsCopy
+                    Case SaveTypeEnum.SaveAs
                         strItemName = _mainResources.GetString("tmDatasheet") & ErrMsgAddth & _mainResources.GetString("tmDataDocCopy")
                     Case Else
                         strItemName = _mainResources.GetString("tmDatasheet") & ErrMsgAddth & _mainResources.GetString("tmDataDoc")
@@ -122,9 +122,9 @@ Namespace Selvirix
                                     strDetail = strTitle + " Type: " + _appSettings.MainForm.RecentDataSources(i).DataSource.DataSourceTypeName + vbCr
 
                                     Select Case _appSettings.MainForm.RecentDataSources(i).DataSource.DataSourceType
-                                        Case DataSourceTypeEnum.Database
+                                        Case DataSourceTypeEnum.Access
                                             strIcon = "Database"
-                                        Case DataSourceTypeEnum.MSExcelSpreadsheet
+                                        Case DataSourceTypeEnum.Excel
                                             strIcon = "Excel"
                                         Case DataSourceTypeEnum.EndOfDay
                                             strIcon = "DataSource"

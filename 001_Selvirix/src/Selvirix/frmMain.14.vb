@@ -21,7 +21,7 @@ Partial Public Class frmMain
                     If Not e.Link.Tag Is Nothing Then
                         ' When the btnEntireDatabase toggle is pressed, clicking a recent data
                         ' source offers to remove it instead of opening it.
-                        If CType(Me.MainRibbon.Tabs("btnGroupData").Groups("gbData").Items("btnEntireDatabase"), RibbonToggleButton).Pressed Then
+                        If CType(Me.MainRibbon.Tabs(StringLookup.Decode(28182)).Groups(StringLookup.Decode(28282)).Items(StringLookup.Decode(28499)), RibbonToggleButton).Pressed Then
                             If MessageBox.Show(_mainResources.GetString("msgConfirmMainFormText") + _
                                    Environment.NewLine + Environment.NewLine + _
                                    e.Link.Text + _
@@ -46,7 +46,7 @@ Partial Public Class frmMain
                         Else
                             Me.Cursor = Cursors.WaitCursor
                             SetOverlayState("GridGroupMain")
-                            Me.MainRibbon.SelectedTab = MainRibbon.Tabs("btnGroupData")
+                            Me.MainRibbon.SelectedTab = MainRibbon.Tabs(StringLookup.Decode(28682))
                             ' Invalidate and Update repaint at once, so the overlay and the
                             ' selected tab show before the load blocks the UI thread.
                             Me.Invalidate()
@@ -69,7 +69,7 @@ Partial Public Class frmMain
                     If Not e.Link.Tag Is Nothing Then
                         ' Only Cancel and Abort stop the load. Any other answer goes on to open
                         ' the comparison.
-                        Dim res As DialogResult = PromptSave(TALBETOR.SaveTypeEnum.Compare)
+                        Dim res As DialogResult = PromptSave(TALBETOR.SaveTypeEnum.Request)
                         Select Case res
                             Case Windows.Forms.DialogResult.Cancel, Windows.Forms.DialogResult.Abort
                                 Exit Sub

@@ -48,7 +48,7 @@ Partial Public Class frmMain
         Try
             ' Cancel or Abort keeps the window open. Any other answer saves the settings and lets
             ' the close go ahead.
-            Select Case PromptSave(SaveTypeEnum.All)
+            Select Case PromptSave(SaveTypeEnum.Request)
                 Case DialogResult.Cancel, DialogResult.Abort
                     e.Cancel = True
                     Return
@@ -109,8 +109,8 @@ Partial Public Class frmMain
 
         ' Each tab page's first control must be a ucData, or CType throws. The closing handler
         ' catches that. With no tabs, the loop does nothing.
-        For x = 0 To _dataExplorer.DataTabs.TabPages.Count - 1
-            With CType(_dataExplorer.DataTabs.TabPages(x).Controls(0), ucData)
+        For x = 0 To _dataExplorer.DataTabControl.TabPages.Count - 1
+            With CType(_dataExplorer.DataTabControl.TabPages(x).Controls(0), ucData)
                 .NormalizeSelectedTable()
             End With
         Next

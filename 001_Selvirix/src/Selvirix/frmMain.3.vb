@@ -72,21 +72,21 @@ Partial Public Class frmMain
                 Me.Text += "EvalText"
             End If
             ' These groups stay disabled until data is opened.
-            Me.MainRibbon.Tabs("Home").Groups("ProjectFunctions").Enabled = False
-            Me.MainRibbon.Tabs("Home").Groups("FileFunctions").Enabled = False
-            Me.MainRibbon.Tabs("Home").Groups("HistoryFunctions").Enabled = False
-            Me.MainRibbon.Tabs("Home").Groups("Filter").Enabled = False
-            Me.MainRibbon.Tabs("Home").Groups("Grouping").Enabled = False
-            Me.MainRibbon.Tabs("Home").Groups("PageBreaksText").Enabled = False
-            Me.MainRibbon.Tabs("Home").Groups("DataExport").Enabled = False
-            Me.MainRibbon.Tabs("Home").Groups("SelectColumns").Enabled = False
+            Me.MainRibbon.Tabs(StringLookup.Decode(28182)).Groups("ProjectFunctions").Enabled = False
+            Me.MainRibbon.Tabs(StringLookup.Decode(28182)).Groups("FileFunctions").Enabled = False
+            Me.MainRibbon.Tabs(StringLookup.Decode(28182)).Groups("HistoryFunctions").Enabled = False
+            Me.MainRibbon.Tabs(StringLookup.Decode(28182)).Groups("Filter").Enabled = False
+            Me.MainRibbon.Tabs(StringLookup.Decode(28182)).Groups("Grouping").Enabled = False
+            Me.MainRibbon.Tabs(StringLookup.Decode(28182)).Groups("PageBreaksText").Enabled = False
+            Me.MainRibbon.Tabs(StringLookup.Decode(28182)).Groups("DataExport").Enabled = False
+            Me.MainRibbon.Tabs(StringLookup.Decode(28182)).Groups("SelectColumns").Enabled = False
             ' Each view is shown once in turn, ending on Home so that is the view the user sees.
             ShowActiveItem(ActiveItemEnum.Compare)
             ShowActiveItem(ActiveItemEnum.DataExplorer)
             ShowActiveItem(ActiveItemEnum.Home)
             ' The file path joins VersionText and the product title, e.g. "v2" and "Tool" give
             ' "v2/Tool.xml".
-            Me.LoadRecentDataSources(Me.VersionText & "/" & Compare.ApplicationHost.ProductInfo.Info.Title & ".xml", False)
+            Me.LoadRecentDataSources(Me.VersionText & "/" & My.Application.Info.Title & ".xml", False)
             RebuildRecentDataSourceLinks()
             GettingStartedButton.SizeMode = ucInfoButton.SizeModeEnum.Large
         Catch ex As Exception
@@ -102,6 +102,14 @@ Partial Public Class frmMain
     Private Sub ActivateAndFocus(ByVal sender As Object, ByVal e As EventArgs) Handles Me.Shown
         Me.Activate()
         Me.Focus()
+    End Sub
+
+    ''' <summary>
+    ''' The main window holds no table selection controls of its own: each data tab (ucData) sets
+    ''' up its tree and grid, and ucDataExplorer.UpdateRibbonState sets the ribbon's table groups.
+    ''' So this step of the start-up has nothing to prepare and returns at once.
+    ''' </summary>
+    Private Sub InitializeTableSelectControls()
     End Sub
 
 

@@ -98,7 +98,7 @@ Namespace Selvirix
             myBtn.ShortcutKeyDisplayString = StringLookup.Decode(27109)
             myBtn.Description = _mainResources.GetString(StringLookup.Decode(27130))
             myBtn.ToolTip = myBtn.Description & StringLookup.Decode(1967) & myBtn.ShortcutKeyDisplayString
-            AddHandler myBtn.Click, AddressOf SaveProjectClick
+            AddHandler myBtn.Click, AddressOf SaveClick
             mySplitButton.Items.Add(myBtn)
 
             myBtn = New RibbonButton(_mainResources.GetString(StringLookup.Decode(14506)), ImageListPrimary.Images(StringLookup.Decode(17013)), ImageListSecondary.Images(StringLookup.Decode(17013)))

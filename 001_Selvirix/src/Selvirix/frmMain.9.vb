@@ -154,20 +154,21 @@ Partial Public Class frmMain
 
             ' A new resources object is built on every opening, unlike the options dialog, which
             ' keeps its first one.
-            My.Forms.frmResources.FormResources = New CFormResources
+            My.Forms.frmAbout.Resources = New CFormResources
 
-            With My.Forms.frmResources.FormResources
+            With My.Forms.frmAbout.Resources
 
                 .MainResources = _mainResources        ' refer to this object for base resources
                 .ErrorResources = _errorResources      ' will call internal resources
+                .ApplicatonSettings = _appSettings
 
             End With
 
             ' set the text to Main form text
-            My.Forms.frmResources.Text = Me.Text
-            My.Forms.frmResources.Icon = Me.Icon
+            My.Forms.frmAbout.Text = Me.Text
+            My.Forms.frmAbout.Icon = Me.Icon
 
-            My.Forms.frmResources.ShowDialog()
+            My.Forms.frmAbout.ShowDialog()
 
         Catch ex As Exception
 
@@ -201,10 +202,10 @@ Partial Public Class frmMain
 
             ' The resources are set up only on the first opening, and later openings reuse them,
             ' including the settings object assigned here.
-            If My.Forms.frmOptions.FormResources Is Nothing Then
-                My.Forms.frmOptions.FormResources = New CFormResources
+            If My.Forms.frmOptions.Resources Is Nothing Then
+                My.Forms.frmOptions.Resources = New CFormResources
 
-                With My.Forms.frmOptions.FormResources
+                With My.Forms.frmOptions.Resources
 
                     .MainResources = _mainResources        ' refer to this object for base resources
                     .ErrorResources = _errorResources      ' will call internal resources
@@ -222,15 +223,15 @@ Partial Public Class frmMain
 
             ' The same form instance is reused, so these flags are reset each time; otherwise
             ' answers from the previous opening would carry over.
-            My.Forms.frmOptions.SaveSettings = False
-            My.Forms.frmOptions.ClearDataHistory = False
-            My.Forms.frmOptions.ResetSettings = False
+            My.Forms.frmOptions.GeneralApplied = False
+            My.Forms.frmOptions.DataApplied = False
+            My.Forms.frmOptions.CompareApplied = False
 
             My.Forms.frmOptions.Icon = Me.Icon
 
             Dim dr As DialogResult = My.Forms.frmOptions.ShowDialog()
 
-            If My.Forms.frmOptions.SaveSettings = True Then
+            If My.Forms.frmOptions.GeneralApplied = True Then
                 With _appSettings
                     ' change visual styles if different to last time
                     MainRibbon.VisualStyle = .MainForm.VisualStyle
@@ -296,12 +297,12 @@ Partial Public Class frmMain
                 forceRebuild = True
             End If
 
-            If My.Forms.frmOptions.ResetSettings = True Then
+            If My.Forms.frmOptions.CompareApplied = True Then
                 _compareView.RefreshCompareResults()
                 forceRebuild = True
             End If
 
-            If My.Forms.frmOptions.ClearDataHistory = True Then
+            If My.Forms.frmOptions.DataApplied = True Then
                 ' The database lists are replaced only when ClearDBLists is also set, but a
                 ' cleared history forces a save either way.
                 If _appSettings.Data.ClearDBLists = True Then
@@ -373,7 +374,7 @@ Partial Public Class frmMain
 
             ' Cancel or Abort leaves the current comparison untouched; any other answer goes on to
             ' select the compare tab and reset the view.
-            Select Case PromptSave(TALBETOR.SaveTypeEnum.bothOnly)
+            Select Case PromptSave(TALBETOR.SaveTypeEnum.Request)
                 Case DialogResult.Cancel, DialogResult.Abort
                     Exit Sub
                 Case Else

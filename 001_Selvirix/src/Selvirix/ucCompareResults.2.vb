@@ -146,15 +146,15 @@ Partial Public Class ucCompareResults
         If ResultGrid.Visible Then
             ' Resources are assigned only once, and later calls keep whatever the dialog already
             ' holds.
-            If ExportDialog.LocalizedResources Is Nothing Then ExportDialog.LocalizedResources = _formResources
+            If My.Forms.frmExport.FormResources Is Nothing Then My.Forms.frmExport.FormResources = _formResources
 
             ' All export methods use the same dialog, so each call sets its own source and mode
             ' rather than relying on an earlier export.
-            ExportDialog.SourceGrid = ResultGrid
-            ExportDialog.ExportMode = ExportMode.CompareReportXLSX
+            My.Forms.frmExport.Grid = ResultGrid
+            My.Forms.frmExport.ExportMode = ExportMode.CompareReportXLSX
 
 
-            ExportDialog.ShowDialog()
+            My.Forms.frmExport.ShowDialog()
         Else
             MessageBox.Show(_formResources.MainResources.GetString("MsgText_NoContentForXls"), _formResources.MainResources.GetString("MsgCaption_Information"), MessageBoxButtons.OK, MessageBoxIcon.Information)
 
@@ -163,14 +163,14 @@ Partial Public Class ucCompareResults
 
     Friend Sub ExportGridAndGetResult()
         If ResultGrid.Visible Then
-            If ExportDialog.LocalizedResources Is Nothing Then ExportDialog.LocalizedResources = _formResources
+            If My.Forms.frmExport.FormResources Is Nothing Then My.Forms.frmExport.FormResources = _formResources
 
-            ExportDialog.SourceGrid = ResultGrid
+            My.Forms.frmExport.Grid = ResultGrid
 
-            ExportDialog.ExportMode = ExportMode.CompareReportXLS
+            My.Forms.frmExport.ExportMode = ExportMode.CompareReportXLS
 
 
-            Dim resultsDialog As DialogResult = ExportDialog.ShowDialog()
+            Dim resultsDialog As DialogResult = My.Forms.frmExport.ShowDialog()
 
         Else
             MessageBox.Show(_formResources.MainResources.GetString("MsgText_NoContentForXls"), _formResources.MainResources.GetString("MsgCaption_Information"), MessageBoxButtons.OK, MessageBoxIcon.Information)
@@ -180,11 +180,11 @@ Partial Public Class ucCompareResults
 
     Friend Sub ExportGridOrWarn()
         If ResultGrid.Visible Then
-            If ExportDialog.LocalizedResources Is Nothing Then ExportDialog.LocalizedResources = _formResources
+            If My.Forms.frmExport.FormResources Is Nothing Then My.Forms.frmExport.FormResources = _formResources
 
-            ExportDialog.SourceGrid = ResultGrid
-            ExportDialog.ExportMode = ExportMode.CompareReportXML
-            ExportDialog.ShowDialog()
+            My.Forms.frmExport.Grid = ResultGrid
+            My.Forms.frmExport.ExportMode = ExportMode.CompareReportXML
+            My.Forms.frmExport.ShowDialog()
         Else
             MessageBox.Show(_formResources.MainResources.GetString("MsgText_NoContentForXls"), _formResources.MainResources.GetString("MsgCaption_Information"), MessageBoxButtons.OK, MessageBoxIcon.Information)
 
@@ -193,19 +193,19 @@ Partial Public Class ucCompareResults
 
     Friend Sub ExportDataTable()
         If ResultGrid.Visible Then
-            If ExportDialog.LocalizedResources Is Nothing Then ExportDialog.LocalizedResources = _formResources
+            If My.Forms.frmExport.FormResources Is Nothing Then My.Forms.frmExport.FormResources = _formResources
 
             If ResultGrid.DataSource.GetType().ToString() = "" Then
                 ' ToTable and Copy give the dialog a new table, so the export does not work on the
                 ' grid's bound data.
-                ExportDialog.ExportTable = CType(ResultGrid.DataSource, DataView).ToTable()
+                My.Forms.frmExport.ExportTable = CType(ResultGrid.DataSource, DataView).ToTable()
             Else
-                ExportDialog.ExportTable = CType(ResultGrid.DataSource, DataTable).Copy()
+                My.Forms.frmExport.ExportTable = CType(ResultGrid.DataSource, DataTable).Copy()
             End If
-            ExportDialog.ExportMode = ""
+            My.Forms.frmExport.ExportMode = ""
 
 
-            Dim resultsDialog As DialogResult = ExportDialog.ShowDialog()
+            Dim resultsDialog As DialogResult = My.Forms.frmExport.ShowDialog()
 
         Else
             MessageBox.Show(_formResources.MainResources.GetString("MsgText_NoContentForXls"), _formResources.MainResources.GetString("MsgCaption_Information"), MessageBoxButtons.OK, MessageBoxIcon.Information)

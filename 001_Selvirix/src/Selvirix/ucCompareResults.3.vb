@@ -12,13 +12,13 @@ Partial Public Class ucCompareResults
     ''' </summary>
     Private Sub InitializeControls()
 
-        Me.OptionsGroup.Text = _formResources.MainResources.GetString(StringLookup.GetText(47139))
-        Me.OptionsButton.Text = "" ' Need to add caption if more than one button
-        Me.Source1KeyLabel.Text = _formResources.MainResources.GetString(StringLookup.GetText(13083))
-        Me.Source2KeyLabel.Text = _formResources.MainResources.GetString(StringLookup.GetText(13083))
+        Me.Panel7.Text = _formResources.MainResources.GetString(StringLookup.GetText(47139))
+        Me.ActionButton2.Text = "" ' Need to add caption if more than one button
+        Me.lb.Text = _formResources.MainResources.GetString(StringLookup.GetText(13083))
+        Me.lbSignOfRecord.Text = _formResources.MainResources.GetString(StringLookup.GetText(13083))
         Me._sourceLabel.Text = _formResources.MainResources.GetString(StringLookup.GetText(44971))
-        Me.SourceImage.Image = _formResources.ImageResources.imgStd32.Images.Item(StringLookup.GetText(16948))
-        Me.TargetImage.Image = _formResources.ImageResources.imgStd32.Images.Item(StringLookup.GetText(16992))
+        Me.pb_3.Image = _formResources.ImageResources.imgStd32.Images.Item(StringLookup.GetText(16948))
+        Me.pb_4.Image = _formResources.ImageResources.imgStd32.Images.Item(StringLookup.GetText(16992))
         Me._targetLabel.Text = _formResources.MainResources.GetString(StringLookup.GetText(47184))
         Me.Source1ConvertEmptyToNullCheck.Text = _formResources.MainResources.GetString(StringLookup.GetText(47213))
         Me.Source2ConvertEmptyToNullCheck.Text = _formResources.MainResources.GetString(StringLookup.GetText(47213))
@@ -28,10 +28,10 @@ Partial Public Class ucCompareResults
         Me.ReportEqualCheck.Text = _formResources.MainResources.GetString(StringLookup.GetText(47389))
         Me.ReportErrorsCheck.Text = _formResources.MainResources.GetString(StringLookup.GetText(47426))
         Me.AllowMissingKeysCheck.Text = _formResources.MainResources.GetString(StringLookup.GetText(47451))
-        Me.CompareButton.Text = _formResources.MainResources.GetString(StringLookup.GetText(43431))
-        Me.CompareButton.Image = _formResources.ImageResources.imgStd32.Images.Item(StringLookup.GetText(14446))
-        Me.ReportButton.Text = _formResources.MainResources.GetString(StringLookup.GetText(47484))
-        Me.ReportButton.Image = _formResources.ImageResources.imgStd32.Images.Item(StringLookup.GetText(12557))
+        Me.btnGetDabasetA.Text = _formResources.MainResources.GetString(StringLookup.GetText(43431))
+        Me.btnGetDabasetA.Image = _formResources.ImageResources.imgStd32.Images.Item(StringLookup.GetText(14446))
+        Me.button1.Text = _formResources.MainResources.GetString(StringLookup.GetText(47484))
+        Me.button1.Image = _formResources.ImageResources.imgStd32.Images.Item(StringLookup.GetText(12557))
         ' The direction button is set from the stored setting here, before any toggle, so its
         ' caption and image match the current direction on first show.
         UpdateDirectionButton()
@@ -93,14 +93,14 @@ Partial Public Class ucCompareResults
         ResultTree.Nodes.Clear()
 
         Me._detailStatusLabel.Text = _formResources.MainResources.GetString(StringLookup.GetText(47635))
-        Me.StatusLabel1.Text = _formResources.MainResources.GetString(StringLookup.GetText(47666))
+        Me.lbStatusBarLines1.Text = _formResources.MainResources.GetString(StringLookup.GetText(47666))
         Me.StatusLabel2.Text = _formResources.MainResources.GetString(StringLookup.GetText(47693))
-        Me.StatusLabel3.Text = _formResources.MainResources.GetString(StringLookup.GetText(47732))
+        Me.lbL1.Text = _formResources.MainResources.GetString(StringLookup.GetText(47732))
         Me.ActionButton.Text = _formResources.MainResources.GetString(StringLookup.GetText(47759))
         Me.ActionButton.Image = _formResources.ImageResources.imgStd32.Images.Item(StringLookup.GetText(16411))
-        Me.ExtraButton.Text = _formResources.MainResources.GetString(StringLookup.GetText(47786))
-        Me.ExtraButton.Image = _formResources.ImageResources.imgStd32.Images.Item(StringLookup.GetText(15159))
-        Me.ExtraButton.Visible = False
+        Me.btncomp.Text = _formResources.MainResources.GetString(StringLookup.GetText(47786))
+        Me.btncomp.Image = _formResources.ImageResources.imgStd32.Images.Item(StringLookup.GetText(15159))
+        Me.btncomp.Visible = False
         Me.OverallProgress.Minimum = 0
         Me.OverallProgress.Maximum = 100
         ' With a range of 0 to 100 and a step of 5, twenty PerformStep calls fill the bar.
@@ -109,7 +109,7 @@ Partial Public Class ucCompareResults
         Me.ItemProgress.Maximum = 100
         Me.ItemProgress.Step = 5
 
-        Me.ContentSplitter.SplitterDistance = 230
+        Me.SplitContainer4.SplitterDistance = 230
 
         ResultTree.ImageList = _formResources.ImageResources.imgTreeView
 
@@ -134,7 +134,7 @@ Partial Public Class ucCompareResults
         ResultTree.Dock = DockStyle.Fill
         _mainSplitter.Dock = DockStyle.Fill
         _detailSplitter.Dock = DockStyle.Fill
-        _resultsSplitter.Dock = DockStyle.Fill
+        Panel4.Dock = DockStyle.Fill
 
         ' Assigning the current value back through ExportView runs its setter now that every
         ' control it touches exists.
@@ -158,12 +158,12 @@ Partial Public Class ucCompareResults
                 Case CompareState.Unchanged
                     _mainSplitter.Visible = True
                     _detailSplitter.Visible = False
-                    _resultsSplitter.Visible = False
+                    Panel4.Visible = False
                     Me.SetButtonMode(True)
                 Case CompareState.Added
                     _mainSplitter.Visible = False
                     _detailSplitter.Visible = True
-                    _resultsSplitter.Visible = False
+                    Panel4.Visible = False
                     ' The resize handler is called with Nothing for both arguments to lay out the
                     ' detail pane as it appears, so it must not use its sender or event arguments.
                     Me.OnItemProgressResize(Nothing, Nothing)
@@ -171,13 +171,13 @@ Partial Public Class ucCompareResults
                 Case CompareState.Removed
                     _mainSplitter.Visible = False
                     _detailSplitter.Visible = True
-                    _resultsSplitter.Visible = False
+                    Panel4.Visible = False
                     Me.OnItemProgressResize(Nothing, Nothing)
                     Me.SetButtonMode(False)
                 Case CompareState.Modified
                     _mainSplitter.Visible = False
                     _detailSplitter.Visible = False
-                    _resultsSplitter.Visible = True
+                    Panel4.Visible = True
                     ' The tree is built only once, on first entry; later entries just focus the
                     ' chart, or the grid if the chart is hidden.
                     If ResultTree.Nodes.Count = 0 Then
@@ -190,13 +190,13 @@ Partial Public Class ucCompareResults
                 Case CompareState.Moved
                     _mainSplitter.Visible = False
                     _detailSplitter.Visible = True
-                    _resultsSplitter.Visible = False
+                    Panel4.Visible = False
                     Me.OnItemProgressResize(Nothing, Nothing)
                     Me.SetButtonMode(False)
                 Case Else
                     _mainSplitter.Visible = False
                     _detailSplitter.Visible = False
-                    _resultsSplitter.Visible = False
+                    Panel4.Visible = False
                     Me.SetButtonMode(True)
             End Select
 
@@ -212,12 +212,12 @@ Partial Public Class ucCompareResults
 #Region "Compare Direction"
 
     Private Sub UpdateDirectionButton()
-        If Document.Settings.CompareDirection1To2 Then
-            Me.DirectionButton.Image = _formResources.ImageResources.imgStd32.Images.Item(StringLookup.GetText(19178))
-            Me.DirectionButton.Text = _formResources.MainResources.GetString(StringLookup.GetText(47823))
+        If Document.CompareSettings.CompareDirection1To2 Then
+            Me.btnSendToPrevPeriod.Image = _formResources.ImageResources.imgStd32.Images.Item(StringLookup.GetText(19178))
+            Me.btnSendToPrevPeriod.Text = _formResources.MainResources.GetString(StringLookup.GetText(47823))
         Else
-            Me.DirectionButton.Image = _formResources.ImageResources.imgStd32.Images.Item(StringLookup.GetText(19151))
-            Me.DirectionButton.Text = _formResources.MainResources.GetString(StringLookup.GetText(47846))
+            Me.btnSendToPrevPeriod.Image = _formResources.ImageResources.imgStd32.Images.Item(StringLookup.GetText(19151))
+            Me.btnSendToPrevPeriod.Text = _formResources.MainResources.GetString(StringLookup.GetText(47846))
 
         End If
     End Sub
@@ -229,10 +229,10 @@ Partial Public Class ucCompareResults
         Try
             ' The persisted setting flips first, then the button is redrawn, then the action
             ' status is marked Changed so that dependent state refreshes.
-            Document.Settings.CompareDirection1To2 = Not Document.Settings.CompareDirection1To2
+            Document.CompareSettings.CompareDirection1To2 = Not Document.CompareSettings.CompareDirection1To2
             UpdateDirectionButton()
             ' refresh action status
-            Document.SetActionStatus(ItemStateEnum.Changed)
+            Document.UpdateItemState(ItemStateEnum.Changed)
         Catch ex As Exception
             ' The full exception text goes to LastError, while the user sees only the message;
             ' nothing is rethrown.
@@ -328,15 +328,16 @@ Partial Public Class ucCompareResults
             Me._clipboardCopyMode = value
             Try
                 Select Case value
-                    ' IncludeAll adds row headers and DelimitedText adds column headers. Serialize
-                    ' turns the grid's own copy off, and any other value falls back to data only.
-                    Case ClipboardCopyModeEnum.IncludeAll
+                    ' DataAndRowHeaders adds row headers and DataAndColumnHeaders adds column
+                    ' headers. DataAndAllHeaders turns the grid's own copy off, and any other value
+                    ' falls back to data only.
+                    Case TALBETOR.ClipboardCopyModeEnum.DataAndRowHeaders
                         Me.ResultGrid.ClipboardCopyMode = C1.Win.C1FlexGrid.ClipboardCopyModeEnum.DataAndRowHeaders
-                    Case ClipboardCopyModeEnum.DataOnly
+                    Case TALBETOR.ClipboardCopyModeEnum.DataOnly
                         Me.ResultGrid.ClipboardCopyMode = C1.Win.C1FlexGrid.ClipboardCopyModeEnum.DataOnly
-                    Case ClipboardCopyModeEnum.DelimitedText
+                    Case TALBETOR.ClipboardCopyModeEnum.DataAndColumnHeaders
                         Me.ResultGrid.ClipboardCopyMode = C1.Win.C1FlexGrid.ClipboardCopyModeEnum.DataAndColumnHeaders
-                    Case ClipboardCopyModeEnum.Serialize
+                    Case TALBETOR.ClipboardCopyModeEnum.DataAndAllHeaders
                         Me.ResultGrid.ClipboardCopyMode = C1.Win.C1FlexGrid.ClipboardCopyModeEnum.None
                     Case Else
                         Me.ResultGrid.ClipboardCopyMode = C1.Win.C1FlexGrid.ClipboardCopyModeEnum.DataOnly ' This is a safeguard

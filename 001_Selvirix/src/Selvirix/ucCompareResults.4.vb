@@ -261,7 +261,7 @@ Partial Public Class ucCompareResults
                 If Me.Document.CheckReadyToCompare(True) Then
                     Me._canCompare = False
                     Me.ResultTree.Nodes.Clear()
-                    Me.Document.StartCompare(True)
+                    Me.Document.RunComparison(True)
                 End If
             End If
         Catch ex As Exception

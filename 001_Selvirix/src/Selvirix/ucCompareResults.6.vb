@@ -55,8 +55,7 @@ Partial Public Class ucCompareResults
         ' carry over from the node before.
         objNodeResults = New CCompareNodeResults
         objNodeResults.ResultCategory = ENUM_CDU_NODES.CompareResults
-        ' CStr of an enum gives its numeric value as text. The node key is built from the same
-        ' enum, so it gets the same text.
+        ' The node key is built from the same constant, so it gets the same text.
         objNodeResults.DataSetTable = CStr(ENUM_CDU_NODES.CompareResults)
         nodCompareResults.Tag = objNodeResults
 
@@ -301,7 +300,7 @@ Partial Public Class ucCompareResults
         ElseIf _compareResults.DataSourcesMatch Then
             'Add a node to indicate the data sources match
             Dim tmpNodeMatch As System.Windows.Forms.TreeNode
-            ' The image indexes come from ENUM_GENERAL_NODES here. This node gets no Tag, so code
+            ' The image keys come from ENUM_GENERAL_NODES here. This node gets no Tag, so code
             ' that reads Tag on selection must allow Nothing.
             tmpNodeMatch = nodGroup.Nodes.Add(ENUM_CDU_NODES.Matched, _
                     _formResources.MainResources.GetString("strMatched"), ENUM_GENERAL_NODES.Matched, _

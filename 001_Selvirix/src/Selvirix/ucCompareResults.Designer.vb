@@ -709,5 +709,31 @@ Partial Class ucCompareResults
 
     End Sub
 
+    Friend WithEvents btnGetDabasetA As System.Windows.Forms.Button
+    Friend WithEvents Panel4 As System.Windows.Forms.Panel
+    Friend WithEvents SplitContainer4 As System.Windows.Forms.SplitContainer
+    Friend WithEvents Panel1 As System.Windows.Forms.Panel
+    Friend WithEvents Panel5 As System.Windows.Forms.Panel
+    Friend WithEvents Panel7 As System.Windows.Forms.Panel
+    Friend WithEvents lbChartType As System.Windows.Forms.Label
+    Friend WithEvents Panel6 As System.Windows.Forms.Panel
+    Friend WithEvents lbSelected As System.Windows.Forms.Label
+    Friend WithEvents Label8 As System.Windows.Forms.Label
+    Friend WithEvents btnSendToPrevPeriod As System.Windows.Forms.Button
+    Friend WithEvents Panel2 As System.Windows.Forms.Panel
+    Friend WithEvents cbbSignOfRecord As System.Windows.Forms.ComboBox
+    Friend WithEvents lbSignOfRecord As System.Windows.Forms.Label
+    Friend WithEvents lbLoserElements As System.Windows.Forms.Label
+    Friend WithEvents pb_4 As System.Windows.Forms.PictureBox
+    Friend WithEvents Panel3 As System.Windows.Forms.Panel
+    Friend WithEvents cbbSignOfRec_B As System.Windows.Forms.ComboBox
+    Friend WithEvents lb As System.Windows.Forms.Label
+    Friend WithEvents lbRemovedChanged As System.Windows.Forms.Label
+    Friend WithEvents pb_3 As System.Windows.Forms.PictureBox
+    Friend WithEvents button1 As System.Windows.Forms.Button
+    Friend WithEvents lbL1 As System.Windows.Forms.Label
+    Friend WithEvents lbStatusBarLines1 As System.Windows.Forms.Label
+    Friend WithEvents btncomp As System.Windows.Forms.Button
+
 End Class
 End Namespace

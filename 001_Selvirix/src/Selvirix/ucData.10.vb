@@ -115,7 +115,7 @@ Namespace Selvirix
                         If CType(e.Node.Parent.Tag, TableProfiles).IsProfileSelected Then
                             CType(e.Node.Parent.Nodes.Item(0).Tag, Profile).IsSelected = False
                         End If
-                        LoadProfileStats(e.Node.Parent)
+                        UpdateProfileNodeImage(e.Node.Parent)
                         SwitchView(StringLookup.GetString(55977))
                     Case "System.ComponentModel.BackgroundWorker"
                         _dataSettings.SelectedTable = Nothing
@@ -196,9 +196,9 @@ Namespace Selvirix
 
             oNode.Nodes.Clear()
             Select Case CType(oNode.Parent.Tag, CDataSource).DataSourceType
-                ' Views are listed only for these four source types. Other types, or a Nothing
+                ' Views are listed only for these source types. Other types, or a Nothing
                 ' list, leave the node empty.
-                Case DataSourceTypeEnum.Access, DataSourceTypeEnum.Odbc, DataSourceTypeEnum.SqlServer, DataSourceTypeEnum.OleDB
+                Case DataSourceTypeEnum.Access, DataSourceTypeEnum.ConnectString, DataSourceTypeEnum.SQLServer
                     arTables = TALBETOR.DataUtils.GetSchemaViewList(CType(oNode.Parent.Tag, CDataSource))
                     If Not arTables Is Nothing Then
                         For Each tDef As CDataTable In arTables

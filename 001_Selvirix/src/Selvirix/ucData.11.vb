@@ -140,7 +140,7 @@ Partial Public Class ucData
                     p_cdt.SchemaName = row.TableSchema
                     ' Every object is tagged as Datatable, whatever its TableType. Catalog and
                     ' schema travel with it for later use.
-                    p_cdt.DataTableType = DataTableTypeEnum.Datatable
+                    p_cdt.DataTableType = DataTableTypeEnum.Connection
 
                     ' The key is schema path plus table name, e.g. "Root!Sales!dbo!Orders". The
                     ' type folder is not part of it.
@@ -221,7 +221,7 @@ Partial Public Class ucData
                     ' There is no catalog level in this tree, so the catalog is left empty.
                     p_cdt.CatalogName = ""
                     p_cdt.SchemaName = row.TableSchema
-                    p_cdt.DataTableType = DataTableTypeEnum.Datatable
+                    p_cdt.DataTableType = DataTableTypeEnum.Connection
 
                     Dim p_top_datafield_tn = p_datafield_tn.Nodes.Add(p_schema_tn.Name & "!" & row.TableName, row.TableName, constTreeTag_DataField, constTreeIcon_DataField)
                     p_top_datafield_tn.Tag = p_cdt
@@ -296,7 +296,7 @@ Partial Public Class ucData
                     p_cdt = New CDataTable(row.TableName, _dataSettings.DataSource)
                     p_cdt.CatalogName = ""
                     p_cdt.SchemaName = row.TableSchema
-                    p_cdt.DataTableType = DataTableTypeEnum.Datatable
+                    p_cdt.DataTableType = DataTableTypeEnum.Connection
 
                     Dim p_top_datafield_tn = p_datafield_tn.Nodes.Add(p_type_tn.Name & "!" & row.TableName, row.TableName, constTreeTag_DataField, constTreeIcon_DataField)
                     p_top_datafield_tn.Tag = p_cdt
@@ -330,6 +330,29 @@ Partial Public Class ucData
 
         'populate the datafields in the new treenode
         l_populate_treenode_profile_field(p_type_tn)
+    End Sub
+
+    ''' <summary>
+    ''' Readies the profiling-results node before its tag is set: any child nodes are removed and
+    ''' its tooltip names the selected table.
+    ''' </summary>
+    Private Sub l_populate_treenode_profile_type(ByRef gTN As TreeNode)
+        gTN.Nodes.Clear()
+        gTN.ToolTipText = _dataSettings.SelectedTable.DisplayName
+    End Sub
+
+    ''' <summary>
+    ''' Adds one node for each active profile of the TableProfiles in the node's tag, as
+    ''' RebuildProfileNodes does for the selected table node.
+    ''' </summary>
+    Private Sub l_populate_treenode_profile_field(ByRef gTN As TreeNode)
+        Dim node As TreeNode
+        For Each prof As Profile In DirectCast(gTN.Tag, TableProfiles).Profiles
+            If prof.Active = True Then
+                node = gTN.Nodes.Add(gTN.Name & "!" & prof.Name, prof.Name, "profiles", Compare.StringLookup.GetString(3475))
+                node.Tag = prof
+            End If
+        Next
     End Sub
 
 End Class

@@ -168,7 +168,7 @@ Partial Public Class ucData
             ' stored type of that column in the cached schema table for this connection type. A
             ' non-nullable type argument throws on DBNull. The types differ from branch to branch
             ' for that reason.
-            Case ConnectionTypeEnum.tSQL
+            Case ConnectionTypeEnum.SQLServer
                 '
                 Dim selTable = From colRow In _dataSet.Tables(CSTDATACOLUMN_NAME).AsEnumerable() _
                                 Select _
@@ -179,7 +179,7 @@ Partial Public Class ucData
                                     Schema = colRow.Field(Of String)("Schema") _
                                 Where Table = currentTable _
                                     AndAlso Schema = datasetPrefix
-                If _dataSettings.DataTreeColSortParam = DataTreeColSortParamEnum.tColumn_ID Then
+                If _dataSettings.DataTreeColSortParam = DataTreeColSortParamEnum.Position Then
                     ' After the Where, Schema and Table are the same on every row, so in effect
                     ' this orders by ColumnID with ColName as the tiebreak.
                     selTable = selTable.OrderBy(Function(table) table.Schema) _
@@ -188,7 +188,7 @@ Partial Public Class ucData
                                         .ThenBy(Function(table) table.ColName)
 
                     ' sort order ASC or DESC ?
-                    If _dataSettings.DataTreeSortCols = SortDirectionEnum.DESC Then
+                    If _dataSettings.DataTreeSortCols = SortDirectionEnum.Descending Then
                         ' OrderByDescending starts a new sort on ColumnID. LINQ to Objects sorts
                         ' stably, so the ascending order built above only decides among rows with
                         ' equal ColumnID.
@@ -201,7 +201,7 @@ Partial Public Class ucData
                                         .ThenBy(Function(table) table.ColumnID)
 
                     ' sort order ASC or DESC ?
-                    If _dataSettings.DataTreeSortCols = SortDirectionEnum.DESC Then
+                    If _dataSettings.DataTreeSortCols = SortDirectionEnum.Descending Then
                         selTable = selTable.OrderByDescending(Function(table) table.ColName)
                     End If
                 End If
@@ -286,7 +286,7 @@ Partial Public Class ucData
                 '
                 Exit Select
 
-            Case ConnectionTypeEnum.tAccess
+            Case ConnectionTypeEnum.OLE
                 '
                 Dim selTable = From colRow In _dataSet.Tables(CSTDATACOLUMN_NAME).AsEnumerable() _
                                 Select _
@@ -298,14 +298,14 @@ Partial Public Class ucData
                                     Schema = colRow.Field(Of String)("Schema") _
                                 Where Table = currentTable _
                                     AndAlso Schema = datasetPrefix
-                If _dataSettings.DataTreeColSortParam = DataTreeColSortParamEnum.tColumn_ID Then
+                If _dataSettings.DataTreeColSortParam = DataTreeColSortParamEnum.Position Then
                     selTable = selTable.OrderBy(Function(table) table.Schema) _
                                         .ThenBy(Function(table) table.Table) _
                                         .ThenBy(Function(table) table.ColumnID) _
                                         .ThenBy(Function(table) table.ColName)
 
                     ' sort order ASC or DESC ?
-                    If _dataSettings.DataTreeSortCols = SortDirectionEnum.DESC Then
+                    If _dataSettings.DataTreeSortCols = SortDirectionEnum.Descending Then
                         selTable = selTable.OrderByDescending(Function(table) table.ColumnID)
                     End If
                 Else ' DefaultLorField Is DataTreeColSortParamEnum.tColumn_Name
@@ -315,7 +315,7 @@ Partial Public Class ucData
                                         .ThenBy(Function(table) table.ColumnID)
 
                     ' sort order ASC or DESC ?
-                    If _dataSettings.DataTreeSortCols = SortDirectionEnum.DESC Then
+                    If _dataSettings.DataTreeSortCols = SortDirectionEnum.Descending Then
                         selTable = selTable.OrderByDescending(Function(table) table.ColName)
                     End If
                 End If
@@ -380,7 +380,7 @@ Partial Public Class ucData
                 '
                 Exit Select
 
-            Case ConnectionTypeEnum.tTERADATA
+            Case ConnectionTypeEnum.ODBC
                 Dim selTable = From colRow In _dataSet.Tables(CSTDATACOLUMN_NAME).AsEnumerable() _
                                 Select _
                                     Table = colRow.Field(Of String)("Table"), _
@@ -390,14 +390,14 @@ Partial Public Class ucData
                                     Schema = colRow.Field(Of String)("Schema") _
                                 Where Table = currentTable _
                                     AndAlso Schema = datasetPrefix
-                If _dataSettings.DataTreeColSortParam = DataTreeColSortParamEnum.tColumn_ID Then
+                If _dataSettings.DataTreeColSortParam = DataTreeColSortParamEnum.Position Then
                     selTable = selTable.OrderBy(Function(table) table.Schema) _
                                         .ThenBy(Function(table) table.Table) _
                                         .ThenBy(Function(table) table.ColumnID) _
                                         .ThenBy(Function(table) table.ColName)
 
                     ' sort order ASC or DESC ?
-                    If _dataSettings.DataTreeSortCols = SortDirectionEnum.DESC Then
+                    If _dataSettings.DataTreeSortCols = SortDirectionEnum.Descending Then
                         selTable = selTable.OrderByDescending(Function(table) table.ColumnID)
                     End If
                 Else ' DefaultLorField Is DataTreeColSortParamEnum.tColumn_Name
@@ -407,7 +407,7 @@ Partial Public Class ucData
                                         .ThenBy(Function(table) table.ColumnID)
 
                     ' sort order ASC or DESC ?
-                    If _dataSettings.DataTreeSortCols = SortDirectionEnum.DESC Then
+                    If _dataSettings.DataTreeSortCols = SortDirectionEnum.Descending Then
                         selTable = selTable.OrderByDescending(Function(table) table.ColName)
                     End If
                 End If
@@ -468,7 +468,7 @@ Partial Public Class ucData
                 '
                 Exit Select
 
-            Case ConnectionTypeEnum.tORACLE
+            Case ConnectionTypeEnum.Oracle
                 '
                 Dim selTable = From colRow In _dataSet.Tables(CSTDATACOLUMN_NAME).AsEnumerable() _
                                 Select _
@@ -479,14 +479,14 @@ Partial Public Class ucData
                                     Schema = colRow.Field(Of String)("Schema") _
                                 Where Table = currentTable _
                                     AndAlso Schema = datasetPrefix
-                If _dataSettings.DataTreeColSortParam = DataTreeColSortParamEnum.tColumn_ID Then
+                If _dataSettings.DataTreeColSortParam = DataTreeColSortParamEnum.Position Then
                     selTable = selTable.OrderBy(Function(table) table.Schema) _
                                         .ThenBy(Function(table) table.Table) _
                                         .ThenBy(Function(table) table.ColumnID) _
                                         .ThenBy(Function(table) table.ColName)
 
                     ' sort order ASC or DESC ?
-                    If _dataSettings.DataTreeSortCols = SortDirectionEnum.DESC Then
+                    If _dataSettings.DataTreeSortCols = SortDirectionEnum.Descending Then
                         selTable = selTable.OrderByDescending(Function(table) table.ColumnID)
                     End If
                 Else ' DefaultLorField Is DataTreeColSortParamEnum.tColumn_Name
@@ -496,7 +496,7 @@ Partial Public Class ucData
                                         .ThenBy(Function(table) table.ColumnID)
 
                     ' sort order ASC or DESC ?
-                    If _dataSettings.DataTreeSortCols = SortDirectionEnum.DESC Then
+                    If _dataSettings.DataTreeSortCols = SortDirectionEnum.Descending Then
                         selTable = selTable.OrderByDescending(Function(table) table.ColName)
                     End If
                 End If
@@ -557,7 +557,7 @@ Partial Public Class ucData
                 '
                 Exit Select
 
-            Case ConnectionTypeEnum.tMySQL
+            Case ConnectionTypeEnum.MySQL
                 '
                 Dim selTable = (From colRow In _dataSet.Tables(CSTDATACOLUMN_NAME).AsEnumerable() _
                                 Select _
@@ -577,14 +577,14 @@ Partial Public Class ucData
                                     Schema = colRow.Field(Of String)("Schema") _
                                 Where Table = currentTable _
                                     AndAlso Schema = datasetPrefix)
-                If _dataSettings.DataTreeColSortParam = DataTreeColSortParamEnum.tColumn_ID Then
+                If _dataSettings.DataTreeColSortParam = DataTreeColSortParamEnum.Position Then
                     selTable = selTable.OrderBy(Function(table) table.Schema) _
                                         .ThenBy(Function(table) table.Table) _
                                         .ThenBy(Function(table) table.ColumnID) _
                                         .ThenBy(Function(table) table.ColName)
 
                     ' sort order ASC or DESC ?
-                    If _dataSettings.DataTreeSortCols = SortDirectionEnum.DESC Then
+                    If _dataSettings.DataTreeSortCols = SortDirectionEnum.Descending Then
                         selTable = selTable.OrderByDescending(Function(table) table.ColumnID)
                     End If
                 Else ' DefaultLorField Is DataTreeColSortParamEnum.tColumn_Name
@@ -594,7 +594,7 @@ Partial Public Class ucData
                                         .ThenBy(Function(table) table.ColumnID)
 
                     ' sort order ASC or DESC ?
-                    If _dataSettings.DataTreeSortCols = SortDirectionEnum.DESC Then
+                    If _dataSettings.DataTreeSortCols = SortDirectionEnum.Descending Then
                         selTable = selTable.OrderByDescending(Function(table) table.ColName)
                     End If
                 End If

@@ -34,16 +34,16 @@ Partial Public Class ucData
                 ' cannot convert.
                 Dim aquery = From dr In acolumn.ColValues _
                         Select New With {.ColVal = dr.Item(0).ToString, .ColCount = CInt(dr.Item(1))}
-                If _dataSettings.DataTreeValSortParam = DataTreeValSortParamEnum.Column And _dataSettings.DataTreeSortValues = SortDirectionEnum.Ascending Then    'Column,Ascending
+                If _dataSettings.DataTreeValSortParam = DataTreeValSortParamEnum.Name And _dataSettings.DataTreeSortValues = SortDirectionEnum.Ascending Then    'Column,Ascending
                     aquery = aquery.OrderBy(Function(o) o.ColVal).ThenBy(Function(o) o.ColCount)
-                ElseIf _dataSettings.DataTreeValSortParam = DataTreeValSortParamEnum.Column And _dataSettings.DataTreeSortValues = SortDirectionEnum.Descending Then    'Column,Descending
+                ElseIf _dataSettings.DataTreeValSortParam = DataTreeValSortParamEnum.Name And _dataSettings.DataTreeSortValues = SortDirectionEnum.Descending Then    'Column,Descending
                     aquery = aquery.OrderBy(Function(o) o.ColVal).ThenBy(Function(o) o.ColCount)
                     ' OrderByDescending becomes the new primary key. LINQ ordering is stable, so
                     ' equal values keep the ascending count order set just before.
                     aquery = aquery.OrderByDescending(Function(o) o.ColVal)
-                ElseIf _dataSettings.DataTreeValSortParam = DataTreeValSortParamEnum.Freq And _dataSettings.DataTreeSortValues = SortDirectionEnum.Ascending Then 'NumPerVal,Ascending
+                ElseIf _dataSettings.DataTreeValSortParam = DataTreeValSortParamEnum.Count And _dataSettings.DataTreeSortValues = SortDirectionEnum.Ascending Then 'NumPerVal,Ascending
                     aquery = aquery.OrderBy(Function(o) o.ColCount).ThenBy(Function(o) o.ColVal)
-                ElseIf _dataSettings.DataTreeValSortParam = DataTreeValSortParamEnum.Freq And _dataSettings.DataTreeSortValues = SortDirectionEnum.Descending Then 'NumPerVal,Descending
+                ElseIf _dataSettings.DataTreeValSortParam = DataTreeValSortParamEnum.Count And _dataSettings.DataTreeSortValues = SortDirectionEnum.Descending Then 'NumPerVal,Descending
                     aquery = aquery.OrderBy(Function(o) o.ColCount).ThenBy(Function(o) o.ColVal)
                     ' Counts become the descending primary key; equal counts stay in the ascending
                     ' value order set just before.
@@ -105,12 +105,12 @@ Partial Public Class ucData
                             Select Case _dataSettings.TreeValueDisplayOption
                                 Case TreeValueDisplayEnum.ValueOnly
                                     .DisplayValue = astrDisplayValue
-                                Case TreeValueDisplayEnum.CntOfTotal
+                                Case TreeValueDisplayEnum.ValueWithCount
                                     .DisplayValue = astrDisplayValue & LBL_COUNT & .ValueCount & ")"
 
-                                Case TreeValueDisplayEnum.StrValAndCnt
+                                Case TreeValueDisplayEnum.ValueWithCountAndTotal
                                     .DisplayValue = astrDisplayValue & LBL_COUNT & .ValueCount & "/" & acolumn.TotalCount & ")"
-                                Case TreeValueDisplayEnum.PctOfTot
+                                Case TreeValueDisplayEnum.ValueWithPercentage
                                     ' For example, 25 of 200 shows 12.50%. A TotalCount of 0 gives
                                     ' a non-numeric Double result rather than an exception.
                                     .DisplayValue = astrDisplayValue & LBL_COUNT & FormatPercent(CType(.ValueCount, Double) / CType(acolumn.TotalCount, Double), 2).ToString & ")"
@@ -157,11 +157,11 @@ Partial Public Class ucData
                         Select Case _dataSettings.TreeValueDisplayOption
                             Case TreeValueDisplayEnum.ValueOnly
                                 adNav.DisplayValue = astrDisplayValue
-                            Case TreeValueDisplayEnum.CntOfTotal
+                            Case TreeValueDisplayEnum.ValueWithCount
                                 adNav.DisplayValue = astrDisplayValue & LBL_COUNT & adNav.ValueCount & ")"
-                            Case TreeValueDisplayEnum.StrValAndCnt
+                            Case TreeValueDisplayEnum.ValueWithCountAndTotal
                                 adNav.DisplayValue = astrDisplayValue & LBL_COUNT & adNav.ValueCount & "/" & acolumn.TotalCount & ")"
-                            Case TreeValueDisplayEnum.PctOfTot
+                            Case TreeValueDisplayEnum.ValueWithPercentage
                                 adNav.DisplayValue = astrDisplayValue & LBL_COUNT & FormatPercent(CType(adNav.ValueCount, Double) / CType(acolumn.TotalCount, Double), 2).ToString & ")"
                             Case Else
                                 adNav.DisplayValue = adNav.ColValue

@@ -139,16 +139,16 @@ Partial Public Class ucData
 
         Try
             Select Case ClipboardCopyMode
-                Case TALBETOR.ClipboardCopyModeEnum.HeadersAndData
+                Case TALBETOR.ClipboardCopyModeEnum.DataAndRowHeaders
                     Me.DataGrid.ClipboardCopyMode = ClipboardCopyModeEnum.DataAndRowHeaders
                     Me.RowDataGrid.ClipboardCopyMode = ClipboardCopyModeEnum.DataAndRowHeaders
                 Case TALBETOR.ClipboardCopyModeEnum.DataOnly
                     Me.DataGrid.ClipboardCopyMode = ClipboardCopyModeEnum.DataOnly
                     Me.RowDataGrid.ClipboardCopyMode = ClipboardCopyModeEnum.DataOnly
-                Case TALBETOR.ClipboardCopyModeEnum.ExcludeAll
+                Case TALBETOR.ClipboardCopyModeEnum.DataAndColumnHeaders
                     Me.DataGrid.ClipboardCopyMode = ClipboardCopyModeEnum.DataAndColumnHeaders
                     Me.RowDataGrid.ClipboardCopyMode = ClipboardCopyModeEnum.DataAndColumnHeaders
-                Case TALBETOR.ClipboardCopyModeEnum.None
+                Case TALBETOR.ClipboardCopyModeEnum.Unknown
                     Me.DataGrid.ClipboardCopyMode = ClipboardCopyModeEnum.None
                     Me.RowDataGrid.ClipboardCopyMode = ClipboardCopyModeEnum.None
                 ' Any other mode copies data only from the table grid, and data with row headers

@@ -188,7 +188,7 @@ Partial Public Class ucData
             If .DataSource IsNot Nothing AndAlso .Col > 0 And .Col <> _staticValue4 And CType(Me.NavigationBar.Panels(Me.NavigationBar.SelectedButtonIndex), System.Windows.Forms.Control).Name = "ColumnData" Then
                 ' Grid data tables get a layout object in the property editor. Other table types
                 ' are passed by name to ShowColumnDetails.
-                If _dataSettings.SelectedTable Is Nothing OrElse _dataSettings.SelectedTable.DataTableType = TALBETOR.DataTableTypeEnum.GridDataTable Then
+                If _dataSettings.SelectedTable Is Nothing OrElse _dataSettings.SelectedTable.DataTableType = TALBETOR.DataTableTypeEnum.SQLEditor Then
                     Dim column As New TALBETOR.GridColumnLayout
                     column.Caption = Me.DataGrid.Cols(Me.DataGrid.Col).Caption
                     column.Index = Me.DataGrid.Cols(Me.DataGrid.Col).Index
@@ -214,7 +214,7 @@ Partial Public Class ucData
     Private Sub ShowColumnDetails(ByVal ColumnIndex As Integer)
         With DataGrid
             If .DataSource IsNot Nothing AndAlso ColumnIndex > 0 And CType(Me.NavigationBar.Panels(Me.NavigationBar.SelectedButtonIndex), System.Windows.Forms.Control).Name = "ColumnData" Then
-                If _dataSettings.SelectedTable Is Nothing OrElse _dataSettings.SelectedTable.DataTableType = TALBETOR.DataTableTypeEnum.GridDataTable Then
+                If _dataSettings.SelectedTable Is Nothing OrElse _dataSettings.SelectedTable.DataTableType = TALBETOR.DataTableTypeEnum.SQLEditor Then
                     Dim column As New TALBETOR.GridColumnLayout
                     column.Caption = Me.DataGrid.Cols(ColumnIndex).Caption
                     column.Index = Me.DataGrid.Cols(ColumnIndex).Index

@@ -56,7 +56,7 @@ Partial Public Class ucData
 
             'Add current code book in combobox list
             With DT
-                .DataTableType = DataTableTypeEnum.CodeBook 'CodeBook 
+                .DataTableType = DataTableTypeEnum.Metadata 'CodeBook 
                 .DisplayName = DisplayModeGroup
                 .TableName = DisplayModeGroup
                 .DataSource = _dataSettings.DataSource

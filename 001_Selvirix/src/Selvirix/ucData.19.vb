@@ -16,7 +16,7 @@ Partial Public Class ucData
     ''' Handles the first filter button and searches the grid on the filter box text, using the
     ''' selected cell for context.
     ''' </summary>
-    Private Sub ApplyFirstFilter(sender As System.Object, e As EventArgs) Handles FirstFilterButton.Click
+    Private Sub ApplyFirstFilter(sender As System.Object, e As EventArgs) Handles BrowseButton.Click
         Try
             ' An empty filter box returns silently, before any selection check, so no message is
             ' shown.
@@ -53,7 +53,7 @@ Partial Public Class ucData
 
     End Sub
 
-    Private Sub ApplySecondFilter(sender As System.Object, e As EventArgs) Handles SecondFilterButton.Click
+    Private Sub ApplySecondFilter(sender As System.Object, e As EventArgs) Handles CancelButton.Click
         Try
             If FilterComboBox.Text = "" Then Exit Sub
             If DataGrid.Row < 1 Then

@@ -378,7 +378,7 @@ Partial Public Class ucData
         End If
     End Sub
 
-    Private Sub OnResetClick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdSearchRefresh.Click
+    Private Sub OnResetClick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ApplyButton.Click
         Dim strError As String
         Try
             Cursor = Cursors.WaitCursor
@@ -409,7 +409,7 @@ Partial Public Class ucData
         End Try
     End Sub
 
-    Private Sub ClearHighlights(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdHighlightAll.Click
+    Private Sub ClearHighlights(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ExportButton.Click
         Try
             Me.Cursor = Cursors.WaitCursor
             Dim i As Integer
@@ -445,7 +445,7 @@ Partial Public Class ucData
         End Try
     End Sub
 
-    Private Sub PickHighlightColor(ByVal sender As System.Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs) Handles ColorSelectionCmd.LinkClicked
+    Private Sub PickHighlightColor(ByVal sender As System.Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs) Handles HelpLinkLabel.LinkClicked
         Try
             ' The dialog opens with the colour the highlight style already has.
             ColorPicker.Color = DataGrid.Styles(StringTable.StringLookup.GetText(52933)).BackColor

@@ -317,6 +317,13 @@ Partial Public Class ucData
         End If
     End Sub
 
+    ''' <summary>
+    ''' Applies the text of the search box as a contains filter to the rows of the table grid.
+    ''' </summary>
+    Private Sub btnApplyFilter_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+        FilterRows(SearchBox.Text)
+    End Sub
+
     'Filter Data
     Private Sub FilterRows(ByVal nfilterPattern As String)
         Dim _Row, _Col, i As Integer

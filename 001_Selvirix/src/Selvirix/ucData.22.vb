@@ -11,7 +11,7 @@ Partial Public Class ucData
     ''' </summary>
     Private Sub LoadColumnSchemas()
         If _dataSettings.SelectedTable IsNot Nothing Then
-            If _dataSettings.SelectedTable.DataTableType <> DataTableTypeEnum.Table Then
+            If _dataSettings.SelectedTable.DataTableType <> DataTableTypeEnum.Connection Then
                 Return
             End If
             Dim schemaName As String = _dataSettings.SelectedTable.SchemaName
@@ -36,7 +36,7 @@ Partial Public Class ucData
 
                     ' Only ADO connections fill the detailed fields; other connection types get
                     ' just the four names above.
-                    If _dataSettings.DataSource.ConnectionType = ConnectionTypeEnum.ADO Then ' ADO
+                    If _dataSettings.DataSource.ConnectionType = ConnectionTypeEnum.OLE Then ' ADO
                         If Not IsDBNull(row("COLUMN_GUID")) Then
                             .ColumnGUID = row("COLUMN_GUID")
                         End If

@@ -12,7 +12,7 @@ Partial Public Class ucData
     ''' Each edited property is applied to the current grid column, DataGrid.Col. Any error is
     ''' recorded in LastError and shown in a message box instead of being rethrown.
     ''' </summary>
-    Private Sub HandleGridPropertyChanged(s As Object, ea As PropertyValueChangedEventArgs) Handles DataGrid.PropertyValueChanged
+    Private Sub HandleGridPropertyChanged(s As Object, ea As PropertyValueChangedEventArgs) Handles PropertyEditor.PropertyValueChanged
         Try
             Dim cLabel As String = ea.ChangedItem.Label
             Select Case cLabel
@@ -138,7 +138,7 @@ Partial Public Class ucData
             If DataGrid.DataSource Is Nothing Then
                 Exit Sub
             End If
-            If cDataTable.DataTableType = DataTableTypeEnum.CDataTable Then
+            If cDataTable.DataTableType = DataTableTypeEnum.Unknown Then
                 Exit Sub
             End If
 

@@ -99,10 +99,10 @@ Partial Public Class ucData
         Dim sCurrentTable As String = ""
 
         Select Case _dataSettings.DataSource.ConnectionType
-            Case ConnectionTypeEnum.ADODBConnection
+            Case ConnectionTypeEnum.OLE
                 'Store the Catalog, Schema and Table of the Layout Table
                 For aiLayout As Integer = _dataSettings.Layouts.Count - 1 To 0 Step -1
-                    If _dataSettings.Layouts(aiLayout).DataTableType = DataTableTypeEnum.Table Then
+                    If _dataSettings.Layouts(aiLayout).DataTableType = DataTableTypeEnum.Connection Then
                         sCurrentCatalog = _dataSettings.Layouts(aiLayout).Catalog
                         sCurrentSchema = _dataSettings.Layouts(aiLayout).Schema
                         sCurrentTable = _dataSettings.Layouts(aiLayout).Table
@@ -114,7 +114,7 @@ Partial Public Class ucData
                                          Where SchemaName = sCurrentSchema And TableName = sCurrentTable
 
                         If oResultSet.Count = 0 Then _dataSettings.Layouts.Remove(_dataSettings.Layouts(aiLayout))
-                    ElseIf _dataSettings.Layouts(aiLayout).DataTableType = DataTableTypeEnum.Parameter Then
+                    ElseIf _dataSettings.Layouts(aiLayout).DataTableType = DataTableTypeEnum.SQLEditor Then
                         _dataSettings.Layouts.Remove(_dataSettings.Layouts(aiLayout))
                     End If
                 Next
@@ -122,7 +122,7 @@ Partial Public Class ucData
             Case Else
 
                 For aiLayout As Integer = _dataSettings.Layouts.Count - 1 To 0 Step -1
-                    If _dataSettings.Layouts(aiLayout).DataTableType = DataTableTypeEnum.Table Then
+                    If _dataSettings.Layouts(aiLayout).DataTableType = DataTableTypeEnum.Connection Then
                         sCurrentCatalog = _dataSettings.Layouts(aiLayout).Catalog
                         sCurrentSchema = _dataSettings.Layouts(aiLayout).Schema
                         sCurrentTable = _dataSettings.Layouts(aiLayout).Table
@@ -133,7 +133,7 @@ Partial Public Class ucData
                                               Where CatalogName = sCurrentCatalog And SchemaName = sCurrentSchema And TableName = sCurrentTable
 
                         If oOLEDBResultSet.Count = 0 Then _dataSettings.Layouts.Remove(_dataSettings.Layouts(aiLayout))
-                    ElseIf _dataSettings.Layouts(aiLayout).DataTableType = DataTableTypeEnum.Parameter Then
+                    ElseIf _dataSettings.Layouts(aiLayout).DataTableType = DataTableTypeEnum.SQLEditor Then
                         _dataSettings.Layouts.Remove(_dataSettings.Layouts(aiLayout))
                     End If
                 Next
@@ -265,19 +265,19 @@ Partial Public Class ucData
             If _dataSettings Is Nothing = False Then
                 If _dataSettings.DataSource Is Nothing = False Then
                     Select Case _dataSettings.DataSource.DataSourceType
-                        Case DataSourceTypeEnum.ADOTable
+                        Case DataSourceTypeEnum.Access
                             DatabaseIconPictureBox.Image = My.Resources.database_A
-                        Case DataSourceTypeEnum.ExcelTable
+                        Case DataSourceTypeEnum.Excel
                             DatabaseIconPictureBox.Image = My.Resources.database_X
-                        Case DataSourceTypeEnum.ManualTable
+                        Case DataSourceTypeEnum.MySQL
                             DatabaseIconPictureBox.Image = My.Resources.database_M
-                        Case DataSourceTypeEnum.ODBCTable
+                        Case DataSourceTypeEnum.Oracle
                             DatabaseIconPictureBox.Image = My.Resources.database_O
-                        Case DataSourceTypeEnum.SQLServerTable
+                        Case DataSourceTypeEnum.SQLServer
                             DatabaseIconPictureBox.Image = My.Resources.database_S
-                        Case DataSourceTypeEnum.TextFile
+                        Case DataSourceTypeEnum.Text
                             DatabaseIconPictureBox.Image = My.Resources.database_T
-                        Case DataSourceTypeEnum.OLEDbTable
+                        Case DataSourceTypeEnum.ConnectString
                             DatabaseIconPictureBox.Image = My.Resources.database_C
                         Case Else
                             DatabaseIconPictureBox.Image = My.Resources.database_accept

@@ -248,43 +248,43 @@ Partial Public Class ucData
                 filter._schemaNameFilter = ""
                 filter._tableNameFilter = ""
                 Dim index As Integer
-                Dim schemaMatches As EnumerableRowCollection(Of TableKey(Of String, String))
+                Dim schemaMatches As EnumerableRowCollection(Of SchemaTableKey(Of String, String, String))
                 Dim qualifiedIndex As Integer
-                Dim qualifiedMatches As EnumerableRowCollection(Of TableKeyWithCatalog(Of String, String, String))
+                Dim qualifiedMatches As EnumerableRowCollection(Of QualifiedTableKey(Of String, String, String, String))
                 Dim connectionType As TALBETOR.ConnectionTypeEnum = _dataSettings.DataSource.ConnectionType
                 If connectionType = TALBETOR.ConnectionTypeEnum.Oracle Then
                     ' Walking the list from the end keeps the indexes of unvisited entries stable
                     ' when Remove shrinks it; a forward loop would skip the entry after each
                     ' removal.
                     For index = _dataSettings.Expressions.Count - 1 To 0 Step -1
-                        If _dataSettings.Expressions(index).DataTableType = TALBETOR.DataTableTypeEnum.Table Then
+                        If _dataSettings.Expressions(index).DataTableType = TALBETOR.DataTableTypeEnum.Connection Then
                             filter._catalogNameFilter = _dataSettings.Expressions(index).Catalog
                             filter._schemaNameFilter = _dataSettings.Expressions(index).Schema
                             filter._tableNameFilter = _dataSettings.Expressions(index).Table
                             ' Oracle matching uses a two-part key from ToTableIdentityPlain, while
                             ' other connection types use a three-part key that also carries the
                             ' catalog.
-                            schemaMatches = _dataSet.Tables(StringLookup.GetString(2310)).AsEnumerable().Select(New Func(Of DataRow, TableKey(Of String, String))(AddressOf ToTableIdentityPlain)).Where(New Func(Of TableKey(Of String, String), Boolean)(AddressOf filter.MatchSchemaTableRecord))
+                            schemaMatches = _dataSet.Tables(StringLookup.GetString(2310)).AsEnumerable().Select(New Func(Of DataRow, SchemaTableKey(Of String, String, String))(AddressOf ToTableIdentityPlain)).Where(New Func(Of SchemaTableKey(Of String, String, String), Boolean)(AddressOf filter.MatchSchemaTableRecord))
                             ' An entry is dropped only when no row of the lookup table matches its
                             ' key. _dataSet must already be loaded and hold that table.
                             If schemaMatches.Count() = 0 Then
                                 _dataSettings.Expressions.Remove(_dataSettings.Expressions(index))
                             End If
-                        ElseIf _dataSettings.Expressions(index).DataTableType = TALBETOR.DataTableTypeEnum.None Then
+                        ElseIf _dataSettings.Expressions(index).DataTableType = TALBETOR.DataTableTypeEnum.SQLEditor Then
                             _dataSettings.Expressions.Remove(_dataSettings.Expressions(index))
                         End If
                     Next
                 Else
                     For qualifiedIndex = _dataSettings.Expressions.Count - 1 To 0 Step -1
-                        If _dataSettings.Expressions(qualifiedIndex).DataTableType = TALBETOR.DataTableTypeEnum.Table Then
+                        If _dataSettings.Expressions(qualifiedIndex).DataTableType = TALBETOR.DataTableTypeEnum.Connection Then
                             filter._catalogNameFilter = _dataSettings.Expressions(qualifiedIndex).Catalog
                             filter._schemaNameFilter = _dataSettings.Expressions(qualifiedIndex).Schema
                             filter._tableNameFilter = _dataSettings.Expressions(qualifiedIndex).Table
-                            qualifiedMatches = _dataSet.Tables(StringLookup.GetString(2310)).AsEnumerable().Select(New Func(Of DataRow, TableKeyWithCatalog(Of String, String, String))(AddressOf ToQualifiedTableNameCopy)).Where(New Func(Of TableKeyWithCatalog(Of String, String, String), Boolean)(AddressOf filter.MatchQualifiedTableRecord))
+                            qualifiedMatches = _dataSet.Tables(StringLookup.GetString(2310)).AsEnumerable().Select(New Func(Of DataRow, QualifiedTableKey(Of String, String, String, String))(AddressOf ToQualifiedTableNameCopy)).Where(New Func(Of QualifiedTableKey(Of String, String, String, String), Boolean)(AddressOf filter.MatchQualifiedTableRecord))
                             If qualifiedMatches.Count() = 0 Then
                                 _dataSettings.Expressions.Remove(_dataSettings.Expressions(qualifiedIndex))
                             End If
-                        ElseIf _dataSettings.Expressions(qualifiedIndex).DataTableType = TALBETOR.DataTableTypeEnum.None Then
+                        ElseIf _dataSettings.Expressions(qualifiedIndex).DataTableType = TALBETOR.DataTableTypeEnum.SQLEditor Then
                             _dataSettings.Expressions.Remove(_dataSettings.Expressions(qualifiedIndex))
                         End If
                     Next
@@ -292,5 +292,21 @@ Partial Public Class ucData
             End If
         End If
     End Sub
+
+    ''' <summary>
+    ''' Key of a row of an Oracle table list (owner, table name, type), for the schema match in
+    ''' PruneMissingExpressions.
+    ''' </summary>
+    Private Function ToTableIdentityPlain(ByVal row As DataRow) As SchemaTableKey(Of String, String, String)
+        Return New SchemaTableKey(Of String, String, String)(Convert.ToString(row(0)), Convert.ToString(row(2)), Convert.ToString(row(1)))
+    End Function
+
+    ''' <summary>
+    ''' Key of a row of a table list (catalog, schema, table name, type), for the qualified match in
+    ''' PruneMissingExpressions.
+    ''' </summary>
+    Private Function ToQualifiedTableNameCopy(ByVal row As DataRow) As QualifiedTableKey(Of String, String, String, String)
+        Return New QualifiedTableKey(Of String, String, String, String)(Convert.ToString(row(0)), Convert.ToString(row(1)), Convert.ToString(row(3)), Convert.ToString(row(2)))
+    End Function
 End Class
 End Namespace

@@ -278,7 +278,7 @@ Partial Public Class ucData
                             ' `And` evaluates both sides, so HasColumn runs even for tables of
                             ' other types. For an internal table that already has the column, no
                             ' grid column is added.
-                            If _tableExpressions.DataTableType = DataTableTypeEnum.InternalTable And HasColumn(expr.Name) Then
+                            If _tableExpressions.DataTableType = DataTableTypeEnum.Metadata And HasColumn(expr.Name) Then
                                 bValue = False
                             End If
 

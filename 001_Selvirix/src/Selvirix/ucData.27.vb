@@ -107,9 +107,9 @@ Partial Public Class ucData
                 ' The table type of CDT decides the outcome. Time_Data leaves SelectedTable
                 ' unchanged, and any other type except Serial_Data clears it.
                 Select Case CDT.DataTableType
-                    Case DataTableTypeEnum.Serial_Data
+                    Case DataTableTypeEnum.Connection
                         _dataSettings.SelectedTable = CType(NavigationTree.SelectedNode.Tag, CDataTable)
-                    Case DataTableTypeEnum.Time_Data
+                    Case DataTableTypeEnum.Metadata
                     Case Else
                         _dataSettings.SelectedTable = Nothing
                 End Select

@@ -367,7 +367,7 @@ Partial Public Class ucData
     ''' Runs on every GotFocus of the row data control, so the field is set again each time the row
     ''' data area is entered.
     ''' </summary>
-    Private Sub SetRowDataFocus(sender As Object, e As System.EventArgs) Handles RowDataControl.GotFocus
+    Private Sub SetRowDataFocus(sender As Object, e As System.EventArgs) Handles RowDataGrid.GotFocus
         _focusedControl = DataFocusControlEnum.RowData
     End Sub
 End Class

@@ -112,7 +112,7 @@ Partial Public Class ucData
         sToolTip = sToolTip & FormResources.MainResources.GetString("RowCountLabel") & ": " & _col.TotalCount & Chr(13) & _col.DisplayName & ": "
 
         Select Case _dataSettings.TreeValueDisplayOption
-            Case TreeValueDisplayEnum.Percentage
+            Case TreeValueDisplayEnum.ValueWithPercentage
                 sToolTip = sToolTip & FormResources.MainResources.GetString("PercentageLabel") & Chr(13)
             Case Else
                 sToolTip = sToolTip & FormResources.MainResources.GetString("RowCountLabel") & Chr(13)
@@ -129,7 +129,7 @@ Partial Public Class ucData
                 ' throws InvalidCastException.
                 _val = n.Tag
                 Select Case _dataSettings.TreeValueDisplayOption
-                    Case TreeValueDisplayEnum.Percentage
+                    Case TreeValueDisplayEnum.ValueWithPercentage
                         ' Shows the share of all rows, to two decimals. For example, 25 of 200
                         ' gives 12.50%, with the symbol and separator taken from the current
                         ' culture.
@@ -181,6 +181,21 @@ Partial Public Class ucData
 
         CompleteTableNode(NavigationTree.SelectedNode)
 
+    End Sub
+
+    ''' <summary>
+    ''' Holds back the tree's painting while the child nodes of the table node are rebuilt.
+    ''' </summary>
+    Private Sub PrepareTableNode(ByVal tableNode As TreeNode)
+        NavigationTree.BeginUpdate()
+    End Sub
+
+    ''' <summary>
+    ''' Shows the rebuilt child nodes of the table node and lets the tree paint again.
+    ''' </summary>
+    Private Sub CompleteTableNode(ByVal tableNode As TreeNode)
+        tableNode.Expand()
+        NavigationTree.EndUpdate()
     End Sub
 
     ''' <summary>

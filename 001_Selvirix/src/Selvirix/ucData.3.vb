@@ -103,7 +103,7 @@ Partial Public Class ucData
 
         AddHandler _dataSettings.SetRowDataWordWrap, AddressOf SetRowDataWordWrap
 
-        AddHandler _dataSettings.SetHideRowDataNullValues, AddressOf HideNullRowDataChanged
+        AddHandler _dataSettings.SetHideRowDataNullValues, AddressOf ApplyRowVisibility
 
         AddHandler _dataSettings.SetClipboardCopyMode, AddressOf SetClipboardCopyMode
 
@@ -119,7 +119,7 @@ Partial Public Class ucData
             .AllowDelete = False
             .AllowResizing = AllowResizingEnum.Both
             .AutoClipboard = True
-            .ClipboardCopyMode = ClipboardCopyModeEnum.DataOnly
+            .ClipboardCopyMode = C1.Win.C1FlexGrid.ClipboardCopyModeEnum.DataOnly
             .VisualStyle = C1.Win.C1FlexGrid.VisualStyle.Office2007Blue
             .ShowThemedHeaders = CType(4, ShowThemedHeadersEnum)
             .SubtotalPosition = SubtotalPositionEnum.BelowData
@@ -157,7 +157,7 @@ Partial Public Class ucData
             .AllowResizing = AllowResizingEnum.Both
             .AutoClipboard = True
             ' Copies from the row grid include row headers, while the table grid copies data only.
-            .ClipboardCopyMode = ClipboardCopyModeEnum.DataAndRowHeaders
+            .ClipboardCopyMode = C1.Win.C1FlexGrid.ClipboardCopyModeEnum.DataAndRowHeaders
         End With
 
         PropertyEditor.ViewForeColor = Color.FromArgb(0, 0, 1)
@@ -191,11 +191,11 @@ Partial Public Class ucData
             ' The stored splitter distance starts from the current layout, not a fixed number.
             .TreeSplitDistance = MainSplitContainer.SplitterDistance
 
-            .TreeValueDisplayOption = TALBETOR.TreeValueDisplayEnum.NAME
+            .TreeValueDisplayOption = TALBETOR.TreeValueDisplayEnum.ValueOnly
             .DataTreeAutoExpandCols = False
-            .DataTreeColSortParam = TALBETOR.DataTreeColSortParamEnum.ORDINAL_POSITION
-            .DataTreeSortCols = TALBETOR.SortDirectionEnum.ASCENDING
-            .DataTreeSortValues = TALBETOR.SortDirectionEnum.ASCENDING
+            .DataTreeColSortParam = TALBETOR.DataTreeColSortParamEnum.Position
+            .DataTreeSortCols = TALBETOR.SortDirectionEnum.Ascending
+            .DataTreeSortValues = TALBETOR.SortDirectionEnum.Ascending
             .DataTreeDateOnly = False
 
             .DataLoadManual = False
@@ -237,7 +237,7 @@ Partial Public Class ucData
         _toolTip = New System.Windows.Forms.ToolTip(_components)
 
         ' The navigation tree is reset only in Control mode. In other modes it keeps its nodes.
-        If _dataSettings.DataControlMode = TALBETOR.DataSourceModeEnum.Control Then
+        If _dataSettings.DataControlMode = TALBETOR.DataSourceModeEnum.Internal Then
 
             Me.SwitchView("Data")
             DataSourcesControl.DataSourceMode = _dataSettings.DataControlMode

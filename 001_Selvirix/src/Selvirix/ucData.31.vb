@@ -223,7 +223,7 @@ Partial Public Class ucData
                         End If
                     Next
 
-                    ActivateSQL(Nothing, Nothing)
+                    txtSearchTables_TextChanged(Nothing, Nothing)
                     ' Suppressed only after running, so Enter still inserts a newline whenever
                     ' execution is declined.
                     e.SuppressKeyPress = True

@@ -15,7 +15,7 @@ Partial Public Class ucData
             DS = _dataSettings.DataSource
             Retval = FormResources.MainResources.GetString("PROM_DATASRC_DATASRCTYPE") & ": " & DS.DataSourceTypeName & vbCrLf
             ' The connection type is shown only for system-function sources.
-            If DS.DataSourceType = DataSourceTypeEnum.System_Function Then
+            If DS.DataSourceType = DataSourceTypeEnum.ConnectString Then
                 Retval = Retval & FormResources.MainResources.GetString("PROM_DATASRC_FUNCTIONTYPE") & ": " & DS.ConnectionType.ToString & vbCrLf
             End If
 
@@ -43,7 +43,7 @@ Partial Public Class ucData
                         Retval = Retval & FormResources.MainResources.GetString("PROM_USERNAME") & ": " & DSS.Username
                     End If
                     DSS = Nothing
-                Case DataSourceTypeEnum.CSV, DataSourceTypeEnum.TxtTab
+                Case DataSourceTypeEnum.Text
                     Dim DSS As CDataSourceFile
 
                     DSS = _dataSettings.DataSource.DataSourceSettings
@@ -79,7 +79,7 @@ Partial Public Class ucData
                         Retval = Retval & FormResources.MainResources.GetString("PROM_USERNAME") & ": " & DSS.Username
                     End If
                     DSS = Nothing
-                Case DataSourceTypeEnum.MSSQL
+                Case DataSourceTypeEnum.SQLServer
                     Dim DSS As CDataSourceSQL
 
                     DSS = _dataSettings.DataSource.DataSourceSettings
@@ -93,7 +93,7 @@ Partial Public Class ucData
                         Retval = Retval & FormResources.MainResources.GetString("PROM_USERNAME") & ": " & DSS.Username
                     End If
                     DSS = Nothing
-                Case DataSourceTypeEnum.XBaseFile
+                Case DataSourceTypeEnum.Dbase
                     Dim DSS As CDataSourceFile
 
                     DSS = _dataSettings.DataSource.DataSourceSettings

@@ -52,7 +52,7 @@ Partial Public Class ucData
             ' If a key is missing from the image list, the lookup returns Nothing and the button
             ' shows no image.
             nTb = New ToolStripButton(FormResources.MainResources.GetString("AutoSaveButton"), _
-                    FormResources.ImageResources.imgStd16.Images("AutoSave"), AddressOf cAutoSave)
+                    FormResources.ImageResources.imgStd16.Images("AutoSave"), AddressOf txtSearchTables_TextChanged)
             nTb.ToolTipText = FormResources.MainResources.GetString("AutoSaveHint")
             ' This is the only button that shows both image and text. The others are image-only
             ' and rely on their tooltips.
@@ -61,7 +61,7 @@ Partial Public Class ucData
             Dim x0 As Integer = .Items.Add(New ToolStripSeparator)
 
             nTb = New ToolStripButton(FormResources.MainResources.GetString("Home"), _
-                FormResources.ImageResources.imgStd16.Images("Home"), AddressOf cHome)
+                FormResources.ImageResources.imgStd16.Images("Home"), AddressOf btnSqlNext_Click)
             ' A Name lets this button be found later through Items("Home"). Buttons without a Name
             ' can only be reached by position.
             nTb.Name = "Home"
@@ -70,7 +70,7 @@ Partial Public Class ucData
             Dim x1 As Integer = .Items.Add(nTb)
 
             nTb = New ToolStripButton(FormResources.MainResources.GetString("ToolbarBack"), _
-                FormResources.ImageResources.imgStd16.Images("Back"), AddressOf cPrevious)
+                FormResources.ImageResources.imgStd16.Images("Back"), AddressOf btnSqlBack_Click)
             nTb.Name = "Back"
             nTb.ToolTipText = FormResources.MainResources.GetString("BackHint")
             nTb.DisplayStyle = ToolStripItemDisplayStyle.Image
@@ -87,19 +87,19 @@ Partial Public Class ucData
             Dim xy As Integer = .Items.Add(New ToolStripSeparator)
 
             nTb = New ToolStripButton(FormResources.MainResources.GetString("ToolbarCommand1"), _
-                FormResources.ImageResources.imgStd16.Images("Command1"), AddressOf cCommand1)
+                FormResources.ImageResources.imgStd16.Images("Command1"), AddressOf ctlmnuCopy_SQL_Click)
             nTb.ToolTipText = FormResources.MainResources.GetString("Command1Hint")
             nTb.DisplayStyle = ToolStripItemDisplayStyle.Image
             Dim x3 As Integer = .Items.Add(nTb)
 
             nTb = New ToolStripButton(FormResources.MainResources.GetString("Command2"), _
-                FormResources.ImageResources.imgStd16.Images("Command2"), AddressOf cCommand2)
+                FormResources.ImageResources.imgStd16.Images("Command2"), AddressOf ctlmnuPaste_SQL_Click)
             nTb.ToolTipText = FormResources.MainResources.GetString("Command2Hint")
             nTb.DisplayStyle = ToolStripItemDisplayStyle.Image
             Dim x7 As Integer = .Items.Add(nTb)
 
             nTb = New ToolStripButton(FormResources.MainResources.GetString("Command3"), _
-                FormResources.ImageResources.imgStd16.Images("Command3"), AddressOf cCommand3)
+                FormResources.ImageResources.imgStd16.Images("Command3"), AddressOf tlbSearholder_ButtonClick)
             nTb.ToolTipText = FormResources.MainResources.GetString("Command3Hint")
             nTb.DisplayStyle = ToolStripItemDisplayStyle.Image
             .Items.Add(nTb)
@@ -176,7 +176,7 @@ Partial Public Class ucData
             nTb.DisplayStyle = ToolStripItemDisplayStyle.Image
             Dim x2 As Integer = .Items.Add(nTb)
             nTb = New ToolStripButton(FormResources.MainResources.GetString("ProfileAction"), _
-                FormResources.ImageResources.imgStd16.Images("ProfileActionImage"), AddressOf cProfileAction)
+                FormResources.ImageResources.imgStd16.Images("ProfileActionImage"), AddressOf SortDataTree_Click)
             nTb.ToolTipText = FormResources.MainResources.GetString("ProfileAction")
             nTb.DisplayStyle = ToolStripItemDisplayStyle.Image
             .Items.Add(nTb)

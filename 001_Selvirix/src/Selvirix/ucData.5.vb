@@ -41,8 +41,8 @@ Partial Public Class ucData
             pnlView.Button.Text = FormResources.MainResources.GetString("pnlDataTimeline")
             pnlView.Button.Image = FormResources.ImageResources.img24.Images("img_Timeline")
             pnlView.Button.SmallImage = FormResources.ImageResources.img16.Images("img_Timeline")
-            pnlView.Controls.Add(Me.ucTimeline)
-            Me.ucTimeline.Dock = DockStyle.Fill
+            pnlView.Controls.Add(Me.PanelData)
+            Me.PanelData.Dock = DockStyle.Fill
             idx = .Panels.Add(pnlView)
 
             pnlView = New C1.Win.C1Command.C1NavBarPanel
@@ -68,8 +68,8 @@ Partial Public Class ucData
             pnlView.Button.Text = FormResources.MainResources.GetString("pnlDataPictureView")
             pnlView.Button.Image = FormResources.ImageResources.imgStd32.Images("imgImage")
             pnlView.Button.SmallImage = FormResources.ImageResources.imgStd16.Images("imgImage")
-            pnlView.Controls.Add(Me.ucDataPicture)
-            Me.ucDataPicture.Dock = DockStyle.Fill
+            pnlView.Controls.Add(Me.GridPanel)
+            Me.GridPanel.Dock = DockStyle.Fill
             .Panels.Add(pnlView)
 
             ' Only one button is stacked, so the other panels show as small buttons. That is why
@@ -106,7 +106,7 @@ Partial Public Class ucData
             .Items.Add(b)
         End With
 
-        With Me.tstSettings
+        With Me.ToolStrip_Data_Structure
             Dim b As ToolStripButton = New ToolStripButton(FormResources.MainResources.GetString("cmdExpressionAdd"), FormResources.ImageResources.imgStd16.Images("imgExpressionAdd"), AddressOf AddExpression)
             b.ToolTipText = FormResources.MainResources.GetString("cmdExpressionAdd")
             b.DisplayStyle = ToolStripItemDisplayStyle.Image
@@ -209,11 +209,11 @@ Partial Public Class ucData
         _dataSettings = New TALBETOR.DataSettings
         With _dataSettings
             .SelectedTable = Nothing
-            .TreeValueDisplayOption = TALBETOR.TreeValueDisplayEnum.Value
+            .TreeValueDisplayOption = TALBETOR.TreeValueDisplayEnum.ValueOnly
             .DataTreeAutoExpandCols = False
-            .DataTreeColSortParam = TALBETOR.DataTreeColSortParamEnum.ColumnName
-            .DataTreeSortCols = TALBETOR.SortDirectionEnum.None
-            .DataTreeSortValues = TALBETOR.SortDirectionEnum.None
+            .DataTreeColSortParam = TALBETOR.DataTreeColSortParamEnum.Name
+            .DataTreeSortCols = TALBETOR.SortDirectionEnum.Ascending
+            .DataTreeSortValues = TALBETOR.SortDirectionEnum.Ascending
             .DataTreeDateOnly = False
             .DataLoadManual = False
             .AutoSizeColumnsOnLoad = False
@@ -232,7 +232,7 @@ Partial Public Class ucData
         _isColumnsVisible = False
         ' DataControlMode is not assigned above, so this branch depends only on the default that
         ' DataSettings starts with.
-        If _dataSettings.DataControlMode = TALBETOR.DataSourceModeEnum.Database Then
+        If _dataSettings.DataControlMode = TALBETOR.DataSourceModeEnum.Internal Then
             Me.DataSourcesControl.DataSourceMode = _dataSettings.DataControlMode
             Me.NavigationTree.Nodes.Clear()
             ' With HideSelection on, the selected node is not highlighted while the tree does not

@@ -62,6 +62,15 @@ Partial Public Class ucData
         End Get
     End Property
 
+    ''' <summary>
+    ''' True when a table is selected and its data is not being loaded any more.
+    ''' </summary>
+    Friend ReadOnly Property IsLoaded As Boolean
+        Get
+            Return HasSelectedTable AndAlso Not IsLoading
+        End Get
+    End Property
+
     Friend ReadOnly Property IsDetailPanelActive As Boolean
         Get
             ' The data sources view takes precedence: while it is visible the detail panel is
@@ -77,8 +86,8 @@ Partial Public Class ucData
     Friend Property IsSourceValid As Boolean
         Get
             If (Me.DataSourcesControl IsNot Nothing) Then
-                If (Me.DataSourcesControl.Item(True) IsNot Nothing) Then
-                    If (Me.DataSourcesControl.Item(True).Valid = True) Then
+                If (Me.DataSourcesControl.DataSource(True) IsNot Nothing) Then
+                    If (Me.DataSourcesControl.DataSource(True).Valid = True) Then
                         ' Reading this property overwrites the stored flag whenever a source item
                         ' exists; with no item it returns whatever was last stored or set.
                         _isDataLoading = True '//is valid when query then try bulk, just need to select file
@@ -245,7 +254,7 @@ Partial Public Class ucData
 
                 ' In data mode with no source the tree panel is hidden and only the query view is
                 ' shown.
-                If (Me._dataSettings.DataControlMode = DataSourceModeEnum.DataControlModeData) Then
+                If (Me._dataSettings.DataControlMode = DataSourceModeEnum.External) Then
                     Me.MainSplitContainer.Panel1Collapsed = True
 
                     SwitchView("Select Query")
@@ -264,7 +273,7 @@ Partial Public Class ucData
             End If
 
             ' A SQL query source never uses the tree; the panel stays collapsed.
-            If (Me._dataSettings.DataSource.DataSourceType = DataSourceTypeEnum.SourceIsSQLQuery) Then '//SQL do the old text manual method and not the callback method
+            If (Me._dataSettings.DataSource.DataSourceType = DataSourceTypeEnum.Freehand) Then '//SQL do the old text manual method and not the callback method
                 Me.MainSplitContainer.Panel1Collapsed = True
 
                 SwitchView("Data Source Is SQL Query")
@@ -274,10 +283,10 @@ Partial Public Class ucData
                 ' Sets the opening and closing identifier quotes for the connection type; any
                 ' other type keeps the quotes from the previous source.
                 Select Case Me._dataSettings.DataSource.ConnectionType
-                    Case ConnectionTypeEnum.SQLServer, ConnectionTypeEnum.SQLServerCE   '//SQL Server
+                    Case ConnectionTypeEnum.SQLServer   '//SQL Server
                         _catalogColumn = "["
                         _columnKeyName = "]"
-                    Case ConnectionTypeEnum.OleDB  '//also stores Access files so can be [ or `
+                    Case ConnectionTypeEnum.OLE  '//also stores Access files so can be [ or `
                         _catalogColumn = "`"
                         _columnKeyName = "`"
                     Case ConnectionTypeEnum.Oracle
@@ -285,9 +294,9 @@ Partial Public Class ucData
                         _columnKeyName = ""
                 End Select
 
-                Me.DataSourcesControl.Item(True) = Me._dataSettings.DataSource
+                Me.DataSourcesControl.DataSource(True) = Me._dataSettings.DataSource
                 Me.MainSplitContainer.Panel1Collapsed = False
-                If (Me._dataSettings.DataControlMode = DataSourceModeEnum.DataControlModeData) Then  '//schema should not callout for connection string change use schemastructure for that, rather when connstring change let user change tables
+                If (Me._dataSettings.DataControlMode = DataSourceModeEnum.External) Then  '//schema should not callout for connection string change use schemastructure for that, rather when connstring change let user change tables
                     ' _findStatusText holds the connection string the tree was last built from;
                     ' the tree is rebuilt only when it differs.
                     If (Me._dataSettings.DataSource.ConnectString <> _findStatusText) Then

@@ -144,20 +144,20 @@ Partial Public Class ucData
         If (Me._focusedControl = DataFocusControlEnum.RowData) And (Me.NavigationBar.Panels(Me.NavigationBar.SelectedButtonIndex).Name = StringLookup.GetString(26169)) Then
             ' The dialog's resources are assigned only the first time; a value that is already set
             ' is kept.
-            If ExportDialog.FormResources Is Nothing Then
-                ExportDialog.FormResources = Me.FormResources
+            If My.Forms.frmExport.FormResources Is Nothing Then
+                My.Forms.frmExport.FormResources = Me.FormResources
             End If
-            ExportDialog.FlexGrid = Me.RowDataGrid
-            ExportDialog.ExportMode = StringLookup.GetString(6927)
-            ExportDialog.ShowDialog()
+            My.Forms.frmExport.Grid = Me.RowDataGrid
+            My.Forms.frmExport.ExportMode = StringLookup.GetString(6927)
+            My.Forms.frmExport.ShowDialog()
         Else
             If Me.DataGrid.Visible = True Then
-                If ExportDialog.FormResources Is Nothing Then
-                    ExportDialog.FormResources = Me.FormResources
+                If My.Forms.frmExport.FormResources Is Nothing Then
+                    My.Forms.frmExport.FormResources = Me.FormResources
                 End If
-                ExportDialog.FlexGrid = Me.DataGrid
-                ExportDialog.ExportMode = StringLookup.GetString(6927)
-                Dim DialogResult As DialogResult = ExportDialog.ShowDialog
+                My.Forms.frmExport.Grid = Me.DataGrid
+                My.Forms.frmExport.ExportMode = StringLookup.GetString(6927)
+                Dim DialogResult As DialogResult = My.Forms.frmExport.ShowDialog
             Else
                 MessageBox.Show(Me.FormResources.MainResources.GetString(StringLookup.GetString(1508)), Me.FormResources.MainResources.GetString(StringLookup.GetString(1541)), MessageBoxButtons.OK, MessageBoxIcon.Asterisk)
             End If
@@ -168,20 +168,20 @@ Partial Public Class ucData
     Friend Sub ExportGridViewResult()
 
         If (Me._focusedControl = DataFocusControlEnum.RowData) And (Me.NavigationBar.Panels(Me.NavigationBar.SelectedButtonIndex).Name = StringLookup.GetString(26169)) Then
-            If ExportDialog.FormResources Is Nothing Then
-                ExportDialog.FormResources = Me.FormResources
+            If My.Forms.frmExport.FormResources Is Nothing Then
+                My.Forms.frmExport.FormResources = Me.FormResources
             End If
-            ExportDialog.FlexGrid = Me.RowDataGrid
-            ExportDialog.ExportMode = StringLookup.GetString(6938)
-            Dim DialogResult As DialogResult = ExportDialog.ShowDialog
+            My.Forms.frmExport.Grid = Me.RowDataGrid
+            My.Forms.frmExport.ExportMode = StringLookup.GetString(6938)
+            Dim DialogResult As DialogResult = My.Forms.frmExport.ShowDialog
         Else
             If Me.DataGrid.Visible = True Then
-                If ExportDialog.FormResources Is Nothing Then
-                    ExportDialog.FormResources = Me.FormResources
+                If My.Forms.frmExport.FormResources Is Nothing Then
+                    My.Forms.frmExport.FormResources = Me.FormResources
                 End If
-                ExportDialog.FlexGrid = Me.DataGrid
-                ExportDialog.ExportMode = StringLookup.GetString(6938)
-                Dim DialogResult As DialogResult = ExportDialog.ShowDialog
+                My.Forms.frmExport.Grid = Me.DataGrid
+                My.Forms.frmExport.ExportMode = StringLookup.GetString(6938)
+                Dim DialogResult As DialogResult = My.Forms.frmExport.ShowDialog
             Else
                 Dim DialogResult As DialogResult = MessageBox.Show(Me.FormResources.MainResources.GetString(StringLookup.GetString(1508)), Me.FormResources.MainResources.GetString(StringLookup.GetString(1541)), MessageBoxButtons.OK, MessageBoxIcon.Asterisk)
             End If
@@ -192,20 +192,20 @@ Partial Public Class ucData
     Friend Sub ExportGridCells()
 
         If (Me._focusedControl = DataFocusControlEnum.RowData) And (Me.NavigationBar.Panels(Me.NavigationBar.SelectedButtonIndex).Name = StringLookup.GetString(26169)) Then
-            If ExportDialog.FormResources Is Nothing Then
-                ExportDialog.FormResources = Me.FormResources
+            If My.Forms.frmExport.FormResources Is Nothing Then
+                My.Forms.frmExport.FormResources = Me.FormResources
             End If
-            ExportDialog.FlexGrid = Me.RowDataGrid
-            ExportDialog.ExportMode = StringLookup.GetString(6953)
-            Dim DialogResult As DialogResult = ExportDialog.ShowDialog
+            My.Forms.frmExport.Grid = Me.RowDataGrid
+            My.Forms.frmExport.ExportMode = StringLookup.GetString(6953)
+            Dim DialogResult As DialogResult = My.Forms.frmExport.ShowDialog
         Else
             If Me.DataGrid.Visible = True Then
-                If ExportDialog.FormResources Is Nothing Then
-                    ExportDialog.FormResources = Me.FormResources
+                If My.Forms.frmExport.FormResources Is Nothing Then
+                    My.Forms.frmExport.FormResources = Me.FormResources
                 End If
-                ExportDialog.FlexGrid = Me.DataGrid
-                ExportDialog.ExportMode = StringLookup.GetString(6953)
-                ExportDialog.ShowDialog()
+                My.Forms.frmExport.Grid = Me.DataGrid
+                My.Forms.frmExport.ExportMode = StringLookup.GetString(6953)
+                My.Forms.frmExport.ShowDialog()
             Else
                 Dim DialogResult As DialogResult = MessageBox.Show(Me.FormResources.MainResources.GetString(StringLookup.GetString(1508)), Me.FormResources.MainResources.GetString(StringLookup.GetString(1541)), MessageBoxButtons.OK, MessageBoxIcon.Asterisk)
             End If
@@ -220,8 +220,8 @@ Partial Public Class ucData
     Friend Sub ExportTableDataSet()
 
         If (Me._focusedControl = DataFocusControlEnum.RowData) And (Me.NavigationBar.Panels(Me.NavigationBar.SelectedButtonIndex).Name = StringLookup.GetString(26169)) Then
-            If ExportDialog.FormResources Is Nothing Then
-                ExportDialog.FormResources = Me.FormResources
+            If My.Forms.frmExport.FormResources Is Nothing Then
+                My.Forms.frmExport.FormResources = Me.FormResources
             End If
 
             Dim rowDataTable As DataTable
@@ -253,20 +253,20 @@ Partial Public Class ucData
             ' lookup suffix.
             rowDataTable.TableName = Me._dataSettings.SelectedTable.TableName & StringLookup.GetString(26169)
 
-            ExportDialog.DataTable = rowDataTable
-            ExportDialog.ExportMode = StringLookup.GetString(6962)
-            Dim DialogResult As DialogResult = ExportDialog.ShowDialog
+            My.Forms.frmExport.ExportTable = rowDataTable
+            My.Forms.frmExport.ExportMode = StringLookup.GetString(6962)
+            Dim DialogResult As DialogResult = My.Forms.frmExport.ShowDialog
         Else
 
             If Me.DataGrid.Visible = True Then
-                If ExportDialog.FormResources Is Nothing Then
-                    ExportDialog.FormResources = Me.FormResources
+                If My.Forms.frmExport.FormResources Is Nothing Then
+                    My.Forms.frmExport.FormResources = Me.FormResources
                 End If
 
                 ' The main-grid branch exports FilteredTable rather than the grid itself.
-                ExportDialog.DataTable = Me.FilteredTable
-                ExportDialog.ExportMode = StringLookup.GetString(6962)
-                ExportDialog.ShowDialog()
+                My.Forms.frmExport.ExportTable = Me.FilteredTable
+                My.Forms.frmExport.ExportMode = StringLookup.GetString(6962)
+                My.Forms.frmExport.ShowDialog()
             Else
                 Dim DialogResult As DialogResult = MessageBox.Show(Me.FormResources.MainResources.GetString(StringLookup.GetString(1508)), Me.FormResources.MainResources.GetString(StringLookup.GetString(1541)), MessageBoxButtons.OK, MessageBoxIcon.Asterisk)
             End If

@@ -24,7 +24,7 @@ Partial Public Class ucData
         ' restored query replaces this table further down.
         _dataSettings.SQLEditor.DataSource = _dataSettings.DataSource
         _dataSettings.SQLEditor.TableData = New TALBETOR.CDataTable(TALBETOR.DataSettings.SQL, _dataSettings.DataSource)
-        _dataSettings.SQLEditor.TableData.DataTableType = TALBETOR.DataTableTypeEnum.Table
+        _dataSettings.SQLEditor.TableData.DataTableType = TALBETOR.DataTableTypeEnum.SQLEditor
         _dataSettings.SQLEditor.TableData.DisplayName = _dataSettings.DataSource.DisplayName
         _dataSettings.SQLEditor.UpdateLineFeeds()
         _dataSet = TALBETOR.DataUtils.GetBasicSchemaCollections(_dataSettings.DataSource)
@@ -41,7 +41,7 @@ Partial Public Class ucData
                     Case "Schema", "Collection"
                         ' Schema and Collection entries are hidden for text and XML file sources.
                         Select Case ActiveSource.DataSourceType
-                            Case TALBETOR.DataSourceTypeEnum.TextFile, TALBETOR.DataSourceTypeEnum.XMLFile : lData = False
+                            Case TALBETOR.DataSourceTypeEnum.Text, TALBETOR.DataSourceTypeEnum.XML : lData = False
                         End Select
                 End Select
                 If lData Then
@@ -60,8 +60,8 @@ Partial Public Class ucData
                 ' SQL Server, whether direct or through ODBC, uses the union tree, OLEDB uses the
                 ' schema tree, and everything else uses the catalogue tree.
                 Select Case _dataSettings.DataSource.ConnectionType
-                    Case TALBETOR.ConnectionTypeEnum.SQLClient : BuildUnionSchemaTree(dtSource, nodeAux)
-                    Case TALBETOR.ConnectionTypeEnum.OLEDB : BuildSchemaTree(dtSource, nodeAux)
+                    Case TALBETOR.ConnectionTypeEnum.SQLServer : BuildUnionSchemaTree(dtSource, nodeAux)
+                    Case TALBETOR.ConnectionTypeEnum.OLE : BuildSchemaTree(dtSource, nodeAux)
                     Case TALBETOR.ConnectionTypeEnum.ODBC
                         Select Case _dataSettings.DataSource.DatabaseType
                             Case TALBETOR.DatabaseTypeEnum.SQLServer : BuildUnionSchemaTree(dtSource, nodeAux)
@@ -96,21 +96,21 @@ Partial Public Class ucData
                 ' Add stores the key as the node Name, so XML tables are searched under MINE/YOUR,
                 ' tables under CATALOGUE, and queries are reloaded into the AUX editor.
                 Select Case _dataSettings.SelectedTable.DataTableType
-                    Case TALBETOR.DataTableTypeEnum.XML
+                    Case TALBETOR.DataTableTypeEnum.Metadata
                         For Each nodeAux In ndData.Nodes
                             If nodeAux.Name = "MINE/YOUR" Then
                                 lValid = SelectTableNode(_dataSettings.SelectedTable, nodeAux)
                                 Exit For
                             End If
                         Next
-                    Case TALBETOR.DataTableTypeEnum.Table
+                    Case TALBETOR.DataTableTypeEnum.Connection
                         For Each nodeAux In ndData.Nodes
                             If nodeAux.Name = "CATALOGUE" Then
                                 lValid = SelectTableNode(_dataSettings.SelectedTable, nodeAux)
                                 Exit For
                             End If
                         Next
-                    Case TALBETOR.DataTableTypeEnum.Query
+                    Case TALBETOR.DataTableTypeEnum.SQLEditor
                         For Each nodeAux In ndData.Nodes
                             If nodeAux.Name = "AUX" Then
                                 DirectCast(nodeAux.Tag, TALBETOR.CSQLEditor).TableData = _dataSettings.SelectedTable
@@ -136,6 +136,13 @@ Partial Public Class ucData
             End If
             UpdateSourceView(True)
         End If
+    End Sub
+
+    ''' <summary>
+    ''' Shows the SQL editor view for the query node, with the query already in the editor box.
+    ''' </summary>
+    Private Sub NBChangeQueryButton(ByVal sender As Object, ByVal e As System.EventArgs)
+        SwitchView("WK_DataEditor")
     End Sub
 
 End Class

@@ -191,7 +191,7 @@ Partial Public Class ucData
             Case "WK_DataControl"
                 ' In this mode the view shows an explanatory text and keeps the source panel
                 ' hidden. Otherwise it shows the source panel and leaves DescriptionBox unchanged.
-                If _dataSettings.DataControlMode = DataSourceModeEnum.DT_DB_Oper_Btns_Enabled Then
+                If _dataSettings.DataControlMode = DataSourceModeEnum.External Then
                     SourcePanel.Visible = False
                     ContentPanel.Visible = True
                     DescriptionBox.Top = _staticValue3

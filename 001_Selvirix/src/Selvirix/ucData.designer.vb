@@ -714,7 +714,7 @@ Partial Class ucData
                     Or System.Windows.Forms.AnchorStyles.Left) _
                     Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
         Me.DataSourcesControl.AutoScroll = True
-        Me.DataSourcesControl.DataSourceMode = TALBETOR.DataSourceModeEnum.NoEdit
+        Me.DataSourcesControl.DataSourceMode = TALBETOR.DataSourceModeEnum.External
         Me.DataSourcesControl.Location = New System.Drawing.Point(0, 57)
         Me.DataSourcesControl.Name = "ucDataSources1"
         Me.DataSourcesControl.Size = New System.Drawing.Size(396, 206)

@@ -38,7 +38,7 @@ Partial Public Class ucData
     ''' ByRef lets this constructor reassign the caller's variable, but it never does. Defaults to
     ''' trace-portal mode with table restore off.
     ''' </summary>
-    Public Sub New(ByRef oFormResources As CFormResources, Optional ByVal DataSourceMode As DataSourceModeEnum = DataSourceModeEnum.ConnectionMode_TracePortal, Optional ByVal RestoreSelectedTableMode As Boolean = False)
+    Public Sub New(ByRef oFormResources As CFormResources, Optional ByVal DataSourceMode As DataSourceModeEnum = DataSourceModeEnum.Internal, Optional ByVal RestoreSelectedTableMode As Boolean = False)
         MyBase.New()
 
         'This call is required by the Windows Form Designer.
@@ -83,6 +83,13 @@ Partial Public Class ucData
     Private _components As System.ComponentModel.IContainer
 
     Friend WithEvents DataSourcesControl As ucDataSources
+    Friend WithEvents PanelData As System.Windows.Forms.TableLayoutPanel
+    Friend WithEvents Label_dtDictionaryDefinition As System.Windows.Forms.Label
+    Friend WithEvents Label_dtDictionaryDataType As System.Windows.Forms.Label
+    Friend WithEvents Label_dtDictionaryReference As System.Windows.Forms.Label
+    Friend WithEvents ToolStrip_Data_Structure As System.Windows.Forms.ToolStrip
+    Friend WithEvents GridPanel As System.Windows.Forms.Panel
+    Friend WithEvents ucTablesTreebase As System.Windows.Forms.TextBox
 
 #End Region
 
@@ -144,6 +151,56 @@ Partial Public Class ucData
     Private _displayNameChanged As DataSourceHandler
     Private _expressionChangedHandler As ExpressionChangedHandler
     Private _profileChangedHandler As DataSettingsHandler
+
+    ''' <summary>
+    ''' The events over the handler fields above; the fields are invoked by hand where the events
+    ''' are raised. DataSourceChanged and RefreshRibbon share one field, so both are raised by the
+    ''' same call.
+    ''' </summary>
+    Friend Custom Event DataSourceChanged As DataSourceChangedHandler
+        AddHandler(ByVal value As DataSourceChangedHandler)
+            _dataSourceChangedHandler = CType(System.Delegate.Combine(_dataSourceChangedHandler, value), DataSourceChangedHandler)
+        End AddHandler
+        RemoveHandler(ByVal value As DataSourceChangedHandler)
+            _dataSourceChangedHandler = CType(System.Delegate.Remove(_dataSourceChangedHandler, value), DataSourceChangedHandler)
+        End RemoveHandler
+        RaiseEvent(ByVal sender As Object, ByVal e As System.EventArgs)
+            If _dataSourceChangedHandler IsNot Nothing Then _dataSourceChangedHandler.Invoke(sender, e)
+        End RaiseEvent
+    End Event
+    Friend Custom Event RefreshRibbon As DataSourceChangedHandler
+        AddHandler(ByVal value As DataSourceChangedHandler)
+            _dataSourceChangedHandler = CType(System.Delegate.Combine(_dataSourceChangedHandler, value), DataSourceChangedHandler)
+        End AddHandler
+        RemoveHandler(ByVal value As DataSourceChangedHandler)
+            _dataSourceChangedHandler = CType(System.Delegate.Remove(_dataSourceChangedHandler, value), DataSourceChangedHandler)
+        End RemoveHandler
+        RaiseEvent(ByVal sender As Object, ByVal e As System.EventArgs)
+            If _dataSourceChangedHandler IsNot Nothing Then _dataSourceChangedHandler.Invoke(sender, e)
+        End RaiseEvent
+    End Event
+    Friend Custom Event ModifyTabCaption As DataSourceHandler
+        AddHandler(ByVal value As DataSourceHandler)
+            _displayNameChanged = CType(System.Delegate.Combine(_displayNameChanged, value), DataSourceHandler)
+        End AddHandler
+        RemoveHandler(ByVal value As DataSourceHandler)
+            _displayNameChanged = CType(System.Delegate.Remove(_displayNameChanged, value), DataSourceHandler)
+        End RemoveHandler
+        RaiseEvent(ByVal DataSourceName As String)
+            If _displayNameChanged IsNot Nothing Then _displayNameChanged.Invoke(DataSourceName)
+        End RaiseEvent
+    End Event
+    Friend Custom Event UpdateData As DataSettingsHandler
+        AddHandler(ByVal value As DataSettingsHandler)
+            _profileChangedHandler = CType(System.Delegate.Combine(_profileChangedHandler, value), DataSettingsHandler)
+        End AddHandler
+        RemoveHandler(ByVal value As DataSettingsHandler)
+            _profileChangedHandler = CType(System.Delegate.Remove(_profileChangedHandler, value), DataSettingsHandler)
+        End RemoveHandler
+        RaiseEvent(ByRef DataSourceSettings As TALBETOR.DataSettings)
+            If _profileChangedHandler IsNot Nothing Then _profileChangedHandler.Invoke(DataSourceSettings)
+        End RaiseEvent
+    End Event
 
     ''' <summary>
     ''' Declared WithEvents so its handlers are wired automatically; it stays Nothing until

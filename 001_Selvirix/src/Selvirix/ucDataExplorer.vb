@@ -27,7 +27,7 @@ Public Class ucDataExplorer
         dtp.Text = Me.FormResources.MainResources.GetString("txtData") + " " + NewTabIndex.ToString
         dtp.Tag = NewTabIndex
         NewTabIndex += 1
-        jaldarelData = New ucData(Me.FormResources, DataSourceModeEnum.EditConfiguration, False)
+        jaldarelData = New ucData(Me.FormResources, DataSourceModeEnum.Internal, False)
         dtp.Controls.Add(jaldarelData)
 
         ' These handlers let the data view push ribbon, caption and data-source changes back to
@@ -73,7 +73,7 @@ Public Class ucDataExplorer
             Select Case DataSourceSettings.DataSource.DataSourceType
                 Case DataSourceTypeEnum.EXCEL
                     Me.DataTabControl.SelectedTab.Image = Me.FormResources.ImageResources.img16.Images("iconExcel16")
-                Case DataSourceTypeEnum.SQL
+                Case DataSourceTypeEnum.SQLServer
                     Me.DataTabControl.SelectedTab.Image = Me.FormResources.ImageResources.img16.Images("iconSQLServer16")
                 Case DataSourceTypeEnum.MySQL
                     Me.DataTabControl.SelectedTab.Image = Me.FormResources.ImageResources.img16.Images("iconMySQL16")
@@ -161,17 +161,17 @@ Public Class ucDataExplorer
             ' With no tabs, all five contextual groups are hidden and disabled. The SelectedTab
             ' check that follows then ends the method.
             If DataTabControl.TabPages.Count = 0 Then
-                MainForm.MainRibbon.Tabs("txtContextualTabData").Groups("txtDataCorrections").Visible = False
-                MainForm.MainRibbon.Tabs("txtContextualTabData").Groups("txtDataFind").Visible = False
-                MainForm.MainRibbon.Tabs("txtContextualTabData").Groups("txtDataAllocations").Visible = False
-                MainForm.MainRibbon.Tabs("txtContextualTabData").Groups("txtDataLoad").Visible = False
-                MainForm.MainRibbon.Tabs("txtContextualTabData").Groups("txtDataAttributes").Visible = False
+                MainForm.MainRibbon.Tabs(StringLookup.Decode(28682)).Groups(StringLookup.Lookup(28734)).Visible = False
+                MainForm.MainRibbon.Tabs(StringLookup.Decode(28682)).Groups(StringLookup.GetText(24956)).Visible = False
+                MainForm.MainRibbon.Tabs(StringLookup.Decode(28682)).Groups(StringLookup.GetText(24979)).Visible = False
+                MainForm.MainRibbon.Tabs(StringLookup.Decode(28682)).Groups(StringLookup.Lookup(25000)).Visible = False
+                MainForm.MainRibbon.Tabs(StringLookup.Decode(28682)).Groups(StringLookup.Lookup(3653)).Visible = False
 
-                MainForm.MainRibbon.Tabs("txtContextualTabData").Groups("txtDataCorrections").Enabled = False
-                MainForm.MainRibbon.Tabs("txtContextualTabData").Groups("txtDataFind").Enabled = False
-                MainForm.MainRibbon.Tabs("txtContextualTabData").Groups("txtDataAllocations").Enabled = False
-                MainForm.MainRibbon.Tabs("txtContextualTabData").Groups("txtDataLoad").Enabled = False
-                MainForm.MainRibbon.Tabs("txtContextualTabData").Groups("txtDataAttributes").Enabled = False
+                MainForm.MainRibbon.Tabs(StringLookup.Decode(28682)).Groups(StringLookup.Lookup(28734)).Enabled = False
+                MainForm.MainRibbon.Tabs(StringLookup.Decode(28682)).Groups(StringLookup.GetText(24956)).Enabled = False
+                MainForm.MainRibbon.Tabs(StringLookup.Decode(28682)).Groups(StringLookup.GetText(24979)).Enabled = False
+                MainForm.MainRibbon.Tabs(StringLookup.Decode(28682)).Groups(StringLookup.Lookup(25000)).Enabled = False
+                MainForm.MainRibbon.Tabs(StringLookup.Decode(28682)).Groups(StringLookup.Lookup(3653)).Enabled = False
             End If
             If DataTabControl.SelectedTab Is Nothing Then
                 Return
@@ -180,23 +180,23 @@ Public Class ucDataExplorer
                 If ucData Is Nothing Then
                     Return
                 End If
-                MainForm.MainRibbon.Tabs("txtContextualTabData").Groups("txtDataCorrections").Visible = True
-                MainForm.MainRibbon.Tabs("txtContextualTabData").Groups("txtDataFind").Visible = True
-                MainForm.MainRibbon.Tabs("txtContextualTabData").Groups("txtDataAllocations").Visible = True
-                MainForm.MainRibbon.Tabs("txtContextualTabData").Groups("txtDataLoad").Visible = True
-                MainForm.MainRibbon.Tabs("txtContextualTabData").Groups("txtDataAttributes").Visible = True
+                MainForm.MainRibbon.Tabs(StringLookup.Decode(28682)).Groups(StringLookup.Lookup(28734)).Visible = True
+                MainForm.MainRibbon.Tabs(StringLookup.Decode(28682)).Groups(StringLookup.GetText(24956)).Visible = True
+                MainForm.MainRibbon.Tabs(StringLookup.Decode(28682)).Groups(StringLookup.GetText(24979)).Visible = True
+                MainForm.MainRibbon.Tabs(StringLookup.Decode(28682)).Groups(StringLookup.Lookup(25000)).Visible = True
+                MainForm.MainRibbon.Tabs(StringLookup.Decode(28682)).Groups(StringLookup.Lookup(3653)).Visible = True
 
-                MainForm.MainRibbon.Tabs("txtContextualTabData").Groups("txtDataCorrections").Enabled = True
-                MainForm.MainRibbon.Tabs("txtContextualTabData").Groups("txtDataFind").Enabled = True
-                MainForm.MainRibbon.Tabs("txtContextualTabData").Groups("txtDataAllocations").Enabled = True
-                MainForm.MainRibbon.Tabs("txtContextualTabData").Groups("txtDataLoad").Enabled = True
+                MainForm.MainRibbon.Tabs(StringLookup.Decode(28682)).Groups(StringLookup.Lookup(28734)).Enabled = True
+                MainForm.MainRibbon.Tabs(StringLookup.Decode(28682)).Groups(StringLookup.GetText(24956)).Enabled = True
+                MainForm.MainRibbon.Tabs(StringLookup.Decode(28682)).Groups(StringLookup.GetText(24979)).Enabled = True
+                MainForm.MainRibbon.Tabs(StringLookup.Decode(28682)).Groups(StringLookup.Lookup(25000)).Enabled = True
 
                 ' The attributes group is shown whenever a tab is selected, but enabled only while
                 ' that tab's detail panel is active.
                 If ucData.IsDetailPanelActive Then
-                    MainForm.MainRibbon.Tabs("txtContextualTabData").Groups("txtDataAttributes").Enabled = True
+                    MainForm.MainRibbon.Tabs(StringLookup.Decode(28682)).Groups(StringLookup.Lookup(3653)).Enabled = True
                 Else
-                    MainForm.MainRibbon.Tabs("txtContextualTabData").Groups("txtDataAttributes").Enabled = False
+                    MainForm.MainRibbon.Tabs(StringLookup.Decode(28682)).Groups(StringLookup.Lookup(3653)).Enabled = False
                 End If
 
                 ' Toggles are synced last, and only when a tab is selected. UpdateRibbonToggles
@@ -216,9 +216,9 @@ Public Class ucDataExplorer
         If ucData Is Nothing Then Return
 
         Dim rcbcopyMode As RibbonComboBox
-        Dim rgrSettings As RibbonGroup = MainForm.MainRibbon.Tabs("txtContextualTabData").Groups("txtDataCorrections")
-        Dim rmenucontextualCopy As RibbonMenu = CType(rgrSettings.Items("rmenucontextualCopy"), C1.Win.C1Ribbon.RibbonMenu)
-        rcbcopyMode = CType(rmenucontextualCopy.Items("rcbcopyMode"), C1.Win.C1Ribbon.RibbonComboBox)
+        Dim rgrSettings As RibbonGroup = MainForm.MainRibbon.Tabs(StringLookup.Decode(28682)).Groups(StringLookup.Lookup(28734))
+        Dim rmenucontextualCopy As RibbonMenu = CType(rgrSettings.Items(StringLookup.Lookup(28761)), C1.Win.C1Ribbon.RibbonMenu)
+        rcbcopyMode = CType(rmenucontextualCopy.Items(StringLookup.Lookup(28868)), C1.Win.C1Ribbon.RibbonComboBox)
         ' The combo's item order must match the ClipboardCopyModeEnum values, because the index is
         ' cast directly. An index of -1, meaning no item is selected, becomes an undefined enum
         ' value.
@@ -226,129 +226,129 @@ Public Class ucDataExplorer
 
         rgrSettings = Nothing
 
-        rgrSettings = MainForm.MainRibbon.Tabs("txtContextualTabData").Groups("txtDataFind")
+        rgrSettings = MainForm.MainRibbon.Tabs(StringLookup.Decode(28682)).Groups(StringLookup.GetText(24956))
         Dim rtbtn As RibbonToggleButton
 
         If ucData.Settings.DataTreeAutoExpandCols Then
-            rtbtn = CType(rgrSettings.Items("rtbtncontextualAutoExpand"), C1.Win.C1Ribbon.RibbonToggleButton)
+            rtbtn = CType(rgrSettings.Items(StringLookup.GetText(30370)), C1.Win.C1Ribbon.RibbonToggleButton)
             rtbtn.Pressed = True
         Else
-            rtbtn = CType(rgrSettings.Items("rtbtncontextualAutoExpand"), C1.Win.C1Ribbon.RibbonToggleButton)
+            rtbtn = CType(rgrSettings.Items(StringLookup.GetText(30370)), C1.Win.C1Ribbon.RibbonToggleButton)
             rtbtn.Pressed = False
         End If
 
         ' Only the button that matches the setting is pressed here; its partner is not set by this
         ' method.
-        If ucData.Settings.DataTreeColSortParam = DataTreeColSortParamEnum.ByColName Then
-            rtbtn = CType(rgrSettings.Items("rtbtncontextualSortColNames"), C1.Win.C1Ribbon.RibbonToggleButton)
+        If ucData.Settings.DataTreeColSortParam = DataTreeColSortParamEnum.Name Then
+            rtbtn = CType(rgrSettings.Items(StringLookup.GetText(30575)), C1.Win.C1Ribbon.RibbonToggleButton)
             rtbtn.Pressed = True
         Else
-            rtbtn = CType(rgrSettings.Items("rtbtncontextualSortColVals"), C1.Win.C1Ribbon.RibbonToggleButton)
+            rtbtn = CType(rgrSettings.Items(StringLookup.GetText(30667)), C1.Win.C1Ribbon.RibbonToggleButton)
             rtbtn.Pressed = True
         End If
 
         If ucData.Settings.DataTreeSortCols = SortDirectionEnum.Ascending Then
-            rtbtn = CType(rgrSettings.Items("rtbtncontextualSortColsAsc"), C1.Win.C1Ribbon.RibbonToggleButton)
+            rtbtn = CType(rgrSettings.Items(StringLookup.GetText(30818)), C1.Win.C1Ribbon.RibbonToggleButton)
             rtbtn.Pressed = True
         Else
-            rtbtn = CType(rgrSettings.Items("rtbtncontextualSortColsDesc"), C1.Win.C1Ribbon.RibbonToggleButton)
+            rtbtn = CType(rgrSettings.Items(StringLookup.GetText(30912)), C1.Win.C1Ribbon.RibbonToggleButton)
             rtbtn.Pressed = True
         End If
 
         rgrSettings = Nothing
 
-        rgrSettings = MainForm.MainRibbon.Tabs("txtContextualTabData").Groups("txtDataAllocations")
+        rgrSettings = MainForm.MainRibbon.Tabs(StringLookup.Decode(28682)).Groups(StringLookup.GetText(24979))
 
         Select Case ucData.Settings.TreeValueDisplayOption
-            Case TreeValueDisplayEnum.NoRepeat
-                rtbtn = CType(rgrSettings.Items("rtbtncontextualNoRepeat"), C1.Win.C1Ribbon.RibbonToggleButton)
+            Case TreeValueDisplayEnum.ValueWithPercentage
+                rtbtn = CType(rgrSettings.Items(StringLookup.GetText(31096)), C1.Win.C1Ribbon.RibbonToggleButton)
                 rtbtn.Pressed = True
-            Case TreeValueDisplayEnum.WithCountAndSum
-                rtbtn = CType(rgrSettings.Items("rtbtncontextualCountSum"), C1.Win.C1Ribbon.RibbonToggleButton)
+            Case TreeValueDisplayEnum.ValueWithCountAndTotal
+                rtbtn = CType(rgrSettings.Items(StringLookup.GetText(31170)), C1.Win.C1Ribbon.RibbonToggleButton)
                 rtbtn.Pressed = True
-            Case TreeValueDisplayEnum.WithCount
-                rtbtn = CType(rgrSettings.Items("rtbtncontextualCount"), C1.Win.C1Ribbon.RibbonToggleButton)
+            Case TreeValueDisplayEnum.ValueWithCount
+                rtbtn = CType(rgrSettings.Items(StringLookup.GetText(31280)), C1.Win.C1Ribbon.RibbonToggleButton)
                 rtbtn.Pressed = True
             ' Any other display option, such as FullValue, releases all three value-display
             ' buttons.
             Case Else
-                rtbtn = CType(rgrSettings.Items("rtbtncontextualNoRepeat"), C1.Win.C1Ribbon.RibbonToggleButton)
+                rtbtn = CType(rgrSettings.Items(StringLookup.GetText(31096)), C1.Win.C1Ribbon.RibbonToggleButton)
                 rtbtn.Pressed = False
-                rtbtn = CType(rgrSettings.Items("rtbtncontextualCountSum"), C1.Win.C1Ribbon.RibbonToggleButton)
+                rtbtn = CType(rgrSettings.Items(StringLookup.GetText(31170)), C1.Win.C1Ribbon.RibbonToggleButton)
                 rtbtn.Pressed = False
-                rtbtn = CType(rgrSettings.Items("rtbtncontextualCount"), C1.Win.C1Ribbon.RibbonToggleButton)
+                rtbtn = CType(rgrSettings.Items(StringLookup.GetText(31280)), C1.Win.C1Ribbon.RibbonToggleButton)
                 rtbtn.Pressed = False
         End Select
-        If ucData.Settings.DataTreeValSortParam = DataTreeValSortParamEnum.ByCount Then
-            rtbtn = CType(rgrSettings.Items("rtbtncontextualSortValsBycount"), C1.Win.C1Ribbon.RibbonToggleButton)
+        If ucData.Settings.DataTreeValSortParam = DataTreeValSortParamEnum.Count Then
+            rtbtn = CType(rgrSettings.Items(StringLookup.GetText(31608)), C1.Win.C1Ribbon.RibbonToggleButton)
             rtbtn.Pressed = True
         Else
-            rtbtn = CType(rgrSettings.Items("rtbtncontextualSortValsByName"), C1.Win.C1Ribbon.RibbonToggleButton)
+            rtbtn = CType(rgrSettings.Items(StringLookup.GetText(31528)), C1.Win.C1Ribbon.RibbonToggleButton)
             rtbtn.Pressed = True
         End If
         If ucData.Settings.DataTreeSortValues = SortDirectionEnum.Ascending Then
-            rtbtn = CType(rgrSettings.Items("rtbtncontextualSortValsAsc"), C1.Win.C1Ribbon.RibbonToggleButton)
+            rtbtn = CType(rgrSettings.Items(StringLookup.GetText(31737)), C1.Win.C1Ribbon.RibbonToggleButton)
             rtbtn.Pressed = True
         Else
-            rtbtn = CType(rgrSettings.Items("rtbtncontextualSortValsDesc"), C1.Win.C1Ribbon.RibbonToggleButton)
+            rtbtn = CType(rgrSettings.Items(StringLookup.GetText(31839)), C1.Win.C1Ribbon.RibbonToggleButton)
             rtbtn.Pressed = True
         End If
         If ucData.Settings.DataTreeDateOnly Then
-            rtbtn = CType(rgrSettings.Items("rtbtncontextualDateOnly"), C1.Win.C1Ribbon.RibbonToggleButton)
+            rtbtn = CType(rgrSettings.Items(StringLookup.GetText(31366)), C1.Win.C1Ribbon.RibbonToggleButton)
             rtbtn.Pressed = True
         Else
-            rtbtn = CType(rgrSettings.Items("rtbtncontextualDateOnly"), C1.Win.C1Ribbon.RibbonToggleButton)
+            rtbtn = CType(rgrSettings.Items(StringLookup.GetText(31366)), C1.Win.C1Ribbon.RibbonToggleButton)
             rtbtn.Pressed = False
         End If
 
         rgrSettings = Nothing
 
-        rgrSettings = MainForm.MainRibbon.Tabs("txtContextualTabData").Groups("txtDataLoad")
+        rgrSettings = MainForm.MainRibbon.Tabs(StringLookup.Decode(28682)).Groups(StringLookup.Lookup(25000))
 
         If ucData.Settings.DataLoadManual Then
-            rtbtn = CType(rgrSettings.Items("rtbtncontextualLoadManual"), C1.Win.C1Ribbon.RibbonToggleButton)
+            rtbtn = CType(rgrSettings.Items(StringLookup.Lookup(29120)), C1.Win.C1Ribbon.RibbonToggleButton)
             rtbtn.Pressed = True
         Else
-            rtbtn = CType(rgrSettings.Items("rtbtncontextualLoadManual"), C1.Win.C1Ribbon.RibbonToggleButton)
+            rtbtn = CType(rgrSettings.Items(StringLookup.Lookup(29120)), C1.Win.C1Ribbon.RibbonToggleButton)
             rtbtn.Pressed = False
         End If
 
         rgrSettings = Nothing
 
-        rgrSettings = MainForm.MainRibbon.Tabs("txtContextualTabData").Groups("txtDataAttributes")
+        rgrSettings = MainForm.MainRibbon.Tabs(StringLookup.Decode(28682)).Groups(StringLookup.Lookup(3653))
         If ucData.Settings.TableCellZoom Then
-            rtbtn = CType(rgrSettings.Items("rtbtncontextualCellZoom"), C1.Win.C1Ribbon.RibbonToggleButton)
+            rtbtn = CType(rgrSettings.Items(StringLookup.Lookup(29929)), C1.Win.C1Ribbon.RibbonToggleButton)
             rtbtn.Pressed = True
         Else
-            rtbtn = CType(rgrSettings.Items("rtbtncontextualCellZoom"), C1.Win.C1Ribbon.RibbonToggleButton)
+            rtbtn = CType(rgrSettings.Items(StringLookup.Lookup(29929)), C1.Win.C1Ribbon.RibbonToggleButton)
             rtbtn.Pressed = False
         End If
         If ucData.Settings.AutoSizeColumnsOnLoad Then
-            rtbtn = CType(rgrSettings.Items("rtbtncontextualAutoSizeColumn"), C1.Win.C1Ribbon.RibbonToggleButton)
+            rtbtn = CType(rgrSettings.Items(StringLookup.Lookup(29709)), C1.Win.C1Ribbon.RibbonToggleButton)
             rtbtn.Pressed = True
         Else
-            rtbtn = CType(rgrSettings.Items("rtbtncontextualAutoSizeColumn"), C1.Win.C1Ribbon.RibbonToggleButton)
+            rtbtn = CType(rgrSettings.Items(StringLookup.Lookup(29709)), C1.Win.C1Ribbon.RibbonToggleButton)
             rtbtn.Pressed = False
         End If
         If ucData.Settings.ShowRowNumber Then
-            rtbtn = CType(rgrSettings.Items("rtbtncontextualRowNumber"), C1.Win.C1Ribbon.RibbonToggleButton)
+            rtbtn = CType(rgrSettings.Items(StringLookup.Lookup(29805)), C1.Win.C1Ribbon.RibbonToggleButton)
             rtbtn.Pressed = True
         Else
-            rtbtn = CType(rgrSettings.Items("rtbtncontextualRowNumber"), C1.Win.C1Ribbon.RibbonToggleButton)
+            rtbtn = CType(rgrSettings.Items(StringLookup.Lookup(29805)), C1.Win.C1Ribbon.RibbonToggleButton)
             rtbtn.Pressed = False
         End If
         If ucData.Settings.TableWordWrap Then
-            rtbtn = CType(rgrSettings.Items("rtbtncontextualWordWrap"), C1.Win.C1Ribbon.RibbonToggleButton)
+            rtbtn = CType(rgrSettings.Items(StringLookup.Lookup(29867)), C1.Win.C1Ribbon.RibbonToggleButton)
             rtbtn.Pressed = True
         Else
-            rtbtn = CType(rgrSettings.Items("rtbtncontextualWordWrap"), C1.Win.C1Ribbon.RibbonToggleButton)
+            rtbtn = CType(rgrSettings.Items(StringLookup.Lookup(29867)), C1.Win.C1Ribbon.RibbonToggleButton)
             rtbtn.Pressed = False
         End If
         If ucData.Settings.MultiColumnSort Then
-            rtbtn = CType(rgrSettings.Items("rtbtncontextualMultiColSort"), C1.Win.C1Ribbon.RibbonToggleButton)
+            rtbtn = CType(rgrSettings.Items(StringLookup.Lookup(30014)), C1.Win.C1Ribbon.RibbonToggleButton)
             rtbtn.Pressed = True
         Else
-            rtbtn = CType(rgrSettings.Items("rtbtncontextualMultiColSort"), C1.Win.C1Ribbon.RibbonToggleButton)
+            rtbtn = CType(rgrSettings.Items(StringLookup.Lookup(30014)), C1.Win.C1Ribbon.RibbonToggleButton)
             rtbtn.Pressed = False
         End If
 
@@ -466,23 +466,23 @@ Public Class ucDataExplorer
         If ucData Is Nothing Then Return
 
         Select Case ActionCommand
-            Case "rbtncontextualAutoSize"
+            Case StringLookup.Lookup(29567)
                 ucData.AutoSizeCols()
-            Case "rbtncontextualAutoSizeRows"
+            Case StringLookup.Lookup(29641)
                 ucData.AutoSizeRows()
-            Case "rbtncontextualSortAsc"
+            Case StringLookup.Lookup(30094)
                 ucData.SortAscending()
-            Case "rbtncontextualSortDesc"
+            Case StringLookup.Lookup(30166)
                 ucData.SortDescending()
-            Case "rbtncontextualRemoveSort"
+            Case StringLookup.Lookup(30242)
                 ucData.SortRemove()
-            Case "rbtncontextualFilterRemove"
+            Case StringLookup.Lookup(30302)
                 ucData.FilterRemove()
-            Case "rbtncontextualRemoveLayout"
+            Case StringLookup.Lookup(29284)
                 ucData.RemoveTableLayout()
-            Case "rbtncontextualRemoveAllLayouts"
+            Case StringLookup.Lookup(29407)
                 ucData.RemoveAllLayouts()
-            Case "rbtncontextualCopy"
+            Case StringLookup.Lookup(28808)
                 ucData.CopyDataToClipboard()
         End Select
     End Sub
@@ -496,102 +496,102 @@ Public Class ucDataExplorer
         If ucData Is Nothing Then Return
 
         Select Case ActionCommand
-            Case "rtbtncontextualAutoExpand"
+            Case StringLookup.GetText(30370)
                 ucData.Settings.DataTreeAutoExpandCols = RibbonCheckBoxState
-            Case "rtbtncontextualSortColNames"
+            Case StringLookup.GetText(30575)
                 ' Sort-by-name and sort-by-value are two sides of one setting, so releasing either
                 ' button selects the other. The sort-direction pairs follow the same rule.
                 If RibbonCheckBoxState Then
-                    ucData.Settings.DataTreeColSortParam = DataTreeColSortParamEnum.ByColName
+                    ucData.Settings.DataTreeColSortParam = DataTreeColSortParamEnum.Name
                 Else
-                    ucData.Settings.DataTreeColSortParam = DataTreeColSortParamEnum.ByColValue
+                    ucData.Settings.DataTreeColSortParam = DataTreeColSortParamEnum.Position
                 End If
-            Case "rtbtncontextualSortColVals"
+            Case StringLookup.GetText(30667)
                 If RibbonCheckBoxState Then
-                    ucData.Settings.DataTreeColSortParam = DataTreeColSortParamEnum.ByColValue
+                    ucData.Settings.DataTreeColSortParam = DataTreeColSortParamEnum.Position
                 Else
-                    ucData.Settings.DataTreeColSortParam = DataTreeColSortParamEnum.ByColName
+                    ucData.Settings.DataTreeColSortParam = DataTreeColSortParamEnum.Name
                 End If
-            Case "rtbtncontextualSortColsAsc"
+            Case StringLookup.GetText(30818)
                 If RibbonCheckBoxState Then
                     ucData.Settings.DataTreeSortCols = SortDirectionEnum.Ascending
                 Else
                     ucData.Settings.DataTreeSortCols = SortDirectionEnum.Descending
                 End If
-            Case "rtbtncontextualSortColsDesc"
+            Case StringLookup.GetText(30912)
                 If RibbonCheckBoxState Then
                     ucData.Settings.DataTreeSortCols = SortDirectionEnum.Descending
                 Else
                     ucData.Settings.DataTreeSortCols = SortDirectionEnum.Ascending
                 End If
-            Case "rtbtncontextualNoRepeat"
+            Case StringLookup.GetText(31096)
                 If RibbonCheckBoxState Then
-                    ucData.Settings.TreeValueDisplayOption = TreeValueDisplayEnum.NoRepeat
+                    ucData.Settings.TreeValueDisplayOption = TreeValueDisplayEnum.ValueWithPercentage
                 Else
                     ' Releasing a value-display button falls back to FullValue only if that
                     ' button's option is still current. Releasing a stale button therefore does
                     ' not undo another choice.
-                    If ucData.Settings.TreeValueDisplayOption = TreeValueDisplayEnum.NoRepeat Then
-                        ucData.Settings.TreeValueDisplayOption = TreeValueDisplayEnum.FullValue
+                    If ucData.Settings.TreeValueDisplayOption = TreeValueDisplayEnum.ValueWithPercentage Then
+                        ucData.Settings.TreeValueDisplayOption = TreeValueDisplayEnum.ValueOnly
                     End If
                 End If
-            Case "rtbtncontextualCountSum"
+            Case StringLookup.GetText(31170)
                 If RibbonCheckBoxState Then
-                    ucData.Settings.TreeValueDisplayOption = TreeValueDisplayEnum.WithCountAndSum
+                    ucData.Settings.TreeValueDisplayOption = TreeValueDisplayEnum.ValueWithCountAndTotal
                 Else
-                    If ucData.Settings.TreeValueDisplayOption = TreeValueDisplayEnum.WithCountAndSum Then
-                        ucData.Settings.TreeValueDisplayOption = TreeValueDisplayEnum.FullValue
+                    If ucData.Settings.TreeValueDisplayOption = TreeValueDisplayEnum.ValueWithCountAndTotal Then
+                        ucData.Settings.TreeValueDisplayOption = TreeValueDisplayEnum.ValueOnly
                     End If
                 End If
-            Case "rtbtncontextualCount"
+            Case StringLookup.GetText(31280)
                 If RibbonCheckBoxState Then
-                    ucData.Settings.TreeValueDisplayOption = TreeValueDisplayEnum.WithCount
+                    ucData.Settings.TreeValueDisplayOption = TreeValueDisplayEnum.ValueWithCount
                 Else
-                    If ucData.Settings.TreeValueDisplayOption = TreeValueDisplayEnum.WithCount Then
-                        ucData.Settings.TreeValueDisplayOption = TreeValueDisplayEnum.FullValue
+                    If ucData.Settings.TreeValueDisplayOption = TreeValueDisplayEnum.ValueWithCount Then
+                        ucData.Settings.TreeValueDisplayOption = TreeValueDisplayEnum.ValueOnly
                     End If
                 End If
-            Case "rtbtncontextualSortValsBycount"
+            Case StringLookup.GetText(31608)
                 If RibbonCheckBoxState Then
-                    ucData.Settings.DataTreeValSortParam = DataTreeValSortParamEnum.ByCount
+                    ucData.Settings.DataTreeValSortParam = DataTreeValSortParamEnum.Count
                 Else
-                    ucData.Settings.DataTreeValSortParam = DataTreeValSortParamEnum.ByName
+                    ucData.Settings.DataTreeValSortParam = DataTreeValSortParamEnum.Name
                 End If
-            Case "rtbtncontextualSortValsByName"
+            Case StringLookup.GetText(31528)
                 If RibbonCheckBoxState Then
-                    ucData.Settings.DataTreeValSortParam = DataTreeValSortParamEnum.ByName
+                    ucData.Settings.DataTreeValSortParam = DataTreeValSortParamEnum.Name
                 Else
-                    ucData.Settings.DataTreeValSortParam = DataTreeValSortParamEnum.ByCount
+                    ucData.Settings.DataTreeValSortParam = DataTreeValSortParamEnum.Count
                 End If
-            Case "rtbtncontextualSortValsAsc"
+            Case StringLookup.GetText(31737)
                 If RibbonCheckBoxState Then
                     ucData.Settings.DataTreeSortValues = SortDirectionEnum.Ascending
                 Else
                     ucData.Settings.DataTreeSortValues = SortDirectionEnum.Descending
                 End If
-            Case "rtbtncontextualSortValsDesc"
+            Case StringLookup.GetText(31839)
                 If RibbonCheckBoxState Then
                     ucData.Settings.DataTreeSortValues = SortDirectionEnum.Descending
                 Else
                     ucData.Settings.DataTreeSortValues = SortDirectionEnum.Ascending
                 End If
-            Case "rtbtncontextualDateOnly"
+            Case StringLookup.GetText(31366)
                 ucData.Settings.DataTreeDateOnly = RibbonCheckBoxState
-            Case "rtbtncontextualLoadManual"
+            Case StringLookup.Lookup(29120)
                 ucData.Settings.DataLoadManual = RibbonCheckBoxState
-            Case "rtbtncontextualCellZoom"
+            Case StringLookup.Lookup(29929)
                 ucData.Settings.TableCellZoom = RibbonCheckBoxState
-            Case "rtbtncontextualAutoSizeColumn"
+            Case StringLookup.Lookup(29709)
                 ucData.Settings.AutoSizeColumnsOnLoad = RibbonCheckBoxState
-            Case "rtbtncontextualRowNumber"
+            Case StringLookup.Lookup(29805)
                 ucData.Settings.ShowRowNumber = RibbonCheckBoxState
-            Case "rtbtncontextualWordWrap"
+            Case StringLookup.Lookup(29867)
                 ' The setting is assigned only when it differs, so an unchanged state never
                 ' reaches the setter.
                 If ucData.Settings.TableWordWrap <> RibbonCheckBoxState Then
                     ucData.Settings.TableWordWrap = RibbonCheckBoxState
                 End If
-            Case "rtbtncontextualMultiColSort"
+            Case StringLookup.Lookup(30014)
                 ucData.Settings.MultiColumnSort = RibbonCheckBoxState
         End Select
     End Sub
@@ -605,7 +605,7 @@ Public Class ucDataExplorer
         If ucData Is Nothing Then Return
 
         Select Case ActionCommand
-            Case "rcbcopyMode"
+            Case StringLookup.Lookup(28868)
                 ucData.Settings.DataClipboardCopyMode = CType(RibbonComboBoxIndex, ClipboardCopyModeEnum)
         End Select
     End Sub
@@ -681,7 +681,7 @@ Public Class ucDataExplorer
                 Select Case DataSourceSettings.DataSource.DataSourceType
                     Case DataSourceTypeEnum.EXCEL
                         Me.DataTabControl.SelectedTab.Image = Me.FormResources.ImageResources.img16.Images("iconExcel16")
-                    Case DataSourceTypeEnum.SQL
+                    Case DataSourceTypeEnum.SQLServer
                         Me.DataTabControl.SelectedTab.Image = Me.FormResources.ImageResources.img16.Images("iconSQLServer16")
                     Case DataSourceTypeEnum.MySQL
                         Me.DataTabControl.SelectedTab.Image = Me.FormResources.ImageResources.img16.Images("iconMySQL16")

@@ -25,8 +25,8 @@ Partial Public Class ucDataSources
                     .DisplayName = FormResources.MainResources.GetString("RESID_MYDATA")
                 End With
                 Select Case oDataSource.DataSourceType
-                    Case TALBETOR.DataSourceTypeEnum.Access, TALBETOR.DataSourceTypeEnum.Access97, TALBETOR.DataSourceTypeEnum.Excel, _
-                         TALBETOR.DataSourceTypeEnum.Excel97, TALBETOR.DataSourceTypeEnum.SavedTransform, TALBETOR.DataSourceTypeEnum.XML
+                    Case TALBETOR.DataSourceTypeEnum.Access, TALBETOR.DataSourceTypeEnum.Access97_2003, TALBETOR.DataSourceTypeEnum.Excel, _
+                         TALBETOR.DataSourceTypeEnum.Excel97_2003, TALBETOR.DataSourceTypeEnum.SavedTransform, TALBETOR.DataSourceTypeEnum.XML
 
                         ' The settings object must already be of the class matching the chosen
                         ' type, or the cast throws and the save is reported as
@@ -147,7 +147,7 @@ Partial Public Class ucDataSources
                             oDataSource.DisplayName = ConnectionStringTextBox.Text
                         End If
 
-                    Case TALBETOR.DataSourceTypeEnum.Custom
+                    Case TALBETOR.DataSourceTypeEnum.ConnectString
 
                         With CType(oDataSource.DataSourceSettings, TALBETOR.CDataSourceCustom)
                             .ConnectString = Me.ConnectStringBox.Text
@@ -184,18 +184,18 @@ Partial Public Class ucDataSources
 
                 Else
                     Select Case oDataSource.DataSourceType
-                        Case TALBETOR.DataSourceTypeEnum.Access, TALBETOR.DataSourceTypeEnum.Access97, _
-                             TALBETOR.DataSourceTypeEnum.Excel, TALBETOR.DataSourceTypeEnum.Excel97, TALBETOR.DataSourceTypeEnum.Text
-                            oDataSource.ConnectionType = TALBETOR.ConnectionTypeEnum.File
+                        Case TALBETOR.DataSourceTypeEnum.Access, TALBETOR.DataSourceTypeEnum.Access97_2003, _
+                             TALBETOR.DataSourceTypeEnum.Excel, TALBETOR.DataSourceTypeEnum.Excel97_2003, TALBETOR.DataSourceTypeEnum.Text
+                            oDataSource.ConnectionType = TALBETOR.ConnectionTypeEnum.OLE
                         Case TALBETOR.DataSourceTypeEnum.MySQL
-                            oDataSource.ConnectionType = TALBETOR.ConnectionTypeEnum.TCPIP
+                            oDataSource.ConnectionType = TALBETOR.ConnectionTypeEnum.MySQL
                         Case TALBETOR.DataSourceTypeEnum.Oracle
-                            oDataSource.ConnectionType = TALBETOR.ConnectionTypeEnum.OracleNet
+                            oDataSource.ConnectionType = TALBETOR.ConnectionTypeEnum.Oracle
                         Case TALBETOR.DataSourceTypeEnum.SQLServer
-                            oDataSource.ConnectionType = TALBETOR.ConnectionTypeEnum.TNSServices
-                        ' SavedTransform, XML and Custom fall through to File.
+                            oDataSource.ConnectionType = TALBETOR.ConnectionTypeEnum.SQLServer
+                        ' SavedTransform, XML and Custom fall through to OLE.
                         Case Else
-                            oDataSource.ConnectionType = TALBETOR.ConnectionTypeEnum.File
+                            oDataSource.ConnectionType = TALBETOR.ConnectionTypeEnum.OLE
                     End Select
                 End If
             End If
@@ -304,13 +304,13 @@ Partial Public Class ucDataSources
         Select Case _dataSourceType
             Case TALBETOR.DataSourceTypeEnum.Access
                 oLastSourceAccess = CType(oDataSource.DataSourceSettings, TALBETOR.CDataSourceFile)
-            Case TALBETOR.DataSourceTypeEnum.Access97
+            Case TALBETOR.DataSourceTypeEnum.Access97_2003
                 oLastSourceAccess97 = CType(oDataSource.DataSourceSettings, TALBETOR.CDataSourceFile)
-            Case TALBETOR.DataSourceTypeEnum.Custom
+            Case TALBETOR.DataSourceTypeEnum.ConnectString
                 oLastSourceCustom = CType(oDataSource.DataSourceSettings, TALBETOR.CDataSourceCustom)
             Case TALBETOR.DataSourceTypeEnum.Excel
                 oLastSourceExcel = CType(oDataSource.DataSourceSettings, TALBETOR.CDataSourceFile)
-            Case TALBETOR.DataSourceTypeEnum.Excel97
+            Case TALBETOR.DataSourceTypeEnum.Excel97_2003
                 oLastSourceExcel97 = CType(oDataSource.DataSourceSettings, TALBETOR.CDataSourceFile)
             Case TALBETOR.DataSourceTypeEnum.Oracle
                 oLastSourceOracle = CType(oDataSource.DataSourceSettings, TALBETOR.CDataSourceOracle)
@@ -342,12 +342,12 @@ Partial Public Class ucDataSources
                     End If
 
 
-                Case TALBETOR.DataSourceTypeEnum.Access97
+                Case TALBETOR.DataSourceTypeEnum.Access97_2003
                     If (oLastSourceAccess97 IsNot Nothing) Then
                         oDataSource.DataSourceSettings = oLastSourceAccess97
                     End If
 
-                Case TALBETOR.DataSourceTypeEnum.Custom
+                Case TALBETOR.DataSourceTypeEnum.ConnectString
                     If (oLastSourceCustom IsNot Nothing) Then
                         oDataSource.DataSourceSettings = oLastSourceCustom
                     End If
@@ -358,7 +358,7 @@ Partial Public Class ucDataSources
                     End If
 
 
-                Case TALBETOR.DataSourceTypeEnum.Excel97
+                Case TALBETOR.DataSourceTypeEnum.Excel97_2003
                     If (oLastSourceExcel97 IsNot Nothing) Then
                         oDataSource.DataSourceSettings = oLastSourceExcel97
                     End If

@@ -49,12 +49,12 @@ Partial Public Class ucDataSources
 			blnError = True
 		End If
 		Select Case oDataSource.DataSourceType
-			Case DataSourceTypeEnum.External, _
-				DataSourceTypeEnum.Text, _
-				DataSourceTypeEnum.COGNOS_EXTRACT, _
-				DataSourceTypeEnum.SAPBEX_EXTRACT, _
-				DataSourceTypeEnum.Proforma, _
-				DataSourceTypeEnum.CLASS
+			Case DataSourceTypeEnum.Access, _
+				DataSourceTypeEnum.Access97_2003, _
+				DataSourceTypeEnum.Excel, _
+				DataSourceTypeEnum.Excel97_2003, _
+				DataSourceTypeEnum.SavedTransform, _
+				DataSourceTypeEnum.XML
 
 				If FileNameBox.Text = String.Empty Then
 					ValidationErrorProvider.SetError(FileNameBox, FormResources.ErrorResources.GetString("ERROR1005"))
@@ -68,12 +68,12 @@ Partial Public Class ucDataSources
 						blnError = True
 					End If
 				End If
-			Case DataSourceTypeEnum.Database
+			Case DataSourceTypeEnum.ConnectString
 				If ConnectStringBox.Text = String.Empty Then
 					ValidationErrorProvider.SetError(ConnectStringBox, FormResources.ErrorResources.GetString("ERROR1029"))
 					blnError = True
 				End If
-			Case DataSourceTypeEnum.JDBC
+			Case DataSourceTypeEnum.MySQL
 				If UserTextBox.Text = String.Empty Then
 					ValidationErrorProvider.SetError(UserTextBox, FormResources.ErrorResources.GetString("ERROR1030"))
 					blnError = True
@@ -101,7 +101,7 @@ Partial Public Class ucDataSources
 						blnError = True
 					End If
 				End If
-			Case DataSourceTypeEnum.JMP
+			Case DataSourceTypeEnum.Oracle
 				If OracleDatabaseComboBox.Text = String.Empty Then
 					ValidationErrorProvider.SetError(OracleDatabaseComboBox, FormResources.ErrorResources.GetString("ERROR1031"))
 					blnError = True
@@ -117,7 +117,7 @@ Partial Public Class ucDataSources
 						blnError = True
 					End If
 				End If
-			Case DataSourceTypeEnum.ODBC
+			Case DataSourceTypeEnum.SQLServer
 				If SqlServerComboBox.Text = String.Empty Then
 					ValidationErrorProvider.SetError(SqlServerComboBox, FormResources.ErrorResources.GetString("ERROR1030"))
 					blnError = True
@@ -163,15 +163,15 @@ Partial Public Class ucDataSources
 		' A type that matches no case leaves oDataSource.Valid as it was, and that value is
 		' returned.
 		Select Case oDataSource.DataSourceType
-			Case DataSourceTypeEnum.External, _
-				DataSourceTypeEnum.Text, _
-				DataSourceTypeEnum.Database, _
-				DataSourceTypeEnum.COGNOS_EXTRACT, _
-				DataSourceTypeEnum.SAPBEX_EXTRACT, _
-				DataSourceTypeEnum.JMP, _
-				DataSourceTypeEnum.ODBC, _
-				DataSourceTypeEnum.JDBC, _
-				DataSourceTypeEnum.SAPXL
+			Case DataSourceTypeEnum.Access, _
+				DataSourceTypeEnum.Access97_2003, _
+				DataSourceTypeEnum.ConnectString, _
+				DataSourceTypeEnum.Excel, _
+				DataSourceTypeEnum.Excel97_2003, _
+				DataSourceTypeEnum.Oracle, _
+				DataSourceTypeEnum.SQLServer, _
+				DataSourceTypeEnum.MySQL, _
+				DataSourceTypeEnum.Text
 
 				'--Check some connection string values.
 				oDataSource.ValidationMessage = _
@@ -180,7 +180,7 @@ Partial Public Class ucDataSources
 							oDataSource.ConnectionType)
 
 				' An empty validation message means the connection passed. Recent-source history
-				' is saved only then, and the Database, ODBC and JDBC types save no history at
+				' is saved only then, and the ConnectString, SQLServer and MySQL types save no history at
 				' all.
 				If oDataSource.ValidationMessage = String.Empty Then
 
@@ -190,20 +190,20 @@ Partial Public Class ucDataSources
 					'--Save the history for the selection.
 					Select Case oDataSource.DataSourceType
 
-						Case DataSourceTypeEnum.External, DataSourceTypeEnum.Text
+						Case DataSourceTypeEnum.Access, DataSourceTypeEnum.Access97_2003
 
 							SaveRecentSources()
 
-						Case DataSourceTypeEnum.COGNOS_EXTRACT, _
-							DataSourceTypeEnum.SAPBEX_EXTRACT
+						Case DataSourceTypeEnum.Excel, _
+							DataSourceTypeEnum.Excel97_2003
 
 							SaveRecentSources()
 
-						Case DataSourceTypeEnum.SAPXL
+						Case DataSourceTypeEnum.Text
 
 							SaveRecentSources()
 
-						Case DataSourceTypeEnum.JMP
+						Case DataSourceTypeEnum.Oracle
 
 							SaveOracleDbHistory()
 
@@ -218,12 +218,12 @@ Partial Public Class ucDataSources
 					oDataSource.Valid = False
 
 				End If
-			' A Model source counts as valid with no check.
-			Case DataSourceTypeEnum.Model
+			' A Freehand source counts as valid with no check.
+			Case DataSourceTypeEnum.Freehand
 				oDataSource.Valid = True
-			' Proforma and CLASS sources are checked only for an existing file at ConnectString,
+			' SavedTransform and XML sources are checked only for an existing file at ConnectString,
 			' with no connection test.
-			Case DataSourceTypeEnum.Proforma, DataSourceTypeEnum.CLASS
+			Case DataSourceTypeEnum.SavedTransform, DataSourceTypeEnum.XML
 				If System.IO.File.Exists(oDataSource.ConnectString) Then
 					oDataSource.Valid = True
 				Else
@@ -255,7 +255,7 @@ Partial Public Class ucDataSources
 
 	End Sub
 
-	Private Sub LoadServersButton_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles LoadServersButton.Click
+	Private Sub LoadServersButton_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TestButton.Click
 
 		'--Load the server list.
 		LoadSqlServers()
@@ -421,17 +421,17 @@ Partial Public Class ucDataSources
 	End Sub
 
 	''' <summary>
-	''' SAPXL sources take a folder, all others a file. An empty result leaves the box and the state
+	''' Text sources take a folder, all others a file. An empty result leaves the box and the state
 	''' untouched.
 	''' </summary>
-	Private Sub BrowseButton_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BrowseButton.Click
+	Private Sub BrowseButton_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles SaveButton.Click
 
 		'--Local declarations.
 		Dim strFileName As String = ""
 
 		Try
 			'--File Dialog event
-			If oDataSource.DataSourceType = DataSourceTypeEnum.SAPXL Then
+			If oDataSource.DataSourceType = DataSourceTypeEnum.Text Then
 				strFileName = AppGlobal.GetTextFolder(FormResources.MainResources)
 				If strFileName <> "" Then
 					' The state is marked changed only when the name differs, so picking the same
@@ -451,13 +451,13 @@ Partial Public Class ucDataSources
 						'--Set the source type from the extension.
 						Select Case Path.GetExtension(strFileName).ToUpper()
 							Case "", "", ""
-								oDataSource.DataSourceType = DataSourceTypeEnum.External
+								oDataSource.DataSourceType = DataSourceTypeEnum.Access
 							Case "", "", ""
-								oDataSource.DataSourceType = DataSourceTypeEnum.Text
+								oDataSource.DataSourceType = DataSourceTypeEnum.Access97_2003
 							Case ""
-								oDataSource.DataSourceType = DataSourceTypeEnum.COGNOS_EXTRACT
+								oDataSource.DataSourceType = DataSourceTypeEnum.Excel
 							Case ""
-								oDataSource.DataSourceType = DataSourceTypeEnum.SAPBEX_EXTRACT
+								oDataSource.DataSourceType = DataSourceTypeEnum.Excel97_2003
 						End Select
 					End If
 				End If

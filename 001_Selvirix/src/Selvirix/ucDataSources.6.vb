@@ -50,7 +50,7 @@ Partial Public Class ucDataSources
 #Region "Private Methods"
 
     ''' <summary>
-    ''' Only DSN has connection types. Any other type unbinds the list.
+    ''' Only ConnectString has connection types. Any other type unbinds the list.
     ''' </summary>
     Private Sub LoadServerList(ByVal odsType As DataSourceItem)
 
@@ -60,11 +60,11 @@ Partial Public Class ucDataSources
 
         Select Case odsType.DataSourceType
 
-            Case DataSourceTypeEnum.DSN
+            Case DataSourceTypeEnum.ConnectString
 
                 With oDataSourceConnections
-                    .Add(New ConnectionTypeItem(ConnectionTypeEnum.File, "ID_File"))
-                    .Add(New ConnectionTypeItem(ConnectionTypeEnum.Network, "ID_Network"))
+                    .Add(New ConnectionTypeItem(ConnectionTypeEnum.OLE, "ID_File"))
+                    .Add(New ConnectionTypeItem(ConnectionTypeEnum.ODBC, "ID_Network"))
                 End With
 
             Case Else
@@ -95,7 +95,7 @@ Partial Public Class ucDataSources
 
         Select Case oConnectionType
 
-            Case ConnectionTypeEnum.File
+            Case ConnectionTypeEnum.OLE
 
                 With oDeliveryMethods
 
@@ -106,7 +106,7 @@ Partial Public Class ucDataSources
 
                 End With
 
-            Case ConnectionTypeEnum.Network
+            Case ConnectionTypeEnum.ODBC
                 With oDeliveryMethods
                     .Add(New NamedValue("ftp", "ID_ftp"))
                     .Add(New NamedValue("UNC", "ID_https"))
@@ -178,13 +178,13 @@ Partial Public Class ucDataSources
         ' list, and both Excel types share another. Other types trim the box but save nothing.
         Select Case oDataSource.DataSourceType
 
-            Case DataSourceTypeEnum.OLEDB_000_Access, DataSourceTypeEnum.ODBC_001_Access
+            Case DataSourceTypeEnum.Access, DataSourceTypeEnum.Access97_2003
                 FormResources.ApplicatonSettings.Data.AccessList = oVals
 
-            Case DataSourceTypeEnum.ODBC_003_Excel, DataSourceTypeEnum.OLEDB_004_Excel
+            Case DataSourceTypeEnum.Excel, DataSourceTypeEnum.Excel97_2003
                 FormResources.ApplicatonSettings.Data.ExcelList = oVals
 
-            Case DataSourceTypeEnum.Directory_DIRFILE
+            Case DataSourceTypeEnum.Text
                 FormResources.ApplicatonSettings.Data.FolderList = oVals
 
         End Select
@@ -201,13 +201,13 @@ Partial Public Class ucDataSources
 
         Select Case oDataSource.DataSourceType
 
-            Case DataSourceTypeEnum.OLEDB_000_Access, DataSourceTypeEnum.ODBC_001_Access
+            Case DataSourceTypeEnum.Access, DataSourceTypeEnum.Access97_2003
                 oList = FormResources.ApplicatonSettings.Data.AccessList
 
-            Case DataSourceTypeEnum.ODBC_003_Excel, DataSourceTypeEnum.OLEDB_004_Excel
+            Case DataSourceTypeEnum.Excel, DataSourceTypeEnum.Excel97_2003
                 oList = FormResources.ApplicatonSettings.Data.ExcelList
 
-            Case DataSourceTypeEnum.Directory_DIRFILE
+            Case DataSourceTypeEnum.Text
                 oList = FormResources.ApplicatonSettings.Data.FolderList
 
             ' Types without a recent list leave the box and its items untouched.
@@ -369,33 +369,33 @@ Partial Public Class ucDataSources
         ' work with the new type.
         oDataSource.DataSourceType = oDSTypeItem.DataSourceType
         Select Case oDSTypeItem.DataSourceType       'Marshall panels for UI
-            Case DataSourceTypeEnum.OLEDB_000_Access
+            Case DataSourceTypeEnum.Access
                 DetailPanel.Visible = True
                 DetailPanel.Dock = DockStyle.Fill
                 LayoutCredentialRows(False)
                 SecurityPanel.Visible = True
                 HeaderLabel.Text = FormResources.MainResources.GetString("ID_dataFILECAPs")
                 ConnectionLabel.Text = FormResources.MainResources.GetString("ID_dataFilename")
-            Case DataSourceTypeEnum.ODBC_001_Access
+            Case DataSourceTypeEnum.Access97_2003
                 DetailPanel.Visible = True
                 DetailPanel.Dock = DockStyle.Fill
                 LayoutCredentialRows(False)
                 SecurityPanel.Visible = True
                 HeaderLabel.Text = FormResources.MainResources.GetString("ID_dataFILECAPs")
                 ConnectionLabel.Text = FormResources.MainResources.GetString("ID_dataFilename")
-            Case DataSourceTypeEnum.DSN
+            Case DataSourceTypeEnum.ConnectString
                 ConnectStringPanel.Visible = True
                 ConnectStringPanel.Dock = DockStyle.Fill
                 HintLabel.Visible = True
                 ConnectionTypeList.Visible = True
                 LoadServerList(oDSTypeItem)
-            Case DataSourceTypeEnum.ODBC_003_Excel
+            Case DataSourceTypeEnum.Excel
                 DetailPanel.Visible = True
                 DetailPanel.Dock = DockStyle.Fill
                 ContentPanel.Visible = True
                 HeaderLabel.Text = FormResources.MainResources.GetString("ID_dataFILECAPs")
                 ConnectionLabel.Text = FormResources.MainResources.GetString("ID_dataFilePattern")
-            Case DataSourceTypeEnum.OLEDB_004_Excel
+            Case DataSourceTypeEnum.Excel97_2003
                 DetailPanel.Visible = True
                 DetailPanel.Dock = DockStyle.Fill
                 ContentPanel.Visible = True
@@ -404,32 +404,32 @@ Partial Public Class ucDataSources
             Case CType(10, DataSourceTypeEnum)
                 EditPanel.Visible = True
                 EditPanel.Dock = DockStyle.Fill
-            Case DataSourceTypeEnum.XMLFILE
+            Case DataSourceTypeEnum.Oracle
                 OraclePanel.Visible = True
                 OraclePanel.Dock = DockStyle.Fill
-            Case DataSourceTypeEnum.OracleOraOLEDB_ORAOLEDB_How_does_this_get_installed
+            Case DataSourceTypeEnum.SavedTransform
                 DetailPanel.Visible = True
                 DetailPanel.Dock = DockStyle.Fill
                 LayoutCredentialRows(True)
                 SecurityPanel.Visible = True
                 ConnectionLabel.Text = FormResources.MainResources.GetString("ID_dataTNSNAMes")
-            Case DataSourceTypeEnum.SQLServer_SQLOLEDB_SqlClient
+            Case DataSourceTypeEnum.SQLServer
                 FilePanel.Visible = True
                 FilePanel.Dock = DockStyle.Fill
-            Case DataSourceTypeEnum.Directory_DIRFILE
+            Case DataSourceTypeEnum.Text
                 DetailPanel.Visible = True
                 DetailPanel.Dock = DockStyle.Fill
                 ContentPanel.Visible = True
                 HeaderLabel.Text = FormResources.MainResources.GetString("ID_dataFolders")
                 ConnectionLabel.Text = FormResources.MainResources.GetString("ID_dataFile_Match_Pattern_")
-            Case DataSourceTypeEnum.SmartDataStore_Text_SDSText
+            Case DataSourceTypeEnum.XML
                 DetailPanel.Visible = True
                 DetailPanel.Dock = DockStyle.Fill
                 HeaderLabel.Text = FormResources.MainResources.GetString("ID_dataFILECAPs")
                 ConnectionLabel.Text = FormResources.MainResources.GetString("ID_dataFilePattern")
             ' This type shows no panel; it only hides the file-pattern button. Nothing in this
             ' handler shows that button again.
-            Case DataSourceTypeEnum.SmartDataStore_ODBC
+            Case DataSourceTypeEnum.Freehand
                 Dim btn As ToolStripButton = CType(ActionToolStrip.Items("ID_btnFilePattern"), ToolStripButton)
                 btn.Visible = False
         End Select

@@ -40,7 +40,7 @@ Partial Public Class ucDataSources
 
 #Region "Control Changed Event"
     Private Sub OnInputChanged(ByVal sender As Object, ByVal e As System.EventArgs) _
-            Handles OptionCheckBox.CheckedChanged
+            Handles ReadOnlyCheckBox.CheckedChanged, MySqlPortCheckBox.CheckedChanged
         ChangeState(ItemStateEnum.Changed)
     End Sub
 #End Region
@@ -48,14 +48,14 @@ Partial Public Class ucDataSources
 #Region "Form Helpers - DataSource Helpers"
     ''' <summary>
     ''' Every branch casts DataSourceSettings to the class its type expects, so a mismatched
-    ''' settings object throws InvalidCastException. Every branch except dsAS400 marks the item
+    ''' settings object throws InvalidCastException. Every branch except SavedTransform marks the item
     ''' Changed only if the new string differs, and always clears Valid.
     ''' </summary>
     Private Sub BuildConnectionString()
         Dim _ConnectionString As New System.Text.StringBuilder, _Options As String
 
         Select Case oDataSource.DataSourceType
-            Case DataSourceTypeEnum.dsAccess
+            Case DataSourceTypeEnum.Access
                 Dim _Access As CDataSourceFile
                 Dim _AccessBuffer As String
                 _Access = CType(oDataSource.DataSourceSettings, CDataSourceFile)
@@ -83,7 +83,7 @@ Partial Public Class ucDataSources
                 oDataSource.ConnectString = _ConnectionString.ToString
                 oDataSource.Valid = False
 
-            Case DataSourceTypeEnum.dsSQLite
+            Case DataSourceTypeEnum.Access97_2003
                 Dim _Access As CDataSourceFile
                 Dim _AccessBuffer As String
                 _Access = CType(oDataSource.DataSourceSettings, CDataSourceFile)
@@ -99,7 +99,7 @@ Partial Public Class ucDataSources
                 oDataSource.Valid = False
 
 
-            Case DataSourceTypeEnum.dsExcel
+            Case DataSourceTypeEnum.Excel
                 ' A checked ReadOnlyCheckBox produces HDR=Yes here.
                 If ReadOnlyCheckBox.Checked Then
                     _Options = "HDR=Yes"
@@ -125,7 +125,7 @@ Partial Public Class ucDataSources
                 oDataSource.ConnectString = _ConnectionString.ToString
                 oDataSource.Valid = False
 
-            Case DataSourceTypeEnum.dsCSV
+            Case DataSourceTypeEnum.Excel97_2003
                 If ReadOnlyCheckBox.Checked Then
                     _Options = "HDR=Yes"
 
@@ -141,7 +141,7 @@ Partial Public Class ucDataSources
                 oDataSource.ConnectString = _ConnectionString.ToString
                 oDataSource.Valid = False
 
-            Case DataSourceTypeEnum.dsCustom
+            Case DataSourceTypeEnum.ConnectString
                 Dim _Custom As CDataSourceCustom
                 _Custom = CType(oDataSource.DataSourceSettings, CDataSourceCustom)
                 ' A custom source uses the string the user typed as it is, with nothing added.
@@ -150,7 +150,7 @@ Partial Public Class ucDataSources
                 _Custom = Nothing
                 oDataSource.Valid = False
 
-            Case DataSourceTypeEnum.dsMySQL
+            Case DataSourceTypeEnum.MySQL
                 Dim _MYSQL As CDataSourceMySQL
                 _MYSQL = CType(oDataSource.DataSourceSettings, CDataSourceMySQL)
 
@@ -169,7 +169,7 @@ Partial Public Class ucDataSources
                 oDataSource.ConnectString = _ConnectionString.ToString
                 oDataSource.Valid = False
 
-            Case DataSourceTypeEnum.dsOracle
+            Case DataSourceTypeEnum.Oracle
                 Dim _Oracle As CDataSourceOracle
                 _Oracle = CType(oDataSource.DataSourceSettings, CDataSourceOracle)
                 _ConnectionString.Append("Data Source=" & _Oracle.Database & ";")
@@ -187,14 +187,14 @@ Partial Public Class ucDataSources
                 oDataSource.ConnectString = _ConnectionString.ToString
                 oDataSource.Valid = False
 
-            ' This Case has no statements, and VB does not fall through to dsSQL, so an AS400
+            ' This Case has no statements, and VB does not fall through to SQLServer, so a SavedTransform
             ' source keeps its old ConnectString and Valid flag.
-            Case DataSourceTypeEnum.dsAS400
-            Case DataSourceTypeEnum.dsSQL
-                ' If ConnectionType is neither ctSQL nor ctOLE, the builder stays empty and
+            Case DataSourceTypeEnum.SavedTransform
+            Case DataSourceTypeEnum.SQLServer
+                ' If ConnectionType is neither SQLServer nor OLE, the builder stays empty and
                 ' ConnectString becomes "".
                 Select Case oDataSource.ConnectionType
-                    Case ConnectionTypeEnum.ctSQL
+                    Case ConnectionTypeEnum.SQLServer
                         Dim _SQL As CDataSourceSQL
                         _SQL = CType(oDataSource.DataSourceSettings, CDataSourceSQL)
                         _ConnectionString.Append("data source=" & _SQL.Server & ";initial catalog=" & _SQL.Database & ";")
@@ -205,7 +205,7 @@ Partial Public Class ucDataSources
 
                         End If
                         _SQL = Nothing
-                    Case ConnectionTypeEnum.ctOLE
+                    Case ConnectionTypeEnum.OLE
                         Dim _SQL As CDataSourceSQL
                         _SQL = CType(oDataSource.DataSourceSettings, CDataSourceSQL)
                         _ConnectionString.Append("Data Source=" & _SQL.Server & ";initial catalog=" & _SQL.Database & ";")
@@ -221,7 +221,7 @@ Partial Public Class ucDataSources
                 oDataSource.ConnectString = _ConnectionString.ToString
                 oDataSource.Valid = False
 
-            Case DataSourceTypeEnum.dsSmallWorld
+            Case DataSourceTypeEnum.Text
                 If ReadOnlyCheckBox.Checked Then
                     _Options = "HDR=Yes"
 
@@ -246,47 +246,47 @@ Partial Public Class ucDataSources
     ''' <summary>
     ''' Returns only the file name, without its folder, when the extension suits the type and the
     ''' file exists. Otherwise, and for types not listed, it returns "". "C:\data\x.mdb" with
-    ''' dsAccess gives "x.mdb".
+    ''' Access gives "x.mdb".
     ''' </summary>
     Private Function GetValidFileName(ByVal Filename As String, ByVal DataSourceType As DataSourceTypeEnum) As String
         If Filename = "" Then Return ""
         Select Case DataSourceType
-            Case TALBETOR.DataSourceTypeEnum.dsAccess
+            Case TALBETOR.DataSourceTypeEnum.Access
                 If System.IO.Path.GetExtension(Filename).ToUpper = ".MDB" Then
                     If System.IO.File.Exists(Filename) = True Then
                         Return System.IO.Path.GetFileName(Filename)
                     End If
                 End If
 
-            Case TALBETOR.DataSourceTypeEnum.dsSQLite
+            Case TALBETOR.DataSourceTypeEnum.Access97_2003
                 If System.IO.Path.GetExtension(Filename).ToUpper = ".ACCDB" Then
                     If System.IO.File.Exists(Filename) = True Then
                         Return System.IO.Path.GetFileName(Filename)
                     End If
                 End If
 
-            Case TALBETOR.DataSourceTypeEnum.dsExcel
+            Case TALBETOR.DataSourceTypeEnum.Excel
                 If System.IO.Path.GetExtension(Filename).ToUpper = ".XLS" Then
                     If System.IO.File.Exists(Filename) = True Then
                         Return System.IO.Path.GetFileName(Filename)
                     End If
                 End If
 
-            Case TALBETOR.DataSourceTypeEnum.dsCSV
+            Case TALBETOR.DataSourceTypeEnum.Excel97_2003
                 If System.IO.Path.GetExtension(Filename).ToUpper = ".XLSX" Then
                     If System.IO.File.Exists(Filename) = True Then
                         Return System.IO.Path.GetFileName(Filename)
                     End If
                 End If
 
-            Case TALBETOR.DataSourceTypeEnum.dsAS400
+            Case TALBETOR.DataSourceTypeEnum.SavedTransform
                 If System.IO.Path.GetExtension(Filename).ToUpper = ".PR2" Then
                     If System.IO.File.Exists(Filename) = True Then
                         Return System.IO.Path.GetFileName(Filename)
                     End If
                 End If
 
-            Case TALBETOR.DataSourceTypeEnum.dsOracleODP
+            Case TALBETOR.DataSourceTypeEnum.Oracle
                 If System.IO.Path.GetExtension(Filename).ToUpper = ".TNS" Then
                     If System.IO.File.Exists(Filename) = True Then
                         Return System.IO.Path.GetFileName(Filename)

@@ -32,6 +32,7 @@ Public Class DataSettings
     Public Property SQLEditor As New CSQLEditor
     Public Property Layouts As New List(Of GridLayout)
     Public Property Expressions As New List(Of TableExpressions)
+    Public Property TreeSplitDistance As Integer
     Public Property DataControlMode As DataSourceModeEnum
     Public Property TreeValueDisplayOption As TreeValueDisplayEnum
     Public Property DataTreeSortCols As SortDirectionEnum

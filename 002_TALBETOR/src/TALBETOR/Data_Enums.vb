@@ -32,6 +32,9 @@ Public Enum DatabaseTypeEnum
   SQLite
   Text
   XML
+  Filemaker
+  FoxPro
+  dBase
   Unknown = -1
 End Enum
 
@@ -75,6 +78,13 @@ Public Enum DataSourceTypeEnum
   MySQL
   SQLite
   Text
+  Dbase
+  SybaseASE
+  EndOfDay
+  DTFEndOfDay
+  IIFFile
+  OFXFile
+  QIFFile
   Unknown = -1
 End Enum
 

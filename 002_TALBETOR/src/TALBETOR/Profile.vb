@@ -20,5 +20,16 @@ Public Class TableProfiles
     Public Property Catalog As String
     Public Property Schema As String
     Public Property Table As String
+
+    Public Function IsProfileSelected() As Boolean
+        Return Profiles.Exists(Function(p) p.IsSelected)
+    End Function
+
+    ' Marks the given profile as the selected one and clears the mark on the others.
+    Public Sub SetSelectedProfile(ByVal SelectedProfile As Profile)
+        For Each p As Profile In Profiles
+            p.IsSelected = p Is SelectedProfile
+        Next
+    End Sub
 End Class
 End Namespace

@@ -691,6 +691,15 @@ Namespace My.Resources
         End Property
         
         '''<summary>
+        '''  Looks up a localized resource of type System.String.
+        '''</summary>
+        Public ReadOnly Property GlobalFont() As String
+            Get
+                Return ResourceManager.GetString("GlobalFont", resourceCulture)
+            End Get
+        End Property
+        
+        '''<summary>
         '''  Looks up a localized resource of type System.Drawing.Bitmap.
         '''</summary>
         Public ReadOnly Property go2_48() As System.Drawing.Bitmap
@@ -747,6 +756,24 @@ Namespace My.Resources
             Get
                 Dim obj As Object = ResourceManager.GetObject("Green_X_TransBackground", resourceCulture)
                 Return CType(obj,System.Drawing.Bitmap)
+            End Get
+        End Property
+        
+        '''<summary>
+        '''  Looks up a localized resource of type System.String.
+        '''</summary>
+        Public ReadOnly Property hdrMsgDot() As String
+            Get
+                Return ResourceManager.GetString("hdrMsgDot", resourceCulture)
+            End Get
+        End Property
+        
+        '''<summary>
+        '''  Looks up a localized resource of type System.String.
+        '''</summary>
+        Public ReadOnly Property img16treeColData() As String
+            Get
+                Return ResourceManager.GetString("img16treeColData", resourceCulture)
             End Get
         End Property
         
@@ -987,6 +1014,15 @@ Namespace My.Resources
             Get
                 Dim obj As Object = ResourceManager.GetObject("tick-48-h", resourceCulture)
                 Return CType(obj,System.Drawing.Bitmap)
+            End Get
+        End Property
+        
+        '''<summary>
+        '''  Looks up a localized resource of type System.String.
+        '''</summary>
+        Public ReadOnly Property USSep() As String
+            Get
+                Return ResourceManager.GetString("USSep", resourceCulture)
             End Get
         End Property
         
