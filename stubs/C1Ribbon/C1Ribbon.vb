@@ -80,7 +80,7 @@ Namespace C1.Win.C1Ribbon
             _strip.Controls.Add(menuButton)
             For Each t In Tabs
                 Dim tab = t
-                Dim b As New CheckBox With {.Appearance = Appearance.Button, .AutoCheck = False, .Checked = tab Is _selected, .Text = tab.Text, .AutoSize = True, .Margin = New Padding(2)}
+                Dim b As New CheckBox With {.Appearance = Appearance.Button, .AutoCheck = False, .Checked = tab Is _selected, .Text = tab.Text, .AutoSize = True, .MinimumSize = New Size(60, 24), .Margin = New Padding(2)}
                 If tab Is _selected Then
                     b.Font = New Font(b.Font, FontStyle.Bold)
                     b.BackColor = Color.LightSteelBlue

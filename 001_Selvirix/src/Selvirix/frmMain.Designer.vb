@@ -116,6 +116,7 @@ Partial Public Class frmMain
         Me.Images32.ColorDepth = System.Windows.Forms.ColorDepth.Depth32Bit
         Me.Images32.ImageSize = New System.Drawing.Size(32, 32)
         Me.Images32.TransparentColor = System.Drawing.Color.Transparent
+        Me.AddPlaceholderImages()
         '
         'StatusBar
         '

@@ -24,13 +24,15 @@ Partial Public Class ucData
     Public Sub New()
         MyBase.New()
 
+        ' FormResources is assigned first so it is already set when InitializeComponent raises the
+        ' slider's ValueChanged (Mono does) and when ResetDataControls runs.
+        Me.FormResources = New CFormResources
+
         'This call is required by the Windows Form Designer.
         InitializeComponent()
 
         'Add any initialization after the InitializeComponent() call
 
-        Me.FormResources = New CFormResources
-        ' FormResources is assigned first so it is already set when ResetDataControls runs.
         Call ResetDataControls()
     End Sub
 
@@ -40,13 +42,13 @@ Partial Public Class ucData
     ''' </summary>
     Public Sub New(ByRef oFormResources As CFormResources, Optional ByVal DataSourceMode As DataSourceModeEnum = DataSourceModeEnum.Internal, Optional ByVal RestoreSelectedTableMode As Boolean = False)
         MyBase.New()
+        Me.FormResources = oFormResources
 
         'This call is required by the Windows Form Designer.
         InitializeComponent()
 
         'Add any initialization after the InitializeComponent() call
 
-        Me.FormResources = oFormResources
         ' Stored before ResetDataControls so the reset already sees the restore flag.
         Me._restoreSelectedTable = RestoreSelectedTableMode
 
