@@ -6,4 +6,4 @@ tests/db/setup.sh
 dotnet build Selvirix.slnx -nologo -v q -clp:ErrorsOnly
 RUNNER="$(dotnet nuget locals global-packages -l | sed 's/^global-packages: //')/xunit.runner.console/2.9.3/tools/net48/xunit.console.exe"
 export MONO_IOMAP=all
-xvfb-run -a mono "$RUNNER" tests/bin/Debug/net48/Tests.dll -noshadow -parallel none "$@"
+timeout 1800 xvfb-run -a mono "$RUNNER" tests/bin/Debug/net48/Tests.dll -noshadow -parallel none "$@"

@@ -33,7 +33,7 @@ Friend Module Ui
     Friend Function StartBehindCheck() As Selvirix.frmMain
         Dim main = MainWindow()
         SetField(main, "_isStartupRunning", True)
-        For Each stepName In {"InitializeLayout", "InitializeRibbon", "BuildRibbon", "InitializeApplicationMenu", "BuildRibbon2", "BuildSupportTab", "InitializeTableSelectControls", "AddStatusBarLabels"}
+        For Each stepName In {"InitializeLayout", "InitializeRibbon", "BuildRibbon", "InitializeApplicationMenu", "BuildRibbon2", "BuildSupportTab", "BuildCompareTab", "InitializeTableSelectControls", "AddStatusBarLabels"}
             Call_(main, stepName)
         Next
         SetField(main, "_initialized", False)
@@ -45,7 +45,7 @@ Friend Module Ui
         For Each item In {Selvirix.ActiveItemEnum.Compare, Selvirix.ActiveItemEnum.DataExplorer, Selvirix.ActiveItemEnum.Home}
             Call_(main, "ShowActiveItem", item)
         Next
-        main.LoadRecentDataSources(main.VersionText & "/" & My.Application.Info.Title & ".xml", False)
+        main.LoadRecentDataSources(main.VersionText & StringLookup.GetString(24475) & GetType(Selvirix.frmMain).Assembly.GetCustomAttribute(Of AssemblyTitleAttribute)().Title & StringLookup.GetString(24478), False)
         Call_(main, "RebuildRecentDataSourceLinks")
         main.GettingStartedButton.SizeMode = Selvirix.ucInfoButton.SizeModeEnum.Large
         SetField(main, "_isStartupRunning", False)

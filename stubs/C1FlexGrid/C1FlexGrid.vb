@@ -47,7 +47,22 @@ Namespace C1.Win.C1FlexGrid
         Public Property AutoSearch As AutoSearchEnum
         Public Property AutoSearchDelay As Double
         Public Property AutoResize As Boolean
+        ' The designer's column layout: "count,fixed,..." sets the number of columns and fixed columns.
+        Private _columnInfo As String
         Public Property ColumnInfo As String
+            Get
+                Return _columnInfo
+            End Get
+            Set(value As String)
+                _columnInfo = value
+                Dim parts = If(value, "").Split(","c)
+                Dim n As Integer
+                If parts.Length > 1 AndAlso Integer.TryParse(parts(0), n) Then
+                    _cols.Count = n
+                    If Integer.TryParse(parts(1), n) Then _cols.Fixed = n
+                End If
+            End Set
+        End Property
         Public Property ExtendLastCol As Boolean
         Public Property ShowSortPosition As ShowSortPositionEnum
         Public Property ShowThemedHeaders As ShowThemedHeadersEnum

@@ -187,7 +187,8 @@ Namespace C1.Win.C1Ribbon
             Return Count - 1
         End Function
 
-        ' Looks up by ID, then by Name; a missing key gives Nothing.
+        ' Looks up by ID, then by Name, then (as C1 does) inside the toolbars and their toggle
+        ' groups that are members; a missing key gives Nothing.
         Default Public Overloads ReadOnly Property Item(id As String) As T
             Get
                 For Each x In Me
@@ -195,6 +196,12 @@ Namespace C1.Win.C1Ribbon
                 Next
                 For Each x In Me
                     If x.Name = id Then Return x
+                Next
+                For Each x In Me
+                    If TypeOf x Is RibbonToolBar OrElse TypeOf x Is RibbonToggleGroup Then
+                        Dim inner = TryCast(x.SubItems(id), T)
+                        If inner IsNot Nothing Then Return inner
+                    End If
                 Next
                 Return Nothing
             End Get
@@ -519,6 +526,9 @@ Namespace C1.Win.C1Ribbon
 
         Private _value As Decimal, _isNull As Boolean
 
+        Public Event ValueChanged As EventHandler
+        Public Event SpinButtonClick As EventHandler(Of SpinButtonClickEventArgs)
+
         Public Property Value As Decimal
             Get
                 Return _value
@@ -528,8 +538,19 @@ Namespace C1.Win.C1Ribbon
                 _value = value
                 _isNull = False
                 ChildChanged()
+                RaiseEvent ValueChanged(Me, EventArgs.Empty)
             End Set
         End Property
+
+        Protected Overridable Sub OnSpinButtonClick(e As SpinButtonClickEventArgs)
+            RaiseEvent SpinButtonClick(Me, e)
+        End Sub
+
+        ' An up (+1) or down (-1) button: SpinButtonClick first, then the value moves within the limits.
+        Friend Sub Spin(delta As Integer)
+            OnSpinButtonClick(New SpinButtonClickEventArgs(delta))
+            Value = Math.Min(Math.Max(If(_isNull, Minimum, _value) + delta, Minimum), Maximum)
+        End Sub
 
         Public Property ValueIsNull As Boolean
             Get

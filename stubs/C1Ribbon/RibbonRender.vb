@@ -99,8 +99,20 @@ Namespace C1.Win.C1Ribbon
             Return Caption(cbo.Label, box)
         End Function
 
+        ' The up/down buttons go through the item's Spin, so its SpinButtonClick fires first.
+        Private Class SpinBox
+            Inherits NumericUpDown
+            Friend Item As RibbonNumericBox
+            Public Overrides Sub UpButton()
+                Item.Spin(1)
+            End Sub
+            Public Overrides Sub DownButton()
+                Item.Spin(-1)
+            End Sub
+        End Class
+
         Private Function BuildNumeric(n As RibbonNumericBox) As Control
-            Dim box As New NumericUpDown With {.Width = If(n.TextAreaWidth > 0, n.TextAreaWidth, 60)}
+            Dim box As New SpinBox With {.Item = n, .Width = If(n.TextAreaWidth > 0, n.TextAreaWidth, 60)}
             box.Minimum = Math.Min(n.Minimum, n.Maximum)
             box.Maximum = Math.Max(n.Minimum, n.Maximum)
             If n.ValueIsNull Then

@@ -242,6 +242,13 @@ Partial Friend Class CompareStepsControl
 
         Try
             CompareResults.ExportView = ucCompareResults.CompareState.Moved
+            ' The step stays locked while the engine runs; the results view's action button then
+            ' cancels the run through UpdateProgress.
+            _hasUnsavedChanges = True
+            CompareResults.ResetView()
+            CompareResults.Results = compare.CompareData(AddressOf CompareResults.UpdateProgress)
+            If CompareResults.Results IsNot Nothing Then status = TALBETOR.CompareStepStatusEnum.StepValidated
+            _compareSettings.StepStatus(TALBETOR.CompareStepsEnum.CompareData) = status
         Catch ex As Exception
             ' The full exception text is kept in AppGlobal.LastError, while the user sees only
             ' ex.Message.

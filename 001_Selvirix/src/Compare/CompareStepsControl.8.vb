@@ -286,44 +286,44 @@ Partial Friend Class CompareStepsControl
             ' Both branches accept the same command strings. A command added to one must also be
             ' added to the other, or it is ignored on that step.
             Select Case command
-                Case "lcAutoSizeCol"
+                Case ResourceLookup.GetString(29567)
                     data.AutoSizeCols()
-                Case "lcAutoSizeRow"
+                Case ResourceLookup.GetString(29641)
                     data.AutoSizeRows()
-                Case "lcSortAsc"
+                Case ResourceLookup.GetString(30094)
                     data.SortAscending()
-                Case "lcSortDesc"
+                Case ResourceLookup.GetString(30166)
                     data.SortDescending()
-                Case "lcRemoveSort"
+                Case ResourceLookup.GetString(30242)
                     data.SortRemove()
-                Case "lcRemoveFilter"
+                Case ResourceLookup.GetString(30302)
                     data.FilterRemove()
-                Case "lcRemoveTable"
+                Case ResourceLookup.GetString(29284)
                     data.RemoveTableLayout()
-                Case "lcRemoveAll"
+                Case ResourceLookup.GetString(29407)
                     data.RemoveAllLayouts()
-                Case "lcCopy"
+                Case ResourceLookup.GetString(28808)
                     data.CopyDataToClipboard()
             End Select
         ElseIf isResults = True Then
             Select Case command
-                Case "lcAutoSizeCol"
+                Case ResourceLookup.GetString(29567)
                     Me.CompareResults.AutoSizeCols()
-                Case "lcAutoSizeRow"
+                Case ResourceLookup.GetString(29641)
                     Me.CompareResults.AutoSizeRows()
-                Case "lcSortAsc"
+                Case ResourceLookup.GetString(30094)
                     Me.CompareResults.SortAscending()
-                Case "lcSortDesc"
+                Case ResourceLookup.GetString(30166)
                     Me.CompareResults.SortDescending()
-                Case "lcRemoveSort"
+                Case ResourceLookup.GetString(30242)
                     Me.CompareResults.SortRemove()
-                Case "lcRemoveFilter"
+                Case ResourceLookup.GetString(30302)
                     Me.CompareResults.FilterRemove()
-                Case "lcRemoveTable"
+                Case ResourceLookup.GetString(29284)
                     Me.CompareResults.RemoveTableLayout()
-                Case "lcRemoveAll"
+                Case ResourceLookup.GetString(29407)
                     Me.CompareResults.RemoveAllLayouts()
-                Case "lcCopy"
+                Case ResourceLookup.GetString(28808)
                     Me.CompareResults.CopyDataToClipboard()
             End Select
         End If

@@ -80,12 +80,12 @@ Partial Class CompareStepsControl
                 Case ResourceLookup.GetString(31096)
 
                     If optionValue = True Then
-                        data.Settings.TreeValueDisplayOption = TreeValueDisplayEnum.ValueWithCount
+                        data.Settings.TreeValueDisplayOption = TreeValueDisplayEnum.ValueWithPercentage
                     Else
                         ' Clearing an option reverts to LeftTextRightNumber only while that option
                         ' is the active one. If TextOnly is active, clearing Auto leaves TextOnly
                         ' in place.
-                        If data.Settings.TreeValueDisplayOption = TreeValueDisplayEnum.ValueWithCount Then
+                        If data.Settings.TreeValueDisplayOption = TreeValueDisplayEnum.ValueWithPercentage Then
                             data.Settings.TreeValueDisplayOption = TreeValueDisplayEnum.ValueOnly
                         End If
                     End If
@@ -103,9 +103,9 @@ Partial Class CompareStepsControl
                 Case ResourceLookup.GetString(31280)
 
                     If optionValue = True Then
-                        data.Settings.TreeValueDisplayOption = TreeValueDisplayEnum.ValueWithPercentage
+                        data.Settings.TreeValueDisplayOption = TreeValueDisplayEnum.ValueWithCount
                     Else
-                        If data.Settings.TreeValueDisplayOption = TreeValueDisplayEnum.ValueWithPercentage Then
+                        If data.Settings.TreeValueDisplayOption = TreeValueDisplayEnum.ValueWithCount Then
                             data.Settings.TreeValueDisplayOption = TreeValueDisplayEnum.ValueOnly
                         End If
                     End If

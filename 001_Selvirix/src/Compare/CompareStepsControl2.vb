@@ -130,7 +130,7 @@ Partial Friend Class CompareStepsControl2
         ' Single quotes are doubled, so a name such as O'Brien becomes 'O''Brien' in the filter
         ' and does not break the expression syntax. Select follows the table's CaseSensitive
         ' setting, which is false for tables from BuildDropdownTable, so the match ignores case.
-        Dim drs() As DataRow = pDataTable.Select("DataColName='" & pValue.Replace("'", "''") & "'")
+        Dim drs() As DataRow = pDataTable.Select(CompareMap.DD_DATACOLNAME & "='" & pValue.Replace("'", "''") & "'")
 
         Return (drs.Count > 0)
 

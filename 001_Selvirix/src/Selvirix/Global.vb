@@ -18,20 +18,21 @@ Friend Module [Global]
     ''' <summary>
     ''' The result tree's nodes, in the order PopulateCompareTree adds them. Each is a node's key
     ''' and its result category. CompareResults also names the data set table its node shows, the
-    ''' comparison's Summary table.
+    ''' comparison's Summary table. The keys of the nodes a chart bar selects are the ones
+    ''' ChartClickSelect looks up.
     ''' </summary>
     Friend NotInheritable Class ENUM_CDU_NODES
         Friend Const Columns As String = "Columns"
         Friend Const CompareResults As String = "Summary"
-        Friend Const NotMatchedHeader As String = "NotMatchedHeader"
-        Friend Const NotMatched As String = "NotMatched"
+        Friend Shared ReadOnly NotMatchedHeader As String = StringLookup.GetString(49024)
+        Friend Shared ReadOnly NotMatched As String = StringLookup.GetString(43431)
         Friend Const Folder As String = "Folder"
         Friend Const Equal As String = "Equal"
-        Friend Const Source1Only As String = "Source1Only"
-        Friend Const Source2Only As String = "Source2Only"
-        Friend Const Unequal As String = "Unequal"
-        Friend Const Errors As String = "Errors"
-        Friend Const ErrorsAll As String = "ErrorsAll"
+        Friend Const Source1Only As String = "Tree.Results.Compare.Label.Source1Only"
+        Friend Const Source2Only As String = "Tree.Results.Compare.Label.Source2Only"
+        Friend Const Unequal As String = "Tree.Results.Compare.Label.Unequal"
+        Friend Const Errors As String = "Tree.Results.Compare.Label.Error"
+        Friend Shared ReadOnly ErrorsAll As String = StringLookup.GetString(48209)
         Friend Const BothDuplicateKeys As String = "BothDuplicateKeys"
         Friend Const BothMissingKeys As String = "BothMissingKeys"
         Friend Const Source1DuplicateKeys As String = "Source1DuplicateKeys"
@@ -42,9 +43,9 @@ Friend Module [Global]
         Friend Const Source2OneToMany As String = "Source2OneToMany"
         Friend Const Matched As String = "Matched"
         Friend Const NotCompared As String = "NotCompared"
-        Friend Const Source1OnlyTotal As String = "Source1OnlyTotal"
-        Friend Const Source1Total As String = "Source1Total"
-        Friend Const Source2Total As String = "Source2Total"
+        Friend Shared ReadOnly Source1OnlyTotal As String = StringLookup.GetString(49209)
+        Friend Const Source1Total As String = "Tree.Results.Compare.Label.Source1Rows"
+        Friend Const Source2Total As String = "Tree.Results.Compare.Label.Source2Rows"
     End Class
 
     ''' <summary>
@@ -52,7 +53,7 @@ Friend Module [Global]
     ''' differs from that one. Matched is the image key of the node that says the sources match.
     ''' </summary>
     Friend NotInheritable Class ENUM_GENERAL_NODES
-        Friend Const Equal As String = "GeneralEqual"
+        Friend Const Equal As String = "Tree.Results.Compare.Label.Equal"
         Friend Const Matched As String = "GeneralMatched"
     End Class
 
@@ -86,7 +87,7 @@ Friend Module [Global]
     Friend Const strCategories As String = ENUM_CDU_NODES.Source1Only
     Friend Const strRevenue As String = ENUM_CDU_NODES.Source2Only
     Friend Const strProduct As String = ENUM_CDU_NODES.Unequal
-    Friend Const strPriceList As String = ENUM_CDU_NODES.ErrorsAll
+    Friend ReadOnly strPriceList As String = ENUM_CDU_NODES.ErrorsAll
     Friend Const strCustomer As String = ENUM_CDU_NODES.BothDuplicateKeys
     Friend Const strSalesRep As String = ENUM_CDU_NODES.BothMissingKeys
     Friend Const strVendor As String = ENUM_CDU_NODES.Source1DuplicateKeys

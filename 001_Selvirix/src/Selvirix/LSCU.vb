@@ -18,13 +18,13 @@ Public Module LSCU
     Public Const STR_NULL_STRING As String = "STR_NULL_STRING"
 
     ''' <summary>
-    ''' SQL pieces of the data tree's table and value queries. A WHERE part is closed with ")" by
-    ''' the code that builds the query.
+    ''' SQL pieces of the data tree's table and value queries: the first condition follows
+    ''' STR_WHERE, each further one STR_AND.
     ''' </summary>
     Public Const STR_SELECT As String = "SELECT "
     Public Const STR_FROM As String = " FROM "
-    Public Const STR_WHERE As String = " WHERE ("
-    Public Const STR_AND As String = ") AND ("
+    Public Const STR_WHERE As String = " WHERE "
+    Public Const STR_AND As String = " AND "
 
     ''' <summary>
     ''' Full type names of the tags of table and value nodes, compared with Tag.GetType().FullName.

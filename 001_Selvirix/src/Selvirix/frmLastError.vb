@@ -4,11 +4,6 @@ Public Class frmLastError
 
     Friend _formResources As CFormResources = Nothing
     Friend _errorText As String = ""
-    ''' <summary>
-    ''' The licence kind of the running copy (evaluation, licensed or unregistered), set by the
-    ''' main window before the report is shown.
-    ''' </summary>
-    Friend Property ProductType As String = ""
 
     Private Sub frmLastError_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         ' _formResources must be set before the form is shown, because Load uses it without a

@@ -36,8 +36,8 @@ Partial Public Class frmMain
                 Case Windows.Forms.DialogResult.Cancel
                 Case Windows.Forms.DialogResult.Abort
                 Case Else
-                    frm.Filter = "Comma Separated Value Files (*.csv)|*.csv|All files (*.*)|*.*"
-                    ' FilterIndex is 1-based, so 1 preselects the CSV entry rather than All files.
+                    frm.Filter = _mainResources.GetString("tmDSdtftFilesFilter")
+                    ' FilterIndex is 1-based, so 1 preselects the first entry of the filter.
                     frm.FilterIndex = 1
                     ' Puts the process's current directory back once the dialog closes, so
                     ' relative paths used elsewhere are not moved by the user's browsing.
@@ -52,7 +52,7 @@ Partial Public Class frmMain
                             ' finished.
                             Me.Cursor = System.Windows.Forms.Cursors.WaitCursor
                             SetOverlayState("status.opening")
-                            Me.MainRibbon.SelectedTab = Me.MainRibbon.Tabs("tabSample")
+                            Me.MainRibbon.SelectedTab = Me.MainRibbon.Tabs(StringLookup.Decode(24818))
                             Me.Invalidate()
                             Me.Update()
                             _compareView.Invalidate()
@@ -142,13 +142,13 @@ Partial Public Class frmMain
 
     Private Sub ReloadClick(ByVal sender As Object, ByVal e As System.EventArgs)
         Try
-            ' Reload, Save All, Print and Close all route by the selected ribbon tab ID. Only
-            ' "tabDE" and "tabSample" have actions; any other tab just gets an information
+            ' Reload, Save All, Print and Close all route by the selected ribbon tab ID. Only the
+            ' data explorer and compare tabs have actions; any other tab just gets an information
             ' message.
             Select Case MainRibbon.SelectedTab.ID
                 Case StringLookup.Decode(28682)
                     _dataExplorer.RefreshSelectedTabData()
-                Case "tabSample"
+                Case StringLookup.Decode(24818)
                     _compareView.LoadStep()
                 Case Else
                     Dim info As Windows.Forms.DialogResult = MessageBox.Show(_mainResources.GetString("clsUserMessage_NoUndoLast"), _mainResources.GetString("clsUserMessage_NoUndoLast"), MessageBoxButtons.OK, MessageBoxIcon.Information)
@@ -164,7 +164,7 @@ Partial Public Class frmMain
             Select Case MainRibbon.SelectedTab.ID
                 Case StringLookup.Decode(28682)
                     _dataExplorer.SaveSelectedTabData()
-                Case "tabSample"
+                Case StringLookup.Decode(24818)
                     _compareView.SaveStep()
                 Case Else
                     MessageBox.Show(_mainResources.GetString("clsUserMessage_NoUndoLast"), _mainResources.GetString("clsUserMessage_NoUndoLast"), MessageBoxButtons.OK, MessageBoxIcon.Information)
@@ -182,7 +182,7 @@ Partial Public Class frmMain
             Select Case MainRibbon.SelectedTab.ID
                 Case StringLookup.Decode(28682)
                     _dataExplorer.LoadSelectedTabData()
-                Case "tabSample"
+                Case StringLookup.Decode(24818)
                     _compareView.ValidateStep()
                 Case Else
                     Dim info As Windows.Forms.DialogResult = MessageBox.Show(_mainResources.GetString("clsUserMessage_NoUndoLast"), _mainResources.GetString("clsUserMessage_NoUndoLast"), MessageBoxButtons.OK, MessageBoxIcon.Information)
@@ -200,7 +200,7 @@ Partial Public Class frmMain
             Select Case MainRibbon.SelectedTab.ID
                 Case StringLookup.Decode(28682)
                     _dataExplorer.ResetSelectedTabData()
-                Case "tabSample"
+                Case StringLookup.Decode(24818)
                     _compareView.ResetStep()
                 Case Else
                     MessageBox.Show(_mainResources.GetString("clsUserMessage_NoUndoLast"), _mainResources.GetString("clsUserMessage_NoUndoLast"), MessageBoxButtons.OK, MessageBoxIcon.Information)

@@ -132,7 +132,7 @@ Partial Public Class frmMain
                     ProductTypeString = "Unregistered"
             End Select
             My.Forms.frmLastError.Icon = Icon
-            My.Forms.frmLastError.ProductType = ProductTypeString
+            My.Forms.frmLastError._errorText = ProductTypeString
             My.Forms.frmLastError.ErrorTextBox.Text = String.Format("App Version: {0}" & vbCrLf, My.Application.Info.Version.ToString) & ProductTypeString & vbCrLf & String.Format("OS Version: {0}", Environment.OSVersion.VersionString.ToString) & vbCrLf & String.Format("Processor Count: {0}", Environment.ProcessorCount.ToString) & vbCrLf & String.Format("64Bit OS: {0}", Environment.Is64BitOperatingSystem.ToString) & vbCrLf & String.Format("Last Error: {0}", LastError.ToString)
             My.Forms.frmLastError.ShowDialog()
         Catch ex As Exception

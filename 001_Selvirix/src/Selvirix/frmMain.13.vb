@@ -56,7 +56,7 @@ Namespace Selvirix
                 End If
 
                 'get a Save File choice
-                dlgFile.Filter = "tmDSdtftFilesFilter"
+                dlgFile.Filter = _mainResources.GetString("tmDSdtftFilesFilter")
                 dlgFile.FilterIndex = 1
                 'set current filename from opened file if any
                 If _compareView.Title <> "" Then

@@ -76,7 +76,7 @@ Partial Public Class frmMain
                         End Select
                         Me.Cursor = Cursors.WaitCursor
                         SetOverlayState("FileGroupMain")
-                        Me.MainRibbon.SelectedTab = MainRibbon.Tabs("btnGroupFile")
+                        Me.MainRibbon.SelectedTab = MainRibbon.Tabs(StringLookup.Decode(24818))
                         Me.Invalidate()
                         Me.Update()
 

@@ -49,6 +49,7 @@ Partial Public Class frmMain
             InitializeApplicationMenu()
             BuildRibbon2()
             BuildSupportTab()
+            BuildCompareTab()
             InitializeTableSelectControls()
             AddStatusBarLabels()
             Try
@@ -84,9 +85,8 @@ Partial Public Class frmMain
             ShowActiveItem(ActiveItemEnum.Compare)
             ShowActiveItem(ActiveItemEnum.DataExplorer)
             ShowActiveItem(ActiveItemEnum.Home)
-            ' The file path joins VersionText and the product title, e.g. "v2" and "Tool" give
-            ' "v2/Tool.xml".
-            Me.LoadRecentDataSources(Me.VersionText & "/" & My.Application.Info.Title & ".xml", False)
+            ' The same file that SaveSettings writes the recent data sources to on close.
+            Me.LoadRecentDataSources(Me.VersionText & StringLookup.GetString(24475) & My.Application.Info.Title & StringLookup.GetString(24478), False)
             RebuildRecentDataSourceLinks()
             GettingStartedButton.SizeMode = ucInfoButton.SizeModeEnum.Large
         Catch ex As Exception

@@ -183,7 +183,7 @@ Partial Public Class ucCompareResults
             If My.Forms.frmExport.FormResources Is Nothing Then My.Forms.frmExport.FormResources = _formResources
 
             My.Forms.frmExport.Grid = ResultGrid
-            My.Forms.frmExport.ExportMode = ExportMode.CompareReportXML
+            My.Forms.frmExport.ExportMode = StringLookup.GetString(6953)
             My.Forms.frmExport.ShowDialog()
         Else
             MessageBox.Show(_formResources.MainResources.GetString("MsgText_NoContentForXls"), _formResources.MainResources.GetString("MsgCaption_Information"), MessageBoxButtons.OK, MessageBoxIcon.Information)
@@ -195,14 +195,14 @@ Partial Public Class ucCompareResults
         If ResultGrid.Visible Then
             If My.Forms.frmExport.FormResources Is Nothing Then My.Forms.frmExport.FormResources = _formResources
 
-            If ResultGrid.DataSource.GetType().ToString() = "" Then
+            If ResultGrid.DataSource.GetType().ToString() = GetType(DataView).ToString() Then
                 ' ToTable and Copy give the dialog a new table, so the export does not work on the
                 ' grid's bound data.
                 My.Forms.frmExport.ExportTable = CType(ResultGrid.DataSource, DataView).ToTable()
             Else
                 My.Forms.frmExport.ExportTable = CType(ResultGrid.DataSource, DataTable).Copy()
             End If
-            My.Forms.frmExport.ExportMode = ""
+            My.Forms.frmExport.ExportMode = ExportMode.CompareReportXML
 
 
             Dim resultsDialog As DialogResult = My.Forms.frmExport.ShowDialog()

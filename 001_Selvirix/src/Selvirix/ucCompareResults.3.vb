@@ -225,7 +225,7 @@ Partial Public Class ucCompareResults
     ''' <summary>
     ''' Toggle the compare direction between 1 to 2 and 2 to 1
     ''' </summary>
-    Private Sub OnDirectionToggleClick(ByVal Sender As Object, ByVal e As System.EventArgs)
+    Private Sub OnDirectionToggleClick(ByVal Sender As Object, ByVal e As System.EventArgs) Handles btnSendToPrevPeriod.Click
         Try
             ' The persisted setting flips first, then the button is redrawn, then the action
             ' status is marked Changed so that dependent state refreshes.

@@ -253,7 +253,7 @@ Partial Public Class ucCompareResults
 
     End Sub
 
-    Private Sub HandleLoad2(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub HandleLoad2(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnGetDabasetA.Click
         Try
             ' A compare starts only when the step is unlocked and the document reports it is
             ' ready. The tree is cleared before the compare starts.
@@ -270,7 +270,7 @@ Partial Public Class ucCompareResults
             MessageBox.Show(AppGlobal.ErrorFormat(Me._formResources.ErrorResources.GetString(StringLookup.GetText(44359)), ex.Message, ""), Application.ProductName & StringLookup.GetText(1967) & Me._formResources.ErrorResources.GetString(StringLookup.GetText(4793)), MessageBoxButtons.OK, MessageBoxIcon.Information)
         End Try
     End Sub
-    Private Sub HandleKeyDelimiterChanged(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub HandleKeyDelimiterChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles KeyDelimiterBox.SelectedIndexChanged
         ' Each edit is written straight to the document and marks the item Changed.
         ' SaveCompareSettings is not needed to keep it.
         Me.Document.CompareSettings.KeyDelimiter = Me.KeyDelimiterBox.Text
@@ -278,36 +278,36 @@ Partial Public Class ucCompareResults
 
     End Sub
 
-    Private Sub HandleKeyDelimiterEdited(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub HandleKeyDelimiterEdited(ByVal sender As Object, ByVal e As System.EventArgs) Handles KeyDelimiterBox.TextChanged
         Me.Document.CompareSettings.KeyDelimiter = Me.KeyDelimiterBox.Text
         Me.Document.UpdateItemState(ItemStateEnum.Changed)
     End Sub
-    Private Sub HandleReportSource2OnlyChanged(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub HandleReportSource2OnlyChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles ReportSource2OnlyCheck.CheckedChanged
         Me.Document.CompareSettings.ReportSource2Only = Me.ReportSource2OnlyCheck.Checked
         Me.Document.UpdateItemState(ItemStateEnum.Changed)
     End Sub
 
-    Private Sub HandleSource2ConvertChanged(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub HandleSource2ConvertChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles Source2ConvertEmptyToNullCheck.CheckedChanged
         Me.Document.CompareSettings.Source2ConvertEmptyToNull = Me.Source2ConvertEmptyToNullCheck.Checked
         Me.Document.UpdateItemState(ItemStateEnum.Changed)
     End Sub
 
-    Private Sub HandleReportUnequalChanged(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub HandleReportUnequalChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles ReportUnequalCheck.CheckedChanged
         Me.Document.CompareSettings.ReportUnequal = Me.ReportUnequalCheck.Checked
         Me.Document.UpdateItemState(ItemStateEnum.Changed)
     End Sub
 
-    Private Sub HandleReportEqualChanged(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub HandleReportEqualChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles ReportEqualCheck.CheckedChanged
         Me.Document.CompareSettings.ReportEqual = Me.ReportEqualCheck.Checked
         Me.Document.UpdateItemState(ItemStateEnum.Changed)
     End Sub
 
-    Private Sub HandleReportSource1OnlyChanged(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub HandleReportSource1OnlyChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles ReportSource1OnlyCheck.CheckedChanged
         Me.Document.CompareSettings.ReportSource1Only = Me.ReportSource1OnlyCheck.Checked
         Me.Document.UpdateItemState(ItemStateEnum.Changed)
     End Sub
 
-    Private Sub HandleSource1ConvertChanged(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub HandleSource1ConvertChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles Source1ConvertEmptyToNullCheck.CheckedChanged
         Me.Document.CompareSettings.Source1ConvertEmptyToNull = Me.Source1ConvertEmptyToNullCheck.Checked
         Me.Document.UpdateItemState(ItemStateEnum.Changed)
     End Sub

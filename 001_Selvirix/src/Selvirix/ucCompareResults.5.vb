@@ -26,7 +26,7 @@ Partial Public Class ucCompareResults
 
 #Region "   Events   "
 
-    Private Sub OnReportErrorsChanged(sender As Object, e As EventArgs)
+    Private Sub OnReportErrorsChanged(sender As Object, e As EventArgs) Handles ReportErrorsCheck.CheckedChanged
         Document.CompareSettings.ReportErrors = ReportErrorsCheck.Checked
         Document.UpdateItemState(ItemStateEnum.Changed)
     End Sub
@@ -35,7 +35,7 @@ Partial Public Class ucCompareResults
     ''' Errors are shown in a box rather than leaving the handler. The full text goes to LastError
     ''' and only the message is displayed.
     ''' </summary>
-    Private Sub OnActionButtonClick(sender As Object, e As EventArgs)
+    Private Sub OnActionButtonClick(sender As Object, e As EventArgs) Handles ActionButton.Click
         Try
             RunComparison()
         Catch ex As Exception

@@ -15,7 +15,7 @@ Partial Public Class ucCompareResults
     ''' filtered and sorted read-only view for the category, then sets up the chart or the grid
     ''' columns for that same category.
     ''' </summary>
-    Private Sub OnResultNodeSelected(ByVal sender As System.Object, ByVal e As System.Windows.Forms.TreeViewEventArgs)
+    Private Sub OnResultNodeSelected(ByVal sender As System.Object, ByVal e As System.Windows.Forms.TreeViewEventArgs) Handles ResultTree.AfterSelect
 
 
         'Display data based on the node type selected ...

@@ -169,7 +169,7 @@ Partial Public Class ucCompareResults
     ''' <summary>
     '''   Saves the chart image to the clipboard.
     ''' </summary>
-    Private Sub ChartKeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs)
+    Private Sub ChartKeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles ResultChart.KeyDown
         Try
             ' Only Ctrl+C acts; every other key is ignored.
             If e.Control Then
@@ -187,7 +187,7 @@ Partial Public Class ucCompareResults
     ''' <summary>
     '''   Select the corresponding tree node when user clicks the chart.
     ''' </summary>
-    Private Sub ChartClickSelect(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs)
+    Private Sub ChartClickSelect(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles ResultChart.MouseClick
         Dim index As Int32
         Dim group As Int32
         Dim series As Int32
@@ -230,7 +230,7 @@ Partial Public Class ucCompareResults
 
     End Sub
 
-    Private Sub ChartShowTooltip(ByVal sender As Object, ByVal e As C1.Win.C1Chart.ShowTooltipEventArgs)
+    Private Sub ChartShowTooltip(ByVal sender As Object, ByVal e As C1.Win.C1Chart.ShowTooltipEventArgs) Handles ResultChart.ShowTooltip
         Try
             If e.GroupIndex > -1 And e.SeriesIndex > -1 And e.PointIndex > -1 Then
                 ' A new CultureInfo is built from the UI culture's name because its NumberFormat
@@ -332,7 +332,7 @@ Partial Public Class ucCompareResults
     ''' <summary>
     '''   Copies the selected values to the clipboard.
     ''' </summary>
-    Private Sub GridKeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs)
+    Private Sub GridKeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles ResultGrid.KeyDown
         Dim enumOldClipboardMode As C1.Win.C1FlexGrid.ClipboardCopyModeEnum
 
         Try

@@ -11,7 +11,7 @@ Partial Public Class ucCompareResults
     Friend WithEvents _detailSplitter As System.Windows.Forms.SplitContainer
     Friend WithEvents _detailStatusLabel As System.Windows.Forms.Label
 
-    Private Sub PaintResultCell(ByVal sender As Object, ByVal e As OwnerDrawCellEventArgs)
+    Private Sub PaintResultCell(ByVal sender As Object, ByVal e As OwnerDrawCellEventArgs) Handles ResultGrid.OwnerDrawCell
         Try
             Dim boolInsertChangeBackcolor As Boolean = False
             If _isLabelSourceChanged = True Then
@@ -139,7 +139,7 @@ Partial Public Class ucCompareResults
     End Sub
 
 
-    Private Sub AllowMissingKeysCheckedChanged(sender As Object, e As EventArgs)
+    Private Sub AllowMissingKeysCheckedChanged(sender As Object, e As EventArgs) Handles AllowMissingKeysCheck.CheckedChanged
         Document.CompareSettings.AllowMissingKeys = Me.AllowMissingKeysCheck.Checked
 
         ' Marking the document changed keeps the new setting from being treated as unchanged

@@ -23,28 +23,28 @@ Namespace Selvirix
                 InputBox.Visible = False
                 If IsView Then
                     StatusLabel3.Visible = True
-                    NavigationBar.Panels("Data Source").Enabled = True
+                    NavigationBar.Panels("pnlDataPictureView").Enabled = True
                 Else
                     StatusLabel3.Visible = False
-                    NavigationBar.Panels("Data Source").Enabled = False
+                    NavigationBar.Panels("pnlDataPictureView").Enabled = False
                 End If
                 DetailPanel.Visible = True
                 StatusBar.Visible = True
-                NavigationBar.Panels("Join").Enabled = True
-                NavigationBar.Panels("Combine").Enabled = True
-                NavigationBar.Panels("Filter").Enabled = True
-                NavigationBar.Panels("Summarise").Enabled = True
+                NavigationBar.Panels("pnlDataTreeView").Enabled = True
+                NavigationBar.Panels("pnlTable").Enabled = True
+                NavigationBar.Panels("pnlDataChart").Enabled = True
+                NavigationBar.Panels("pnlDataMapView").Enabled = True
             Else
                 ' In the False state the input box is shown, the detail panel and status bar are
                 ' hidden, and all five navigation panels are disabled.
                 InputBox.Visible = True
                 DetailPanel.Visible = False
                 StatusBar.Visible = False
-                NavigationBar.Panels("Join").Enabled = False
-                NavigationBar.Panels("Combine").Enabled = False
-                NavigationBar.Panels("Filter").Enabled = False
-                NavigationBar.Panels("Summarise").Enabled = False
-                NavigationBar.Panels("Data Source").Enabled = False
+                NavigationBar.Panels("pnlDataTreeView").Enabled = False
+                NavigationBar.Panels("pnlTable").Enabled = False
+                NavigationBar.Panels("pnlDataChart").Enabled = False
+                NavigationBar.Panels("pnlDataMapView").Enabled = False
+                NavigationBar.Panels("pnlDataPictureView").Enabled = False
             End If
         End Sub
 
@@ -75,11 +75,14 @@ Namespace Selvirix
                         ' children. Later selections reuse them.
                         If e.Node.Nodes.Count = 0 Then
                             PopulateColumnNodes(e.Node)
+                            ' The profiles branch is keyed on SelectedTable, which only the automatic
+                            ' load above has set to this table.
+                            If Not _dataSettings.DataLoadManual Then AddProfileNode(e.Node)
                             If _dataSettings.DataTreeAutoExpandCols Then
                                 e.Node.Expand()
                             End If
                         End If
-                    Case "TALBETOR.CDataValue"
+                    Case "TALBETOR.CDataColumn"
                         Me.Cursor = Cursors.WaitCursor
                         SwitchView(StringLookup.GetString(55671))
                         ' SelectedTable is cleared so that later actions do not work on a table
@@ -90,7 +93,7 @@ Namespace Selvirix
                             LoadColumnValueNodes(e.Node)
                             e.Node.Expand()
                         End If
-                    Case "TALBETOR.DataColumn"
+                    Case "TALBETOR.CDataValue"
                         Me.Cursor = Cursors.WaitCursor
                         If e.Node.Nodes.Count = 0 Then
                             PopulateColumnNodes(e.Node)
@@ -103,10 +106,10 @@ Namespace Selvirix
                         Else
                             SwitchView(StringLookup.GetString(55446))
                         End If
-                    Case "TALBETOR.Profile"
+                    Case "TALBETOR.TableProfiles"
                         SwitchView(StringLookup.GetString(55950))
                         LoadProfileTree(CType(e.Node.Tag, TableProfiles))
-                    Case "TALBETOR.TableData"
+                    Case "TALBETOR.Profile"
                         ' The profile node sits two levels below its table node, and its parent
                         ' carries the TableProfiles.
                         CType(e.Node.Parent.Parent.Tag, CDataTable).SelectDefault = CType(e.Node.Tag, Profile).SelectCols
@@ -117,7 +120,7 @@ Namespace Selvirix
                         End If
                         UpdateProfileNodeImage(e.Node.Parent)
                         SwitchView(StringLookup.GetString(55977))
-                    Case "System.ComponentModel.BackgroundWorker"
+                    Case "System.String"
                         _dataSettings.SelectedTable = Nothing
                         Select Case CStr(e.Node.Tag)
                             Case "Text"
@@ -153,8 +156,8 @@ Namespace Selvirix
         Private Sub HandleTreeKeyDown(ByVal sender As Object, ByVal e As KeyEventArgs) Handles NavigationTree.KeyDown
             If e.Control And e.KeyCode = Keys.C Then
                 If NavigationTree.SelectedNode IsNot Nothing AndAlso NavigationTree.SelectedNode.Tag IsNot Nothing AndAlso _
-                   NavigationTree.SelectedNode.Tag.GetType.FullName = "TALBETOR.CDataValue" Then
-                    ' Copying happens only for a selected node tagged with a CDataValue. For any
+                   NavigationTree.SelectedNode.Tag.GetType.FullName = "TALBETOR.CDataColumn" Then
+                    ' Copying happens only for a selected node tagged with a CDataColumn. For any
                     ' other node the clipboard and the flag stay unchanged.
                     Clipboard.SetText(BuildColumnTooltip(NavigationTree.SelectedNode))
                     _clipboardCopied = True
@@ -225,10 +228,10 @@ Namespace Selvirix
             Select Case oNode.Tag.GetType.FullName
                 Case "TALBETOR.CDataTable"
                     _dataSettings.SelectedTable = CType(oNode.Tag, CDataTable)
-                Case "TALBETOR.DataColumn"
+                Case "TALBETOR.CDataValue"
                     tableData = CType(oNode.Tag, CDataValue)
                     _dataSettings.SelectedTable = tableData.DataColumn.DataTable
-                Case "TALBETOR.CDataSource"
+                Case "TALBETOR.CSQLEditor"
                     _dataSettings.SQLEditor.TableData.SelectDefault = _dataSettings.SQLEditor.SQL
                     sText = _dataSettings.SQLEditor.SQL.Replace("LIMIT", "")
                     sText = sText.Replace("OFFSET", "").Replace("FIRST", "")

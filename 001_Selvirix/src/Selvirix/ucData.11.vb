@@ -25,7 +25,7 @@ Partial Public Class ucData
         Dim p_distinct_catalog_names As IEnumerable(Of String)
         ' Distinct is used here only for its count and first element, which decide whether the
         ' catalog level is shown.
-        p_distinct_catalog_names = (From dd In gdt_full_datatable.AsEnumerable Select TableCatalog = dd.Field(Of String)("TableCatalog") Order By TableCatalog).Distinct
+        p_distinct_catalog_names = (From dd In gdt_full_datatable.AsEnumerable Select TableCatalog = dd.Field(Of String)("TABLE_CATALOG") Order By TableCatalog).Distinct
         If p_distinct_catalog_names.Count > 0 Then
             ' A single empty catalog drops the catalog level, and schema nodes hang straight off
             ' gTN. VB string "=" treats Nothing as "", so one null catalog counts as empty too.
@@ -36,7 +36,7 @@ Partial Public Class ucData
         End If
 
         Dim p_distinct_schema_names As IEnumerable(Of String)
-        p_distinct_schema_names = (From dd In gdt_full_datatable.AsEnumerable Select TableSchema = dd.Field(Of String)("TableSchema") Order By TableSchema).Distinct
+        p_distinct_schema_names = (From dd In gdt_full_datatable.AsEnumerable Select TableSchema = dd.Field(Of String)("TABLE_SCHEMA") Order By TableSchema).Distinct
         ' The same rule applies to schemas: a lone empty or null schema removes the schema level,
         ' and the catalog node stands in for it.
         If p_distinct_schema_names.Count = 1 And p_distinct_schema_names.ElementAtOrDefault(0) = "" Then
@@ -46,7 +46,7 @@ Partial Public Class ucData
         ' The sort keeps equal catalogs, schemas and types next to each other. Without it the
         ' change checks below would open repeated nodes for the same group.
         Dim p_orderedDataTable = From dd In gdt_full_datatable.AsEnumerable _
-                                 Select TableCatalog = dd.Field(Of String)("TableCatalog"), TableSchema = dd.Field(Of String)("TableSchema"), TableType = dd.Field(Of String)("TableType"), TableName = dd.Field(Of String)("TableName") _
+                                 Select TableCatalog = dd.Field(Of String)("TABLE_CATALOG"), TableSchema = dd.Field(Of String)("TABLE_SCHEMA"), TableType = dd.Field(Of String)("TABLE_TYPE"), TableName = dd.Field(Of String)("TABLE_NAME") _
                                  Order By TableCatalog, TableSchema, TableType, TableName
         For Each row In p_orderedDataTable
             'catalog level

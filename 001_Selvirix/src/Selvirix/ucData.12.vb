@@ -98,18 +98,17 @@ Partial Public Class ucData
                                 & STR_WHERE & parentTable.WhereDefault _
                                 & parentTable.WhereCustom & ")"
                         Else
-                            ' With no WHERE parts, the query name is still closed with ")" so all
-                            ' three branches end alike.
-                            parentValue.TreeFilter = parentTable.QueryName & ")"
+                            ' With no WHERE parts, this value's condition is the first one.
+                            parentValue.TreeFilter = parentTable.QueryName & STR_WHERE
                         End If
                         '
                         If parentTable.SelectDefault = "" Then
                             ' Without SelectDefault the filter is STR_SELECT, then the table
                             ' query, then this value's condition. With a SelectDefault, that
                             ' select list goes ahead of STR_FROM and the query.
-                            parentValue.TreeFilter = STR_SELECT & parentValue.TreeFilter & dxValueFilter
+                            parentValue.TreeFilter = STR_SELECT & "*" & STR_FROM & parentValue.TreeFilter & dxValueFilter
                         Else
-                            parentValue.TreeFilter = STR_SELECT & parentTable.SelectDefault & ")" _
+                            parentValue.TreeFilter = STR_SELECT & parentTable.SelectDefault _
                                 & STR_FROM & parentValue.TreeFilter _
                                 & dxValueFilter
                         End If
@@ -120,7 +119,7 @@ Partial Public Class ucData
                         parentParentValue = CType(currentNode.Parent.Parent.Tag, CDataValue)
                         ' For a nested value, the filter of the value above is extended with this
                         ' value's condition, so each level of the tree adds one condition.
-                        parentValue.TreeFilter = parentParentValue.TreeFilter & STR_WHERE & dxValueFilter
+                        parentValue.TreeFilter = parentParentValue.TreeFilter & STR_AND & dxValueFilter
                 End Select
                 '
                 If parentColumn.UsedColumns = STR_NULL_STRING Then
@@ -137,14 +136,14 @@ Partial Public Class ucData
                                 ' This value's condition is appended to the column's ValueQuery.
                                 ' The connector depends on whether the table has a default or
                                 ' custom WHERE.
-                                currentQuery = parentColumn.ValueQuery & STR_WHERE & dxValueFilter
-                            Else
                                 currentQuery = parentColumn.ValueQuery & STR_AND & dxValueFilter
+                            Else
+                                currentQuery = parentColumn.ValueQuery & STR_WHERE & dxValueFilter
                             End If
                         End With
                     Case Else
                         'value to be filtered is from a Dx value, parent is not dt
-                        currentQuery = parentColumn.ValueQuery & STR_WHERE & dxValueFilter
+                        currentQuery = parentColumn.ValueQuery & STR_AND & dxValueFilter
                 End Select
             Case Else
                 ' Any other tag type adds nothing. A node with no Tag throws at the GetType above.
@@ -561,20 +560,20 @@ Partial Public Class ucData
                 '
                 Dim selTable = (From colRow In _dataSet.Tables(CSTDATACOLUMN_NAME).AsEnumerable() _
                                 Select _
-                                    Table = colRow.Field(Of String)("Table"), _
-                                    DataType = colRow.Field(Of String)("DataType"), _
-                                    ColumnID = colRow.Field(Of ULong)("ColumnID"), _
-                                    ColName = colRow.Field(Of String)("ColName"), _
-                                    Schema = colRow.Field(Of String)("Schema") _
+                                    Table = colRow.Field(Of String)("TABLE_NAME"), _
+                                    DataType = colRow.Field(Of String)("DATA_TYPE"), _
+                                    ColumnID = colRow.Field(Of ULong)("ORDINAL_POSITION"), _
+                                    ColName = colRow.Field(Of String)("COLUMN_NAME"), _
+                                    Schema = colRow.Field(Of String)("TABLE_SCHEMA") _
                                 Where Table = currentTable _
                                     AndAlso Schema = datasetPrefix).Union( _
                                 From colRow In _dataSet.Tables(CSTDATAVIEWCOLUMN_NAME).AsEnumerable() _
                                 Select _
-                                    Table = colRow.Field(Of String)("Table"), _
-                                    DataType = colRow.Field(Of String)("DataType"), _
-                                    ColumnID = colRow.Field(Of ULong)("ColumnID"), _
-                                    ColName = colRow.Field(Of String)("ColName"), _
-                                    Schema = colRow.Field(Of String)("Schema") _
+                                    Table = colRow.Field(Of String)("VIEW_NAME"), _
+                                    DataType = colRow.Field(Of String)("DATA_TYPE"), _
+                                    ColumnID = colRow.Field(Of ULong)("ORDINAL_POSITION"), _
+                                    ColName = colRow.Field(Of String)("COLUMN_NAME"), _
+                                    Schema = colRow.Field(Of String)("VIEW_SCHEMA") _
                                 Where Table = currentTable _
                                     AndAlso Schema = datasetPrefix)
                 If _dataSettings.DataTreeColSortParam = DataTreeColSortParamEnum.Position Then
@@ -607,7 +606,7 @@ Partial Public Class ucData
                             Dim selType = From typeRow In _dataSet.Tables(CSTDATATYPES_NAME).AsEnumerable() _
                                 Select _
                                     IDataType = typeRow.Field(Of String)("TypeName"), _
-                                    DataType = typeRow.Field(Of String)("DataTypeName"), _
+                                    DataType = typeRow.Field(Of String)("DataType"), _
                                     LiteralPrefix = typeRow.Field(Of String)("LiteralPrefix"), _
                                     LiteralSuffix = typeRow.Field(Of String)("LiteralSuffix") _
                                 Where IDataType = columnDataType

@@ -139,6 +139,9 @@ Partial Public Class ucData
 
         Try
             Select Case ClipboardCopyMode
+                Case TALBETOR.ClipboardCopyModeEnum.DataAndAllHeaders
+                    Me.DataGrid.ClipboardCopyMode = ClipboardCopyModeEnum.DataAndAllHeaders
+                    Me.RowDataGrid.ClipboardCopyMode = ClipboardCopyModeEnum.DataAndAllHeaders
                 Case TALBETOR.ClipboardCopyModeEnum.DataAndRowHeaders
                     Me.DataGrid.ClipboardCopyMode = ClipboardCopyModeEnum.DataAndRowHeaders
                     Me.RowDataGrid.ClipboardCopyMode = ClipboardCopyModeEnum.DataAndRowHeaders
@@ -212,12 +215,12 @@ Partial Public Class ucData
 
             ' Multi-column sort appends the chosen column to the existing order, and single sort
             ' replaces it. OrderByCustom joins columns with commas, while DisplayOrderByCustom
-            ' joins them with " then ". Name then Age gives "ORDER BY Name asc, Age asc" and "Name
+            ' joins them with " then ". Name then Age gives "Name asc, Age asc" and "Name
             ' Asc then Age Asc".
             If Me._dataSettings.MultiColumnSort = True Then
                 If Me._dataSettings.SelectedTable.OrderByCustom = "" Then
                     ' The sort column is the grid's selected column, ColSel.
-                    Me._dataSettings.SelectedTable.OrderByCustom = "ORDER BY " & Me.DataGrid.Cols(Me.DataGrid.ColSel).Name & " asc"
+                    Me._dataSettings.SelectedTable.OrderByCustom = Me.DataGrid.Cols(Me.DataGrid.ColSel).Name & " asc"
                     Me._dataSettings.SelectedTable.DisplayOrderByCustom = Me.DataGrid.Cols(Me.DataGrid.ColSel).Name & " Asc"
                 ElseIf (" then " & Me._dataSettings.SelectedTable.OrderByCustom).Contains(", " & Me.DataGrid.Cols(Me.DataGrid.ColSel).Name & " desc") = False Then
                     ' resort
@@ -225,7 +228,7 @@ Partial Public Class ucData
                     Me._dataSettings.SelectedTable.DisplayOrderByCustom = Me._dataSettings.SelectedTable.DisplayOrderByCustom & " then " & Me.DataGrid.Cols(Me.DataGrid.ColSel).Name & " Asc"
                 End If
             Else
-                Me._dataSettings.SelectedTable.OrderByCustom = "ORDER BY " & Me.DataGrid.Cols(Me.DataGrid.ColSel).Name & " asc"
+                Me._dataSettings.SelectedTable.OrderByCustom = Me.DataGrid.Cols(Me.DataGrid.ColSel).Name & " asc"
                 Me._dataSettings.SelectedTable.DisplayOrderByCustom = Me.DataGrid.Cols(Me.DataGrid.ColSel).Name & " Asc"
             End If
 
@@ -240,7 +243,7 @@ Partial Public Class ucData
 
             If Me._dataSettings.MultiColumnSort = True Then
                 If Me._dataSettings.SelectedTable.OrderByCustom = "" Then
-                    Me._dataSettings.SelectedTable.OrderByCustom = "ORDER BY " & Me.DataGrid.Cols(Me.DataGrid.ColSel).Name & " desc"
+                    Me._dataSettings.SelectedTable.OrderByCustom = Me.DataGrid.Cols(Me.DataGrid.ColSel).Name & " desc"
                     Me._dataSettings.SelectedTable.DisplayOrderByCustom = Me.DataGrid.Cols(Me.DataGrid.ColSel).Name & " Desc"
                 ElseIf (" then " & Me._dataSettings.SelectedTable.OrderByCustom).Contains(", " & Me.DataGrid.Cols(Me.DataGrid.ColSel).Name & " desc") = False Then
                     ' resort
@@ -248,7 +251,7 @@ Partial Public Class ucData
                     Me._dataSettings.SelectedTable.DisplayOrderByCustom = Me._dataSettings.SelectedTable.DisplayOrderByCustom & " then " & Me.DataGrid.Cols(Me.DataGrid.ColSel).Name & " Desc"
                 End If
             Else
-                Me._dataSettings.SelectedTable.OrderByCustom = "ORDER BY " & Me.DataGrid.Cols(Me.DataGrid.ColSel).Name & " desc"
+                Me._dataSettings.SelectedTable.OrderByCustom = Me.DataGrid.Cols(Me.DataGrid.ColSel).Name & " desc"
                 Me._dataSettings.SelectedTable.DisplayOrderByCustom = Me.DataGrid.Cols(Me.DataGrid.ColSel).Name & " Desc"
             End If
 

@@ -11,7 +11,7 @@ Partial Public Class ucData
     ''' DataTable holds rows, a Long is an affected-row count and a String is an SQL error message.
     ''' Nothing means the load failed.
     ''' </summary>
-    Private Sub FetchTableData(ByVal sender As Object, ByVal e As System.ComponentModel.DoWorkEventArgs)
+    Private Sub FetchTableData(ByVal sender As Object, ByVal e As System.ComponentModel.DoWorkEventArgs) Handles LoadWorker.DoWork
         Dim _dt As New DataTable
         Dim _returnLongVal As Long
         Dim _tvwArgNode As TreeNode = CType(e.Argument, TreeNode)
@@ -69,7 +69,7 @@ Partial Public Class ucData
 
         End Try
     End Sub
-    Private Sub ShowProgress(ByVal sender As Object, ByVal e As System.ComponentModel.ProgressChangedEventArgs)
+    Private Sub ShowProgress(ByVal sender As Object, ByVal e As System.ComponentModel.ProgressChangedEventArgs) Handles LoadWorker.ProgressChanged
         ' Handles the ProgressChanged event of the backgroundWorker control.
 
         Try
@@ -91,7 +91,7 @@ Partial Public Class ucData
     ''' The checks run in order: Nothing, then String, then Long. Anything else is bound to the grid
     ''' as row data.
     ''' </summary>
-    Private Sub ApplyLoadedData(ByVal sender As Object, ByVal e As System.ComponentModel.RunWorkerCompletedEventArgs)
+    Private Sub ApplyLoadedData(ByVal sender As Object, ByVal e As System.ComponentModel.RunWorkerCompletedEventArgs) Handles LoadWorker.RunWorkerCompleted
 
         Dim _c As C1.Win.C1FlexGrid.Column
 
@@ -132,7 +132,7 @@ Partial Public Class ucData
                 ' replaced before a lone Cr, so each line break becomes a single space.
                 With _dataSettings.SQLEditor.SQL.Replace(vbTab, " ").Replace(vbCrLf, " ").Replace(vbCr, " ").Trim.ToUpper
 
-                    If .StartsWith("SQLEditor_Start_Update") Then
+                    If .StartsWith("UPDATE") Then
                         ' Exactly 1 takes the singular resource. Any other count, including 0,
                         ' takes the plural.
                         If CLng(e.Result) = 1 Then
@@ -140,13 +140,13 @@ Partial Public Class ucData
                         Else
                             InputBox.Text = InputBox.Text & " " & e.Result.ToString & " " & FormResources.MainResources.GetString("SQLEditor_Affected_Update_Records") ' " Rows affected."
                         End If
-                    ElseIf .StartsWith("SQLEditor_Start_Delete") Then
+                    ElseIf .StartsWith("DELETE") Then
                         If CLng(e.Result) = 1 Then
                             InputBox.Text = InputBox.Text & " " & e.Result.ToString & " " & FormResources.MainResources.GetString("SQLEditor_Affected_Delete_Record") ' " Row affected."
                         Else
                             InputBox.Text = InputBox.Text & " " & e.Result.ToString & " " & FormResources.MainResources.GetString("SQLEditor_Affected_Delete_Records") ' " Rows affected."
                         End If
-                    ElseIf .StartsWith("SQLEditor_Start_Insert") Then
+                    ElseIf .StartsWith("INSERT") Then
                         If CLng(e.Result) = 1 Then
                             InputBox.Text = InputBox.Text & " " & e.Result.ToString & " " & FormResources.MainResources.GetString("SQLEditor_Affected_Insert_Record") ' " Row affected."
                         Else
@@ -305,7 +305,7 @@ Partial Public Class ucData
                     StartNodeLoad(NavigationTree.SelectedNode)
 
 
-                Case "SearchControl_Button_Cancel"
+                Case "MsgBox_cancel"
 
                     ' This only requests cancellation. The load stops only where the worker checks
                     ' CancellationPending.

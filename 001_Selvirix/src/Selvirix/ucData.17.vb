@@ -18,7 +18,7 @@ Partial Public Class ucData
         Me.ColsComboBox.Text = ""
 
         'Setup dropdown list with columns
-        Dim cboVisColumns As System.Windows.Forms.ToolStripComboBox = DirectCast(Me.ExpressionToolStrip.Items(3), System.Windows.Forms.ToolStripDropDownButton).DropDownItems(0)
+        Dim cboVisColumns As System.Windows.Forms.ToolStripComboBox = DirectCast(Me.ExpressionToolStrip.Items(1), System.Windows.Forms.ToolStripDropDownButton).DropDownItems(0)
         cboVisColumns.Items.Clear()
         ' Index 0 is the hide-all entry, so column names in this list sit one position after their
         ' place in ColsComboBox.
@@ -46,7 +46,7 @@ Partial Public Class ucData
         Next
     End Sub
 
-    Private Sub OnRibbonColumnSelected(sender As System.Object, e As System.EventArgs)
+    Private Sub OnRibbonColumnSelected(sender As System.Object, e As System.EventArgs) Handles ColsComboBox.SelectedIndexChanged
         Try
             If _isFindWrapped = False Then
                 ' Selection is ignored while _isFindWrapped is set.
@@ -66,7 +66,7 @@ Partial Public Class ucData
     ''' The spinner value is a grid row index. Values past the last row are ignored. A hidden target
     ''' is skipped by stepping in the direction of the last spin click until a visible row is found.
     ''' </summary>
-    Private Sub OnRowSpinValueChanged(sender As Object, e As System.EventArgs)
+    Private Sub OnRowSpinValueChanged(sender As Object, e As System.EventArgs) Handles RowNumberBox.ValueChanged
         Try
             If RowNumberBox.ValueIsNull = False Then
                 If RowNumberBox.Value > (Me.DataGrid.Rows.Count - 1) Then
@@ -108,7 +108,7 @@ Partial Public Class ucData
         End Try
     End Sub
 
-    Private Sub OnSpinButtonClick(sender As Object, e As System.EventArgs)
+    Private Sub OnSpinButtonClick(sender As Object, e As System.EventArgs) Handles RowNumberBox.SpinButtonClick
         Try
             ' A delta of 1 means forward. Any other delta makes the next hidden-row walk go
             ' backward.
@@ -127,7 +127,7 @@ Partial Public Class ucData
     ''' Only the RowData panel updates _focusedControl. Other panels leave it as it was.
     ''' </summary>
     Private Sub OnPanelSelectionChanged(sender As Object, e As System.EventArgs) Handles NavigationBar.ButtonClick
-        If CType(Me.NavigationBar.Panels(Me.NavigationBar.SelectedButtonIndex), System.Windows.Forms.Control).Name = "RowData" Then
+        If CType(Me.NavigationBar.Panels(Me.NavigationBar.SelectedButtonIndex), System.Windows.Forms.Control).Name = "pnlDataPictureView" Then
             _focusedControl = DataFocusControlEnum.RowData
         End If
     End Sub
@@ -162,7 +162,7 @@ Partial Public Class ucData
 
         With DataGrid
             ' Row 0 is the header row. Nothing is built unless the RowData panel is selected.
-            If .DataSource IsNot Nothing AndAlso .Row > 0 And .Row <> _staticValue1 And CType(Me.NavigationBar.Panels(Me.NavigationBar.SelectedButtonIndex), System.Windows.Forms.Control).Name = "RowData" Then
+            If .DataSource IsNot Nothing AndAlso .Row > 0 And .Row <> _staticValue1 And CType(Me.NavigationBar.Panels(Me.NavigationBar.SelectedButtonIndex), System.Windows.Forms.Control).Name = "pnlDataPictureView" Then
                 RowDataGrid.DataSource = CreateRowDataGrid(Me.DataGrid)
                 _staticValue1 = .Row
                 If _dataSettings.HideRowDataNullValues = True Then
@@ -185,7 +185,7 @@ Partial Public Class ucData
 
         'Only have header selected once per column to avoid moving column headers.
         With DataGrid
-            If .DataSource IsNot Nothing AndAlso .Col > 0 And .Col <> _staticValue4 And CType(Me.NavigationBar.Panels(Me.NavigationBar.SelectedButtonIndex), System.Windows.Forms.Control).Name = "ColumnData" Then
+            If .DataSource IsNot Nothing AndAlso .Col > 0 And .Col <> _staticValue4 And CType(Me.NavigationBar.Panels(Me.NavigationBar.SelectedButtonIndex), System.Windows.Forms.Control).Name = cNavPropertyLinks Then
                 ' Grid data tables get a layout object in the property editor. Other table types
                 ' are passed by name to ShowColumnDetails.
                 If _dataSettings.SelectedTable Is Nothing OrElse _dataSettings.SelectedTable.DataTableType = TALBETOR.DataTableTypeEnum.SQLEditor Then
@@ -213,7 +213,7 @@ Partial Public Class ucData
     ''' </summary>
     Private Sub ShowColumnDetails(ByVal ColumnIndex As Integer)
         With DataGrid
-            If .DataSource IsNot Nothing AndAlso ColumnIndex > 0 And CType(Me.NavigationBar.Panels(Me.NavigationBar.SelectedButtonIndex), System.Windows.Forms.Control).Name = "ColumnData" Then
+            If .DataSource IsNot Nothing AndAlso ColumnIndex > 0 And CType(Me.NavigationBar.Panels(Me.NavigationBar.SelectedButtonIndex), System.Windows.Forms.Control).Name = cNavPropertyLinks Then
                 If _dataSettings.SelectedTable Is Nothing OrElse _dataSettings.SelectedTable.DataTableType = TALBETOR.DataTableTypeEnum.SQLEditor Then
                     Dim column As New TALBETOR.GridColumnLayout
                     column.Caption = Me.DataGrid.Cols(ColumnIndex).Caption
@@ -290,7 +290,7 @@ Partial Public Class ucData
             ' Word wrap depends on panel width, so it is reapplied after the splitter moves while
             ' RowData is shown.
             If Me.NavigationBar.SelectedPanel IsNot Nothing Then
-                If CType(Me.NavigationBar.Panels(Me.NavigationBar.SelectedButtonIndex), System.Windows.Forms.Control).Name = "RowData" Then
+                If CType(Me.NavigationBar.Panels(Me.NavigationBar.SelectedButtonIndex), System.Windows.Forms.Control).Name = "pnlDataPictureView" Then
                     SetRowDataWordWrap(_dataSettings.RowDataWordWrap)
                 End If
             End If

@@ -21,9 +21,9 @@ Partial Public Class ucData
     Private Sub OnPanelSelectionChanged2(ByVal sender As Object, ByVal e As System.EventArgs) Handles NavigationBar.SelectedPanelChanged
         If NavigationBar.SelectedButtonIndex >= 0 Then
             Select Case NavigationBar.Panels(NavigationBar.SelectedButtonIndex).Name
-                Case "rpgColumns"
+                Case "pnlDataPictureView"
                     RefreshRowDetails(False)
-                Case "rpgRows"
+                Case cNavPropertyLinks
                     RefreshColumnDetails(False)
             End Select
         End If
@@ -191,7 +191,7 @@ Partial Public Class ucData
             Dim i As Integer
 
             ' This only acts while the columns panel is selected.
-            If NavigationBar.Panels(NavigationBar.SelectedButtonIndex).Name <> "rpgColumns" Then Exit Sub
+            If NavigationBar.Panels(NavigationBar.SelectedButtonIndex).Name <> "pnlDataPictureView" Then Exit Sub
 
             RowDataGrid.BeginUpdate()
 
@@ -305,9 +305,8 @@ Partial Public Class ucData
 
     Private Sub AutoSearchDelayChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles ZoomTrackBar.ValueChanged
         Try
-            ' The slider is in seconds and AutoSearchDelay is in milliseconds. For example, 3
-            ' gives 3000.
-            DataGrid.AutoSearchDelay = ZoomTrackBar.Value * 1000
+            ' The slider and AutoSearchDelay are both in seconds.
+            DataGrid.AutoSearchDelay = ZoomTrackBar.Value
             ZoomLabel.Text = FormResources.MainResources.GetString("TimeBetweenKeyP") & " : " & ZoomTrackBar.Value.ToString & " " & FormResources.MainResources.GetString("Second") & ".."
             'reseting focus on ucData form
             Dim bl As Boolean = Me.DataGrid.Focus()

@@ -84,7 +84,7 @@ Partial Public Class ucData
     ''' Same guards and sequence as the other two filters; only the argument passed to RunSearch
     ''' differs.
     ''' </summary>
-    Private Sub ApplyThirdFilter(sender As System.Object, e As EventArgs)
+    Private Sub ApplyThirdFilter(sender As System.Object, e As EventArgs) Handles HelpButton2.Click
         Try
             Dim lMatches As Integer = 0
             Dim bNumeric As Boolean = False

@@ -116,7 +116,10 @@ Partial Public Class ucData
                             bFound = True
                             Exit Do
                         End If
-                        If foundLine >= DataGrid.Rows.Count Then Exit Do
+                        ' FindRowRegex wraps, so the first hidden hit coming round again ends the
+                        ' search.
+                        If foundLine = initialLine Then Exit Do
+                        If initialLine = -2 Then initialLine = foundLine
                         startRow = foundLine + 1
                     End If
                 Loop
@@ -289,6 +292,7 @@ Partial Public Class ucData
                     End If
                     row = DataGrid.Row + rowVisibilty
                     foundLine = -2
+                    initialLine = -2
                     Do While foundLine <> -1
                         foundLine = DataGrid.FindRowRegex(stext, row, col, CaseSensitiveOption.Checked)
                         If foundLine <> -1 Then
@@ -319,10 +323,12 @@ Partial Public Class ucData
                                 Exit Do
                             Else
                                 ' A hidden match on the last row ends the column, because there is
-                                ' no row after it to search from.
-                                If foundLine = (DataGrid.Rows.Count - 1) Then
+                                ' no row after it to search from. FindRowRegex wraps, so the first
+                                ' hidden hit coming round again ends it too.
+                                If foundLine = (DataGrid.Rows.Count - 1) Or foundLine = initialLine Then
                                     Exit Do
                                 Else
+                                    If initialLine = -2 Then initialLine = foundLine
                                     'search from line
                                     row = foundLine + 1
                                 End If

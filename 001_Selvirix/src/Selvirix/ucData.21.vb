@@ -300,7 +300,7 @@ Partial Public Class ucData
     'Data Source
     Private Sub ApplyDataSource(ByRef nDataSource As CDataSource)
         '-----------------------------------------------------------------------------
-        If _dataSettings.DataControlMode = DataSourceModeEnum.External Then
+        If _dataSettings.DataControlMode = DataSourceModeEnum.External OrElse _dataSettings.DataControlMode = DataSourceModeEnum.Internal Then
             ' ActiveSource is set before any handler runs. A Nothing source clears the display
             ' name but skips the profile handler and the view refresh. The state change is raised
             ' either way.

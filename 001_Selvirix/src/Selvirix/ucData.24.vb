@@ -318,7 +318,7 @@ Partial Public Class ucData
             Loop
 
             oExpression.Name = sName
-            oExpression.OleDBDataType = "StringType"
+            oExpression.OleDBDataType = "String"
             oExpression.Active = False
             oExpression.Status = FormResources.MainResources.GetString("NewExpressionStatus")
 
@@ -353,7 +353,7 @@ Partial Public Class ucData
         Try
             If ExpressionTree.SelectedNode Is Nothing = False Then
                 ' Only expression nodes are removed. The placeholder's String tag fails this test.
-                If ExpressionTree.SelectedNode.Tag.GetType.FullName = "Selvirix.Expression" Then
+                If ExpressionTree.SelectedNode.Tag.GetType.FullName = cObjExpression Then
                     If ExpressionTree.SelectedNode.Checked Then ExpressionTree.SelectedNode.Checked = False
                     _tableExpressions.Expressions.Remove(_currentExpression)
                     ExpressionTree.SelectedNode.Remove()

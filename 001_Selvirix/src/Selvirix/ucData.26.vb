@@ -202,7 +202,7 @@ Partial Public Class ucData
     '
     '************************************************************************
     'HELPER FUNCTION: Did the expression get Checked or Unchecked
-    Private Sub ExpressionNodeChecked(sender As Object, e As TreeViewEventArgs)
+    Private Sub ExpressionNodeChecked(sender As Object, e As TreeViewEventArgs) Handles ExpressionTree.AfterCheck
         Try
 
             ' Check changes are ignored while a profile is changing.
@@ -241,7 +241,7 @@ Partial Public Class ucData
     '
     '************************************************************************
     'HELPER FUNCTION: Checks if Active has been clicked
-    Private Sub ValidateNodeCheck(sender As Object, e As TreeViewCancelEventArgs)
+    Private Sub ValidateNodeCheck(sender As Object, e As TreeViewCancelEventArgs) Handles ExpressionTree.BeforeCheck
         ' Declared outside the Try so the Finally block can dispose it.
         Dim dataCol As DataColumn = Nothing
 
@@ -387,7 +387,7 @@ Partial Public Class ucData
     '
     '************************************************************************
     'HELPER FUNCTION: Change the label text
-    Private Sub ExpressionLabelEditing(sender As Object, e As NodeLabelEditEventArgs)
+    Private Sub ExpressionLabelEditing(sender As Object, e As NodeLabelEditEventArgs) Handles ExpressionTree.BeforeLabelEdit
         Try
 
             Dim expr As Expression = DirectCast(e.Node.Tag, Expression)
@@ -412,7 +412,7 @@ Partial Public Class ucData
     '
     '************************************************************************
     'HELPER FUNCTION: Update the name of the current expression
-    Private Sub ApplyExpressionLabel(sender As Object, e As NodeLabelEditEventArgs)
+    Private Sub ApplyExpressionLabel(sender As Object, e As NodeLabelEditEventArgs) Handles ExpressionTree.AfterLabelEdit
         ' Label is Nothing when the edit ends without a change, so there is nothing to check.
         If e.Label Is Nothing Then Return
         ' An empty name is refused and the old label is kept.
@@ -438,7 +438,7 @@ Partial Public Class ucData
     '
     '************************************************************************
     'HELPER FUNCTION: Highlight the selected node
-    Private Sub HighlightSelectedNode(sender As Object, e As CancelEventArgs)
+    Private Sub HighlightSelectedNode(sender As Object, e As CancelEventArgs) Handles ExpressionTree.Validating
         Try
 
             'Highlight the currently selected item
@@ -458,7 +458,7 @@ Partial Public Class ucData
     '
     '************************************************************************
     'HELPER FUNCTION: Select an expression node
-    Private Sub ExpressionSelected(sender As Object, e As TreeViewEventArgs)
+    Private Sub ExpressionSelected(sender As Object, e As TreeViewEventArgs) Handles ExpressionTree.AfterSelect
 
         Try
             ' A node with no tag clears the panel and disables editing.

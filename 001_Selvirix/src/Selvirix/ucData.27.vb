@@ -4,7 +4,7 @@ Namespace Selvirix
 Partial Public Class ucData
     Inherits System.Windows.Forms.UserControl
 
-    Private Sub OnDataTypeChanged(sender As Object, e As System.EventArgs)
+    Private Sub OnDataTypeChanged(sender As Object, e As System.EventArgs) Handles TypeComboBox.SelectedIndexChanged
         Try
             If Not _currentExpression Is Nothing Then _currentExpression.OleDBDataType = TypeComboBox.SelectedItem.ToString
         Catch ex As Exception
@@ -12,7 +12,7 @@ Partial Public Class ucData
             MessageBox.Show(AppGlobal.ErrorFormat(FormResources.ErrorResources.GetString("FailedLoadingData"), ex.Message, ""), Application.ProductName & Global.My.Resources.Resources.USSep & FormResources.ErrorResources.GetString("Caption_FormError"), MessageBoxButtons.OK, MessageBoxIcon.Asterisk)
         End Try
     End Sub
-    Private Sub OnSpecificationChanged(sender As Object, e As System.EventArgs)
+    Private Sub OnSpecificationChanged(sender As Object, e As System.EventArgs) Handles ExpressionNameTextBox.TextChanged
         Try
             If Not _currentExpression Is Nothing Then
                 _currentExpression.Specificaton = ExpressionNameTextBox.Text
@@ -70,9 +70,9 @@ Partial Public Class ucData
     End Function
     Public Sub CopyDataToClipboard()
         If _focusedControl = DataFocusControlEnum.Tree Then
-            ' The full type names are compared, so only nodes tagged exactly with CDataTable are
+            ' The full type names are compared, so only nodes tagged exactly with CDataColumn are
             ' copied.
-            If NavigationTree.SelectedNode.Tag.GetType.FullName = GetType(CDataTable).FullName Then Clipboard.SetText(BuildColumnTooltip(NavigationTree.SelectedNode))
+            If NavigationTree.SelectedNode.Tag.GetType.FullName = GetType(CDataColumn).FullName Then Clipboard.SetText(BuildColumnTooltip(NavigationTree.SelectedNode))
             Return
         End If
         Dim obRange As String

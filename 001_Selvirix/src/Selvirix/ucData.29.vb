@@ -228,8 +228,9 @@ Partial Public Class ucData
             DataTree.CheckBoxes = True
             DataTree.LabelEdit = True
 
-            ' Add the profile nodes.
-            For Each prof In profileTree.Profiles
+            ' Add the profile nodes. Checking a node runs the tree's AfterCheck handler, which sorts
+            ' this list; under Mono a sort ends a running For Each, so the loop walks a copy.
+            For Each prof In profileTree.Profiles.ToList()
                 ' Name is both key and text, and duplicate keys are allowed, so profiles with the
                 ' same name each get a node.
                 node = DataTree.Nodes.Add(prof.Name, prof.Name, "profiles", "profilethumbnail")
@@ -269,7 +270,7 @@ Partial Public Class ucData
 
             'Clean out "none" node is exists
             '
-            If DataTree.Nodes(0).Tag.GetType.FullName = "System.Windows.Forms.TreeNode" Then
+            If DataTree.Nodes(0).Tag.GetType.FullName = "System.String" Then
                 DataTree.Nodes.Clear()
             End If
 
@@ -420,7 +421,7 @@ Partial Public Class ucData
 
 
                 Select Case DataTree.SelectedNode.Tag.GetType.FullName
-                    Case "System.Windows.Forms.TreeNode"
+                    Case "System.String"
                         Dim r As DialogResult = MessageBox.Show( _
                          FormResources.MainResources.GetString("SelectValidProfile"), _
                          Application.ProductName, _

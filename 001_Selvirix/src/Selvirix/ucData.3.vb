@@ -32,7 +32,7 @@ Partial Public Class ucData
 #Region "Form - Initialize"
 
     'Sets the captions, images, grid settings and data option defaults of the control
-    Private Sub ApplyResourceText()
+    Private Sub ApplyResourceText() Handles MyBase.Load
 
         ' The tab control needs at least two pages, or this throws.
         MainTabControl.TabPages(0).Text = FormResources.MainResources.GetString("TableInfo")
@@ -129,9 +129,9 @@ Partial Public Class ucData
             .AllowSorting = AllowSortingEnum.None
             .Styles("Normal").TextAlign = TextAlignEnum.GeneralTop
             .Styles("Normal").WordWrap = True
-            ' The swatch takes its colour from the FilterMatch style, so changing the style colour
-            ' also changes the swatch.
-            Dim gridStyle As CellStyle = .Styles.Add("FilterMatch")
+            ' The swatch takes its colour from the mark style that the find panel paints with, so
+            ' changing the style colour also changes the swatch.
+            Dim gridStyle As CellStyle = .Styles.Add(StringTable.StringLookup.GetText(52933))
             gridStyle.BackColor = Color.Coral
             ColorPictureBox.BackColor = gridStyle.BackColor
             gridStyle = .Styles.Add("Apply")
@@ -202,10 +202,9 @@ Partial Public Class ucData
 
             .AutoSizeColumnsOnLoad = False
             ' These defaults are read from the toolbar buttons, so BuildNavBarAndToolStrips must
-            ' already have added items named ShowNonNullsCtl and DataViewWordWrapCtl. If either
-            ' name is missing, Items returns Nothing and reading Checked throws.
-            .HideRowDataNullValues = CType(MainToolStrip.Items("ShowNonNullsCtl"), ToolStripButton).Checked
-            .RowDataWordWrap = CType(MainToolStrip.Items("DataViewWordWrapCtl"), ToolStripButton).Checked
+            ' already have added the items named csHideRowDataNullValues and csRowDataWordWrap.
+            .HideRowDataNullValues = CType(MainToolStrip.Items(csHideRowDataNullValues), ToolStripButton).Checked
+            .RowDataWordWrap = CType(MainToolStrip.Items(csRowDataWordWrap), ToolStripButton).Checked
 
         End With
         '

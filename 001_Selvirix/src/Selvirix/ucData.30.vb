@@ -29,7 +29,7 @@ Partial Public Class ucData
         End Try
     End Sub
 
-    Private Sub tvwProfiles_AfterLabelEdit(ByVal sender As Object, ByVal e As System.Windows.Forms.NodeLabelEditEventArgs)
+    Private Sub tvwProfiles_AfterLabelEdit(ByVal sender As Object, ByVal e As System.Windows.Forms.NodeLabelEditEventArgs) Handles DataTree.AfterLabelEdit
         ' A Nothing label means the edit ended with no change, so the name is kept.
         If e.Label Is Nothing Then Exit Sub
         If (e.Label = "") Then
@@ -69,7 +69,7 @@ Partial Public Class ucData
         End Try
     End Sub
 
-    Private Sub tvwProfiles_AfterCheck(ByVal sender As Object, ByVal e As System.Windows.Forms.TreeViewEventArgs)
+    Private Sub tvwProfiles_AfterCheck(ByVal sender As Object, ByVal e As System.Windows.Forms.TreeViewEventArgs) Handles DataTree.AfterCheck
         Try
             Dim objProfile As Profile
             objProfile = e.Node.Tag
@@ -104,13 +104,13 @@ Partial Public Class ucData
         DataTree.SelectedNode = newNode
     End Sub
 
-    Private Sub txtSelectCols_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub txtSelectCols_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles ucTablesTreebase.TextChanged
         ' This writes straight into whichever profile AfterSelect last stored. It gets Nothing
         ' when a node without a Tag was chosen.
-        _profile.SelectCols = txtSelectCols.Text
+        _profile.SelectCols = ucTablesTreebase.Text
     End Sub
 
-    Private Sub tvwProfiles_AfterSelect(ByVal sender As Object, ByVal e As System.Windows.Forms.TreeViewEventArgs)
+    Private Sub tvwProfiles_AfterSelect(ByVal sender As Object, ByVal e As System.Windows.Forms.TreeViewEventArgs) Handles DataTree.AfterSelect
         Try
             If e.Node.Tag Is Nothing Then
                 'When data base disconnected quickly, this set up would fail
@@ -124,7 +124,7 @@ Partial Public Class ucData
                     _profile = e.Node.Tag
                     ' _profile is set before the box is filled, so any text-change write goes to
                     ' the newly chosen profile.
-                    Me.txtSelectCols.Text = _profile.SelectCols
+                    Me.ucTablesTreebase.Text = _profile.SelectCols
             End Select
         Catch ex As Exception
             'Display error message

@@ -163,14 +163,14 @@ Partial Public Class ucData
 
     End Sub
 
-    Private Sub MoveCaretToEnd(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub MoveCaretToEnd(ByVal sender As Object, ByVal e As System.EventArgs) Handles SearchBox.Enter
 
         ' Puts the caret after the last character so the Enter check sees it past any terminator.
         SearchBox.SelectionStart = SearchBox.Text.Length
 
     End Sub
 
-    Private Sub HandleKeyDown(ByVal sender As Object, ByVal e As KeyEventArgs)
+    Private Sub HandleKeyDown(ByVal sender As Object, ByVal e As KeyEventArgs) Handles SearchBox.KeyDown
 
         Try
 
@@ -238,7 +238,7 @@ Partial Public Class ucData
 
     End Sub
 
-    Private Sub HandleEditorTextChanged(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub HandleEditorTextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles SearchBox.TextChanged
 
         _isColumnsVisible = True
         Me.MainToolStrip2.Items(Compare.StringLookup.GetString(10195)).Enabled = False
@@ -284,7 +284,7 @@ Partial Public Class ucData
 
 #Region "Resize Events"
 
-    Private Sub HandleSplitterMoved(ByVal sender As Object, ByVal e As SplitterEventArgs)
+    Private Sub HandleSplitterMoved(ByVal sender As Object, ByVal e As SplitterEventArgs) Handles EditorSplitContainer.SplitterMoved
         Try
             ' The divider position is not saved while a statement is being removed.
             If _isDeleting Then Exit Sub

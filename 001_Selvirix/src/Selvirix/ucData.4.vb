@@ -62,16 +62,16 @@ Partial Public Class ucData
 
             nTb = New ToolStripButton(FormResources.MainResources.GetString("Home"), _
                 FormResources.ImageResources.imgStd16.Images("Home"), AddressOf btnSqlNext_Click)
-            ' A Name lets this button be found later through Items("Home"). Buttons without a Name
-            ' can only be reached by position.
-            nTb.Name = "Home"
+            ' A Name lets this button be found later through Items by that name. Buttons without a
+            ' Name can only be reached by position.
+            nTb.Name = Compare.StringLookup.GetString(21389)
             nTb.ToolTipText = FormResources.MainResources.GetString("HomeHint")
             nTb.DisplayStyle = ToolStripItemDisplayStyle.Image
             Dim x1 As Integer = .Items.Add(nTb)
 
             nTb = New ToolStripButton(FormResources.MainResources.GetString("ToolbarBack"), _
                 FormResources.ImageResources.imgStd16.Images("Back"), AddressOf btnSqlBack_Click)
-            nTb.Name = "Back"
+            nTb.Name = Compare.StringLookup.GetString(53392)
             nTb.ToolTipText = FormResources.MainResources.GetString("BackHint")
             nTb.DisplayStyle = ToolStripItemDisplayStyle.Image
             .Items.Add(nTb)
@@ -80,7 +80,7 @@ Partial Public Class ucData
 
             nTb = New ToolStripButton(FormResources.MainResources.GetString("ToolbarTransactionRegister"), _
                 FormResources.ImageResources.imgStd16.Images("TranReg"), AddressOf TogglePanel)
-            nTb.Name = "ToolbarTransactionRegister"
+            nTb.Name = Compare.StringLookup.GetString(33748)
             nTb.ToolTipText = FormResources.MainResources.GetString("TransactionRegisterHint")
             nTb.DisplayStyle = ToolStripItemDisplayStyle.Image
             Dim x6 As Integer = .Items.Add(nTb)
@@ -108,7 +108,7 @@ Partial Public Class ucData
 
             nTb = New ToolStripButton(FormResources.MainResources.GetString("Delete"), _
                 FormResources.ImageResources.imgStd16.Images("Delete"), AddressOf DeleteCurrentStatement)
-            nTb.Name = "Delete"
+            nTb.Name = Compare.StringLookup.GetString(10195)
             nTb.ToolTipText = FormResources.MainResources.GetString("SaveHint")
             nTb.DisplayStyle = ToolStripItemDisplayStyle.Image
             ' The button starts disabled, and nothing in this method enables it.
@@ -125,7 +125,7 @@ Partial Public Class ucData
 
             nTb = New ToolStripButton(FormResources.MainResources.GetString("ToolbarStatusBar"), _
                 FormResources.ImageResources.imgStd16.Images("Statusbar"), AddressOf ToggleExecuteOnEnter)
-            nTb.Name = "ToolbarStatusBar"
+            nTb.Name = Compare.StringLookup.GetString(53691)
             nTb.ToolTipText = FormResources.MainResources.GetString("StatusBarHint")
             nTb.DisplayStyle = ToolStripItemDisplayStyle.Image
             ' CheckOnClick stays False, so a click does not change this check mark. It changes

@@ -168,7 +168,7 @@ Partial Public Class ucData
             Dim iLeft As Integer = .LeftPaneItems.Add(ttxt)
 
             'Combo
-            Me.ColsComboBox.Name = "cmbDataPivotZoom"
+            Me.ColsComboBox.Name = Compare.StringLookup.GetString(54439)
             Me.ColsComboBox.Label = FormResources.MainResources.GetString("lblDataPivotZoom")
             ' DropDownList allows only the listed entries, never free text.
             Me.ColsComboBox.DropDownStyle = Global.C1.Win.C1Ribbon.RibbonComboBoxStyle.DropDownList
@@ -178,7 +178,7 @@ Partial Public Class ucData
             'Separator
             Dim iSep1 As Integer = .RightPaneItems.Add(New C1.Win.C1Ribbon.RibbonSeparator)
             'Show Row Numbers in Table
-            Me.RowNumberBox.Name = "numDataTreeRowAutoExpand"
+            Me.RowNumberBox.Name = Compare.StringLookup.GetString(54475)
             Me.RowNumberBox.Label = FormResources.MainResources.GetString("lblDataTreeRowAutoExpand")
             Me.RowNumberBox.TextAreaWidth = 50
             ' The row box never accepts a value below 1.

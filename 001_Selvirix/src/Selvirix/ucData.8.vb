@@ -32,7 +32,7 @@ Partial Public Class ucData
         '[MINE/YOUR]
         If _dataSet IsNot Nothing Then
             Dim dtSource As DataTable
-            dtSource = _dataSet.Tables(0)
+            dtSource = TALBETOR.DataUtils.GetSchemaCollection("MetaDataCollections", _dataSettings.DataSource)
             nodeAux = ndData.Nodes.Add("MINE/YOUR", FormResources.MainResources.GetString("lblMineYour"), "folder", "database")
             nodeAux.Tag = "MINE/YOUR"
             For Each lRow As DataRow In dtSource.Rows
@@ -46,7 +46,7 @@ Partial Public Class ucData
                 End Select
                 If lData Then
                     Dim lNode As TreeNode = nodeAux.Nodes.Add(String.Concat("A", lRow.Item(0).ToString), lRow.Item(0).ToString, lRow.Item(0).ToString, "database")
-                    lNode.Tag = "A" & lRow.Item(0).ToString
+                    lNode.Tag = "Text"
                 End If
             Next
 
@@ -55,7 +55,7 @@ Partial Public Class ucData
             nodeAux.Tag = "CATALOGUE"
             ' Looking up a missing table by name gives Nothing, so an error node is shown instead
             ' of a catalogue.
-            dtSource = _dataSet.Tables("Catalogues")
+            dtSource = _dataSet.Tables("Tables")
             If dtSource IsNot Nothing Then
                 ' SQL Server, whether direct or through ODBC, uses the union tree, OLEDB uses the
                 ' schema tree, and everything else uses the catalogue tree.

@@ -19,7 +19,7 @@ Partial Public Class ucData
         Select Case WicketName
             ' The three editor and designer views leave StatusBar, NavigationBar, TitleLabel and
             ' DescriptionBox as the previous view left them.
-            Case "WK_DataEditor"
+            Case "WK_DataEditor", "StatusBar", StringLookup.GetString(11866)
                 ' _isDeleting is True only while the panels and navigation buttons are being
                 ' rearranged. Anything that reads it during UpdateNavigationButtons sees True, and
                 ' it is already False again before the splitter and settings are restored.
@@ -39,7 +39,7 @@ Partial Public Class ucData
                 ' The item must exist under this exact name and must be a ToolStripButton. A
                 ' missing name yields Nothing and fails on .Checked, and any other item type fails
                 ' the cast.
-                CType(MainToolStrip2.Items.Item("SQLEditor_BtnCaption_ExecuteOnEnter"), ToolStripButton).Checked = _dataSettings.SQLEditor.ExecuteOnEnter
+                CType(MainToolStrip2.Items.Item(Compare.StringLookup.GetString(53691)), ToolStripButton).Checked = _dataSettings.SQLEditor.ExecuteOnEnter
                 ' In Visual Basic, a Nothing string compares equal to "", so an unset
                 ' SelectDefault also clears SelectedTable.
                 If _dataSettings.SQLEditor.TableData.SelectDefault = "" Then
@@ -47,7 +47,7 @@ Partial Public Class ucData
                 Else
                     _dataSettings.SelectedTable = _dataSettings.SQLEditor.TableData
                 End If
-            Case "WK_DataDesigner"
+            Case "WK_DataDesigner", "DataView"
                 SourcePanel.Visible = False
                 EditorSplitContainer.Visible = True
                 EditorSplitContainer.Panel1Collapsed = False
@@ -58,7 +58,7 @@ Partial Public Class ucData
                 ' InputBox text is reset from resources each time this view opens, which discards
                 ' any typed value.
                 InputBox.Text = FormResources.MainResources.GetString("Generic_Btn_DropTable")
-            Case "WK_DataResultDesigner"
+            Case "WK_DataResultDesigner", "Table", "Ready.."
                 SourcePanel.Visible = False
                 EditorSplitContainer.Visible = True
                 ' Collapsing Panel1 together with hiding the toolbar leaves only the lower panel
@@ -92,7 +92,7 @@ Partial Public Class ucData
                 CType(NavigationBar.Panels(3), Control).Enabled = False
                 CType(NavigationBar.Panels(4), Control).Enabled = False
                 CType(NavigationBar.Panels(5), Control).Enabled = False
-            Case "WK_Tables"
+            Case "WK_Tables", StringLookup.GetString(55371), "Preparing code book..."
                 DescriptionBox.Top = _staticValue2
                 ActionButton.Text = FormResources.MainResources.GetString("Generic_Btn_Rename")
                 ' The Tag holds the resource key, which identifies the button's action whatever
@@ -142,10 +142,11 @@ Partial Public Class ucData
                 CType(NavigationBar.Panels(3), Control).Enabled = False
                 CType(NavigationBar.Panels(4), Control).Enabled = False
                 CType(NavigationBar.Panels(5), Control).Enabled = False
-            Case "WK_GetCounts"
+            Case "WK_GetCounts", LBL_LOADALL, StringLookup.GetString(55446), "btnSearchEnabled"
                 DescriptionBox.Top = _staticValue2
-                ActionButton.Text = FormResources.MainResources.GetString("Generic_Btn_GetCounts")
-                ActionButton.Tag = "Generic_Btn_GetCounts"
+                ' The button loads the selected node: CancelLoad and SetDataLoadManual read this Tag.
+                ActionButton.Text = FormResources.MainResources.GetString(LBL_LOADALL)
+                ActionButton.Tag = LBL_LOADALL
                 ActionButton.Visible = True
                 LoadProgress.Visible = False
                 HelpLink.Visible = False
@@ -268,7 +269,7 @@ Partial Public Class ucData
                 CType(NavigationBar.Panels(5), Control).Enabled = False
             ' This view shows ResultPanel instead of ContentPanel. DescriptionBox is neither
             ' cleared nor refilled, so it keeps the previous view's text.
-            Case "WK_ProfileCtrl"
+            Case "WK_ProfileCtrl", StringLookup.GetString(55950)
                 DescriptionBox.Top = _staticValue3
                 ActionButton.Visible = False
                 LoadProgress.Visible = False

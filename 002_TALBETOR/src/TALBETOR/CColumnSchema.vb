@@ -1,6 +1,7 @@
 Namespace TALBETOR
 ''' <summary>
-''' One column's schema row (the COLUMNS rowset fields) plus its display state in the grid.
+''' One column's schema row (the COLUMNS rowset fields) plus its display state in the grid. The
+''' display properties show in the column property panel under the labels its handler reads.
 ''' </summary>
 <Serializable()> _
 Public Class CColumnSchema
@@ -31,11 +32,11 @@ Public Class CColumnSchema
     Public Property DomainCatalog As String
     Public Property DomainSchema As String
     Public Property DomainName As String
-    Public Property ColumnCaption As String
+    <ComponentModel.DisplayName("Caption")> Public Property ColumnCaption As String
     Public Property ColumnIndex As Integer
-    Public Property ColumnVisible As Boolean
+    <ComponentModel.DisplayName("Visible")> Public Property ColumnVisible As Boolean
     Public Property ColumnWidth As Integer
-    Public Property ColumnFormat As String
-    Public Property ColumnFont As Drawing.Font
+    <ComponentModel.DisplayName("Format")> Public Property ColumnFormat As String
+    <ComponentModel.DisplayName("Font")> Public Property ColumnFont As Drawing.Font
 End Class
 End Namespace
