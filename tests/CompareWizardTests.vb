@@ -21,10 +21,6 @@ Public Class CompareWizardTests
         Application.DoEvents()
     End Sub
 
-    Private Shared Function AllControls(c As Control) As IEnumerable(Of Control)
-        Return c.Controls.Cast(Of Control)().SelectMany(Function(x) {x}.Concat(AllControls(x)))
-    End Function
-
     Private Shared Function FindNode(nodes As TreeNodeCollection, text As String) As TreeNode
         For Each n As TreeNode In nodes
             If n.Text = text Then Return n
@@ -57,43 +53,19 @@ Public Class CompareWizardTests
 
     ' Answers every box and dialog the action opens as the user would: a message box with the
     ' button that gives `result`, a file dialog with this file name and its Save/Open button; any
-    ' other dialog is closed. Returns the text of each message box and "dialog: ..." for the rest.
+    ' other dialog is closed. Returns what Ui.Answer records.
     Private Shared Function Dialogs(result As DialogResult, fileName As String, action As Action) As List(Of String)
-        Dim seen As New List(Of String)
-        Dim handled As New HashSet(Of Form)
-        Dim timer As New Timer() With {.Interval = 50}
-        AddHandler timer.Tick, Sub()
-                                   For Each f As Form In Application.OpenForms.Cast(Of Form)().ToList()
-                                       If handled.Contains(f) OrElse Not f.Visible OrElse Not f.Modal Then Continue For
-                                       handled.Add(f)
-                                       If f.GetType().Name.Contains("MessageBox") Then
-                                           seen.Add(String.Join(" | ", f.GetType().GetFields(BindingFlags.Instance Or BindingFlags.NonPublic).Where(Function(x) x.FieldType Is GetType(String)).Select(Function(x) CStr(x.GetValue(f))).Where(Function(t) t <> "")))
-                                           Dim b = AllControls(f).OfType(Of Button)().FirstOrDefault(Function(x) x.DialogResult = result)
-                                           If b IsNot Nothing Then b.PerformClick() Else f.DialogResult = result
-                                       ElseIf f.GetType().Name = "DialogForm" AndAlso fileName IsNot Nothing Then
-                                           seen.Add("dialog: file")
-                                           Dim label = AllControls(f).OfType(Of Label)().First(Function(x) x.Text = "File name:")
-                                           AllControls(f).Where(Function(x) x.GetType() Is GetType(ComboBox)).OrderBy(Function(x) Math.Abs(x.Top - label.Top)).First().Text = fileName
-                                           Dim ok = AllControls(f).OfType(Of Button)().First(Function(x) x.Text = "Save" OrElse x.Text = "Open")
-                                           f.BeginInvoke(New MethodInvoker(Sub() ok.PerformClick()))
-                                       Else
-                                           seen.Add("dialog: " & f.GetType().Name)
-                                           f.Close()
-                                       End If
-                                   Next
-                               End Sub
-        timer.Start()
-        Try
-            action()
-        Finally
-            timer.Stop()
-            timer.Dispose()
-        End Try
-        Return seen
-    End Function
-
-    Private Shared Function Yes(action As Action) As List(Of String)
-        Return Dialogs(DialogResult.Yes, Nothing, action)
+        Return Ui.Answer(action, Sub(f)
+                                     If f.GetType().Name = "MessageBoxForm" Then
+                                         Ui.Press(f, result)
+                                     ElseIf f.GetType().Name = "DialogForm" AndAlso fileName IsNot Nothing Then
+                                         Dim label = Ui.AllControls(f).OfType(Of Label)().First(Function(x) x.Text = "File name:")
+                                         Ui.AllControls(f).Where(Function(x) x.GetType() Is GetType(ComboBox)).OrderBy(Function(x) Math.Abs(x.Top - label.Top)).First().Text = fileName
+                                         Ui.AllControls(f).OfType(Of Button)().First(Function(x) x.Text = "Save" OrElse x.Text = "Open").PerformClick()
+                                     Else
+                                         f.Close()
+                                     End If
+                                 End Sub)
     End Function
 
     ' Step 1 or 2: the user fills the MySQL fields of the step's connection editor, saves the
@@ -150,7 +122,7 @@ Public Class CompareWizardTests
 
     ' Map same-named columns with id as key, Next, Compare, then the results step.
     Private Shared Sub RunToResults(main As frmMain, w As CompareStepsControl)
-        Yes(Sub() Ui.Click(main.MainRibbon, "RelayEventOne"))
+        Ui.AnswerYes(Sub() Ui.Click(main.MainRibbon, "RelayEventOne"))
         ClickRole(w, 0)
         Ui.Boxes(Sub() w.ExportButton.PerformClick())
         Ui.Boxes(Sub() w.CompareResults.btnGetDabasetA.PerformClick())
@@ -261,11 +233,11 @@ Public Class CompareWizardTests
         Dim main = StartMain()
         Try
             Dim w = ToMapStep(main)
-            Assert.Equal({"MSG_MAP_DATA"}, Yes(Sub() Ui.Click(main.MainRibbon, "RelayEventOne")))
+            Assert.StartsWith("MSG_MAP_DATA :: ", Assert.Single(Ui.AnswerYes(Sub() Ui.Click(main.MainRibbon, "RelayEventOne"))))
             Assert.Equal({"1:id=id", "1:name=name", "1:city=city", "1:joined=joined", "1:amount=amount"}, MapRows(w))
-            Yes(Sub() Ui.Click(main.MainRibbon, "RelayEventTwo"))
+            Ui.AnswerYes(Sub() Ui.Click(main.MainRibbon, "RelayEventTwo"))
             Assert.Equal(5, MapRows(w).Count)
-            Yes(Sub() Ui.Click(main.MainRibbon, "RelayEventThree"))
+            Ui.AnswerYes(Sub() Ui.Click(main.MainRibbon, "RelayEventThree"))
             Assert.Equal(5, MapRows(w).Count)
 
             ClickRole(w, 0)
@@ -279,14 +251,14 @@ Public Class CompareWizardTests
             Dim grid = MapGridView(w)
             grid.Rows(5).Cells(CompareMap.DD_COLNAME).Value = "city"
             Assert.Equal("1:city=", MapRows(w).Last())
-            Yes(Sub() Ui.Click(main.MainRibbon, "RelayEventFour"))
+            Ui.AnswerYes(Sub() Ui.Click(main.MainRibbon, "RelayEventFour"))
             Assert.Equal(5, MapRows(w).Count)
 
             grid.ClearSelection()
             grid.Rows(4).Selected = True
             Ui.Boxes(Sub() Ui.Click(main.MainRibbon, "RelayEventSeven"))
             Assert.Equal({"Y:id=id", "1:name=name", "1:city=city", "1:joined=joined"}, MapRows(w))
-            Yes(Sub() Ui.Click(main.MainRibbon, "RelayEventEight"))
+            Ui.AnswerYes(Sub() Ui.Click(main.MainRibbon, "RelayEventEight"))
             Assert.Empty(MapRows(w))
         Finally
             main.Dispose()
@@ -298,7 +270,7 @@ Public Class CompareWizardTests
         Dim main = StartMain()
         Try
             Dim w = ToMapStep(main)
-            Yes(Sub() Ui.Click(main.MainRibbon, "RelayEventOne"))
+            Ui.AnswerYes(Sub() Ui.Click(main.MainRibbon, "RelayEventOne"))
             Dim grid = MapGridView(w)
             grid.Rows(1).Cells(CompareMap.DD_COLNAME).Value = "id"
             grid.Rows(2).Cells(CompareMap.MAP_COLNAME).Value = "nosuch"
@@ -309,7 +281,7 @@ Public Class CompareWizardTests
             Assert.Equal({"MSG_DS1_DUPLICATES", "MSG_CANNOT_FIND_DD2", "MSG_DS2_NULL_VALUES", "MSG_MISSING_MAP_INFO"}, w.CompareSettings.StepStatusMsg(CompareStepsEnum.MapData).Split({"<BR />"}, StringSplitOptions.None))
 
             Ui.Boxes(Sub() w.BackButton.PerformClick())
-            Yes(Sub() Ui.Click(main.MainRibbon, "RelayEventOne"))
+            Ui.AnswerYes(Sub() Ui.Click(main.MainRibbon, "RelayEventOne"))
             ClickRole(w, 0)
             Ui.Boxes(Sub() w.ExportButton.PerformClick())
             Assert.Equal(CompareStepStatusEnum.StepValidated, w.CompareSettings.StepStatus(CompareStepsEnum.MapData))
@@ -324,7 +296,7 @@ Public Class CompareWizardTests
         Dim main = StartMain()
         Try
             Dim w = ToMapStep(main)
-            Yes(Sub() Ui.Click(main.MainRibbon, "RelayEventOne"))
+            Ui.AnswerYes(Sub() Ui.Click(main.MainRibbon, "RelayEventOne"))
             ' The step check on the ribbon reports the map step and shows its message.
             Assert.Single(Ui.Boxes(Sub() Ui.Click(main.MainRibbon, "UpdateStepStatus")))
             Assert.True(w.StatusBox.Visible)
@@ -376,7 +348,7 @@ Public Class CompareWizardTests
         Dim main = StartMain()
         Try
             Dim w = ToMapStep(main)
-            Yes(Sub() Ui.Click(main.MainRibbon, "RelayEventOne"))
+            Ui.AnswerYes(Sub() Ui.Click(main.MainRibbon, "RelayEventOne"))
             ClickRole(w, 0)
             Ui.Boxes(Sub() w.ExportButton.PerformClick())
             Dim res = w.CompareResults
@@ -490,7 +462,7 @@ Public Class CompareWizardTests
             RunToResults(main, w)
             Dim map = MapRows(w)
             Dim bars = ChartBars(w)
-            Assert.Equal({"dialog: file"}, Dialogs(DialogResult.Yes, file, Sub() Ui.Click(main.MainRibbon, StringLookup.GetString(27161))))
+            Assert.Equal({"dialog: DialogForm"}, Dialogs(DialogResult.Yes, file, Sub() Ui.Click(main.MainRibbon, StringLookup.GetString(27161))))
             Assert.True(IO.File.Exists(file))
             Assert.Equal(file, w.Title)
             Assert.Equal(Path.GetFileNameWithoutExtension(file), main.TopicBar.Pages(1).Links(0).Text)
@@ -503,7 +475,7 @@ Public Class CompareWizardTests
                     Sub()
                         Ui.Boxes(Sub() Ui.Click(main.MainRibbon, StringLookup.GetString(26614)))
                         Application.DoEvents()
-                        Dim label = AllControls(main.TopicBar).OfType(Of LinkLabel)().First(Function(l) l.Text = Path.GetFileNameWithoutExtension(file))
+                        Dim label = Ui.AllControls(main.TopicBar).OfType(Of LinkLabel)().First(Function(l) l.Text = Path.GetFileNameWithoutExtension(file))
                         Ui.Boxes(Sub() Ui.Call_(label, "OnLinkClicked", New LinkLabelLinkClickedEventArgs(label.Links(0))))
                     End Sub,
                     Sub()

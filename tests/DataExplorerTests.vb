@@ -4,26 +4,7 @@ Imports Selvirix
 ' tab from its application-menu item and uses its connection editor, source tree, grid, SQL editor,
 ' ribbon and export dialog as the user does, against the MariaDB test database.
 Public Class DataExplorerTests
-    Implements IDisposable
-
-    Private _main As frmMain
-    Private ReadOnly _explorer As ucDataExplorer
-    Private ReadOnly _data As ucData
-
-    Public Sub New()
-        Ui.Boxes(Sub()
-                     _main = Ui.StartBehindCheck()
-                     _main.Show()
-                 End Sub)
-        _explorer = CType(Ui.Field(_main, "_dataExplorer"), ucDataExplorer)
-        Ui.Boxes(Sub() Ui.Click(_main.MainRibbon, StringLookup.GetString(26697)))
-        _data = CType(_explorer.DataTabControl.SelectedTab.Controls(0), ucData)
-        _main.MainRibbon.SelectedTab = _main.MainRibbon.Tabs(StringLookup.GetString(28682))
-    End Sub
-
-    Public Sub Dispose() Implements IDisposable.Dispose
-        _main.Dispose()
-    End Sub
+    Inherits DataTabTests
 
     Private ReadOnly Property Editor As ucDataSources
         Get
@@ -115,30 +96,6 @@ Public Class DataExplorerTests
         Ui.Call_(target, "OnKeyDown", New KeyEventArgs(keys))
     End Sub
 
-    ' Runs the action; each modal window it opens (the export dialog, a file dialog, a message
-    ' box) is handed once to respond, which must close it. Returns each window's type and title.
-    Private Shared Function Answer(action As Action, respond As Action(Of Form)) As List(Of String)
-        Dim seen As New List(Of String)
-        Dim handled As New HashSet(Of Form)
-        Dim timer As New Timer() With {.Interval = 50}
-        AddHandler timer.Tick, Sub()
-                                   For Each f As Form In Application.OpenForms.Cast(Of Form)().ToList()
-                                       If f.Modal AndAlso handled.Add(f) Then
-                                           seen.Add(f.GetType().Name & " " & f.Text)
-                                           respond(f)
-                                       End If
-                                   Next
-                               End Sub
-        timer.Start()
-        Try
-            action()
-        Finally
-            timer.Stop()
-            timer.Dispose()
-        End Try
-        Return seen
-    End Function
-
     ' Chooses the file in a file dialog the program opened, as the user types it and confirms.
     Private Shared Sub PickFile(f As Form, path As String)
         Dim owner = f.GetType().GetFields(BindingFlags.Instance Or BindingFlags.NonPublic Or BindingFlags.Public).First(Function(x) GetType(CommonDialog).IsAssignableFrom(x.FieldType))
@@ -146,27 +103,6 @@ Public Class DataExplorerTests
         f.Close()
     End Sub
 
-    ' Runs the action, answering Yes to each question box; returns the boxes' texts.
-    Private Shared Function AnswerYes(action As Action) As List(Of String)
-        Dim seen As New List(Of String)
-        Dim timer As New Timer() With {.Interval = 50}
-        AddHandler timer.Tick, Sub()
-                                   For Each f As Form In Application.OpenForms.Cast(Of Form)().ToList()
-                                       If f.GetType().Name.Contains("MessageBox") Then
-                                           seen.Add(f.Text)
-                                           f.DialogResult = DialogResult.Yes
-                                       End If
-                                   Next
-                               End Sub
-        timer.Start()
-        Try
-            action()
-        Finally
-            timer.Stop()
-            timer.Dispose()
-        End Try
-        Return seen
-    End Function
 #End Region
 
     ' ucData's Load (ApplyResourceText) builds the tab; the editor offers Save, Test and Reset;
@@ -260,8 +196,14 @@ Public Class DataExplorerTests
     <Fact>
     Public Sub Browse_PutsTheChosenFileInTheFileBox()
         ChooseType(DataSourceTypeEnum.Access)
-        Dim seen = Answer(Sub() Editor.SaveButton.PerformClick(), Sub(f) PickFile(f, "/data/sales.mdb"))
-        Assert.Equal({"DialogForm FileOpen_Token1"}, seen)
+        Dim title As String = Nothing
+        Dim seen = Ui.Answer(Sub() Editor.SaveButton.PerformClick(),
+                             Sub(f)
+                                 title = f.Text
+                                 PickFile(f, "/data/sales.mdb")
+                             End Sub)
+        Assert.Equal({"dialog: DialogForm"}, seen)
+        Assert.Equal("FileOpen_Token1", title)
         Assert.Equal("/data/sales.mdb", Editor.FileNameBox.Text)
     End Sub
 
@@ -481,7 +423,7 @@ Public Class DataExplorerTests
         Assert.False(Tool(53392).Enabled)
         Tool(21389).PerformClick()
         Assert.Equal("SELECT 2", _data.SearchBox.Text)
-        Assert.Equal(1, AnswerYes(Sub() Tool(10195).PerformClick()).Count)
+        Assert.Equal(1, Ui.AnswerYes(Sub() Tool(10195).PerformClick()).Count)
         Assert.Equal({"SELECT 1", "SELECT 3"}, _data.Settings.SQLEditor.SQLStatements.ToArray())
         Assert.Equal("SELECT 3", _data.SearchBox.Text)
         ToolByText("ToolbarCommand1").PerformClick()
@@ -490,7 +432,7 @@ Public Class DataExplorerTests
         Assert.Equal("", _data.SearchBox.Text)
         ToolByText("Command2").PerformClick()
         Assert.Equal("SELECT 3", _data.SearchBox.Text)
-        Assert.Equal(1, AnswerYes(Sub() ToolByText("Cancel").PerformClick()).Count)
+        Assert.Equal(1, Ui.AnswerYes(Sub() ToolByText("Cancel").PerformClick()).Count)
         Assert.Empty(_data.Settings.SQLEditor.SQLStatements)
         Assert.Equal("", _data.SearchBox.Text)
     End Sub
@@ -533,19 +475,19 @@ Public Class DataExplorerTests
         Assert.Empty(Pick(TableNode("customers")))
         Dim shown As New List(Of String)
         For Each item In {27258, 27318, 27386, 27442}
-            Dim seen = Answer(Sub() Ui.Click(_main.MainRibbon, StringLookup.GetString(item)),
-                              Sub(f)
-                                  Dim export = TryCast(f, frmExport)
-                                  If export IsNot Nothing Then
-                                      shown.Add(export.ExportMode & If(export.FormatOptionsGroup.Visible, " format", "") & If(export.DelimiterOptionsGroup.Visible, " delimiters", "") & If(export.XmlNamesGroup.Visible, " " & export.XmlTableNameBox.Text, ""))
-                                      export.BeginInvoke(New Action(Sub() export.OkButton.PerformClick()))
-                                  Else
-                                      shown.Add(AppGlobal.LastError.Split(ControlChars.Lf)(0))
-                                      f.Close()
-                                      Dim open = Application.OpenForms.OfType(Of frmExport)().First()
-                                      open.BeginInvoke(New Action(Sub() open.Close()))
-                                  End If
-                              End Sub)
+            Dim seen = Ui.Answer(Sub() Ui.Click(_main.MainRibbon, StringLookup.GetString(item)),
+                                 Sub(f)
+                                     Dim export = TryCast(f, frmExport)
+                                     If export IsNot Nothing Then
+                                         shown.Add(export.ExportMode & If(export.FormatOptionsGroup.Visible, " format", "") & If(export.DelimiterOptionsGroup.Visible, " delimiters", "") & If(export.XmlNamesGroup.Visible, " " & export.XmlTableNameBox.Text, ""))
+                                         export.BeginInvoke(New Action(Sub() export.OkButton.PerformClick()))
+                                     Else
+                                         shown.Add(AppGlobal.LastError.Split(ControlChars.Lf)(0))
+                                         f.Close()
+                                         Dim open = Application.OpenForms.OfType(Of frmExport)().First()
+                                         open.BeginInvoke(New Action(Sub() open.Close()))
+                                     End If
+                                 End Sub)
             Assert.Equal(2, seen.Count)
         Next
         Dim filterError = "7345System.ArgumentException: The provided filter string is invalid."

@@ -7,21 +7,9 @@ Imports Selvirix
 ' node (the tab's worker loads it) and then uses the tool as the user does: the ribbon command the
 ' Data Explorer tab dispatches to, or the buttons, boxes and trees of the tab's own panels.
 Public Class GridToolsTests
-    Implements IDisposable
-
-    Private _main As frmMain
-    Private ReadOnly _explorer As ucDataExplorer
-    Private ReadOnly _data As ucData
+    Inherits DataTabTests
 
     Public Sub New()
-        Ui.Boxes(Sub()
-                     _main = Ui.StartBehindCheck()
-                     _main.Show()
-                 End Sub)
-        _explorer = CType(Ui.Field(_main, "_dataExplorer"), ucDataExplorer)
-        Ui.Boxes(Sub() Ui.Click(_main.MainRibbon, StringLookup.GetString(26697)))
-        _data = CType(_explorer.DataTabControl.SelectedTab.Controls(0), ucData)
-        _main.MainRibbon.SelectedTab = _main.MainRibbon.Tabs(StringLookup.GetString(28682))
         Connect()
     End Sub
 
@@ -46,10 +34,6 @@ Public Class GridToolsTests
         For Each column In {"id", "name", "city", "joined", "amount"}
             schema.Rows.Add("selvirix_test", "def", "customers", column)
         Next
-    End Sub
-
-    Public Sub Dispose() Implements IDisposable.Dispose
-        _main.Dispose()
     End Sub
 
     Private ReadOnly Property Grid As C1FlexGrid
@@ -107,33 +91,6 @@ Public Class GridToolsTests
         If item.Pressed <> pressed Then Ui.Click(_main.MainRibbon, StringLookup.GetString(id))
         Assert.Equal(pressed, item.Pressed)
     End Sub
-
-    ' Runs the action and answers Yes to each question box it shows; returns the boxes' texts.
-    Private Shared Function AnswerYes(action As Action) As List(Of String)
-        Dim seen As New List(Of String)
-        Dim timer As New Timer() With {.Interval = 50}
-        AddHandler timer.Tick, Sub()
-                                   For Each f As Form In Application.OpenForms.Cast(Of Form)().ToList()
-                                       If f.GetType().Name.Contains("MessageBox") Then
-                                           Dim yes = Controls(f).OfType(Of Button)().FirstOrDefault(Function(b) b.DialogResult = DialogResult.Yes OrElse b.Text.Replace("&", "") = "Yes")
-                                           seen.Add(If(yes Is Nothing, "no Yes button", "Yes"))
-                                           If yes IsNot Nothing Then yes.PerformClick() Else f.Close()
-                                       End If
-                                   Next
-                               End Sub
-        timer.Start()
-        Try
-            action()
-        Finally
-            timer.Stop()
-            timer.Dispose()
-        End Try
-        Return seen
-    End Function
-
-    Private Shared Function Controls(c As Control) As IEnumerable(Of Control)
-        Return c.Controls.Cast(Of Control)().SelectMany(Function(x) {x}.Concat(Controls(x)))
-    End Function
 
     ' Shows the navigation panel the tab builds under this name (the user clicks its button).
     Private Sub ShowPanel(name As String)
@@ -237,21 +194,11 @@ Public Class GridToolsTests
         Assert.Empty(Marked("name"))
 
         ' The colour link opens the colour dialog; the colour chosen there marks the cells.
-        Dim seen As New List(Of String)
-        Dim timer As New Timer() With {.Interval = 50}
-        AddHandler timer.Tick, Sub()
-                                   Dim dialog = Application.OpenForms.Cast(Of Form)().FirstOrDefault(Function(f) f.Modal)
-                                   If dialog Is Nothing Then Return
-                                   seen.Add(dialog.GetType().Name)
-                                   _data.ColorPicker.Color = Color.LightGreen
-                                   Controls(dialog).OfType(Of Button)().First(Function(b) b.DialogResult = DialogResult.OK OrElse b.Text = "OK").PerformClick()
-                               End Sub
-        timer.Start()
-        Try
-            Ui.Call_(_data.HelpLinkLabel, "OnLinkClicked", New LinkLabelLinkClickedEventArgs(_data.HelpLinkLabel.Links(0)))
-        Finally
-            timer.Dispose()
-        End Try
+        Dim seen = Ui.Answer(Sub() Ui.Call_(_data.HelpLinkLabel, "OnLinkClicked", New LinkLabelLinkClickedEventArgs(_data.HelpLinkLabel.Links(0))),
+                             Sub(dialog)
+                                 _data.ColorPicker.Color = Color.LightGreen
+                                 Ui.AllControls(dialog).OfType(Of Button)().First(Function(b) b.DialogResult = DialogResult.OK OrElse b.Text = "OK").PerformClick()
+                             End Sub)
         Assert.NotEmpty(seen)
         Assert.Equal(Color.LightGreen.ToArgb(), _data.ColorPictureBox.BackColor.ToArgb())
         Assert.Equal({"Ann", "Dee", "Eve"}, Marked("city"))
@@ -446,11 +393,11 @@ Public Class GridToolsTests
         Open()
         Assert.DoesNotContain("city", VisibleColumns())
         Assert.Equal(150, Grid.Cols("name").Width)
-        Assert.Equal({"Yes"}, AnswerYes(Sub() Command(29284)))
+        Assert.StartsWith("DeleteLayout :: ", Assert.Single(Ui.AnswerYes(Sub() Command(29284))))
         Assert.Contains("city", VisibleColumns())
         Assert.DoesNotContain(_data.Settings.Layouts, Function(l) l.Table = "customers")
         Assert.Contains(_data.Settings.Layouts, Function(l) l.Table = "customers_b")
-        Assert.Equal({"Yes"}, AnswerYes(Sub() Command(29407)))
+        Assert.StartsWith("DeleteLayouts :: ", Assert.Single(Ui.AnswerYes(Sub() Command(29407))))
         Assert.Empty(_data.Settings.Layouts)
     End Sub
 
@@ -478,7 +425,7 @@ Public Class GridToolsTests
     Private Sub Rename(node As TreeNode, name As String)
         If Not node.IsEditing Then node.BeginEdit()
         Application.DoEvents()
-        Controls(_data.ExpressionTree).OfType(Of TextBox)().Single().Text = name
+        Ui.AllControls(_data.ExpressionTree).OfType(Of TextBox)().Single().Text = name
         node.EndEdit(False)
         Application.DoEvents()
     End Sub
@@ -519,10 +466,10 @@ Public Class GridToolsTests
                               End Sub))
 
         ' Clear empties this table's list; reset empties the lists of every table.
-        Assert.Equal({"Yes"}, AnswerYes(Sub() ExpressionTools(2).PerformClick()))
+        Assert.Single(Ui.AnswerYes(Sub() ExpressionTools(2).PerformClick()))
         Assert.DoesNotContain("doubled", VisibleColumns())
         Assert.Empty(_data.Settings.Expressions.Single(Function(t) t.Table = "customers").Expressions)
-        Assert.Equal({"Yes"}, AnswerYes(Sub() ExpressionTools(3).PerformClick()))
+        Assert.Single(Ui.AnswerYes(Sub() ExpressionTools(3).PerformClick()))
         Assert.Equal({"customers"}, _data.Settings.Expressions.Select(Function(t) t.Table).ToArray())
     End Sub
 
@@ -552,7 +499,7 @@ Public Class GridToolsTests
                                   Dim added = _data.DataTree.SelectedNode
                                   Assert.True(added.IsEditing)
                                   Application.DoEvents()
-                                  Controls(_data.DataTree).OfType(Of TextBox)().Single().Text = "Narrow"
+                                  Ui.AllControls(_data.DataTree).OfType(Of TextBox)().Single().Text = "Narrow"
                                   added.EndEdit(False)
                                   _data.ucTablesTreebase.Text = "id, name"
                               End Sub))

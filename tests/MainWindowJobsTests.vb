@@ -76,14 +76,10 @@ Public Class MainWindowJobsTests
     ' Clicks a link of the topic bar as the user does, on the link label the bar shows for it.
     Private Shared Sub ClickLink(main As frmMain, page As Integer, index As Integer)
         Application.DoEvents()
-        Dim labels = AllControls(main.TopicBar).OfType(Of LinkLabel)().ToList()
+        Dim labels = Ui.AllControls(main.TopicBar).OfType(Of LinkLabel)().ToList()
         Dim label = labels(main.TopicBar.Pages.Take(page).Sum(Function(p) p.Links.Count) + index)
         Ui.Call_(label, "OnLinkClicked", New LinkLabelLinkClickedEventArgs(label.Links(0)))
     End Sub
-
-    Private Shared Function AllControls(c As Control) As IEnumerable(Of Control)
-        Return c.Controls.Cast(Of Control)().SelectMany(Function(x) {x}.Concat(AllControls(x)))
-    End Function
 
     ' A data source the test database answers, kept as the settings of a data tab.
     Private Shared Function Source(name As String) As DataSettings
@@ -94,45 +90,6 @@ Public Class MainWindowJobsTests
     Private Shared Sub Connect(data As ucData, settings As DataSettings)
         data.Settings = settings
         CType(Ui.Field(data, "_profileChangedHandler"), [Delegate]).DynamicInvoke(settings)
-    End Sub
-
-    ' Runs the action; each dialog or message box it opens is handed once to answer, which may fill
-    ' it in and click its buttons; one still open at the next look is closed. Returns the text of
-    ' each message box and "dialog: TypeName" for each other dialog.
-    Private Shared Function Answer(action As Action, reply As Action(Of Form)) As List(Of String)
-        Dim seen As New List(Of String), handled As New HashSet(Of Form)
-        Dim timer As New System.Windows.Forms.Timer() With {.Interval = 50}
-        AddHandler timer.Tick, Sub()
-                                   For Each f In Application.OpenForms.Cast(Of Form)().Where(Function(x) x.Modal).ToList()
-                                       If handled.Add(f) Then
-                                           If f.GetType().Name = "MessageBoxForm" Then
-                                               seen.Add(CStr(Ui.Field(f, "msgbox_text")) & " | " & f.Text)
-                                           Else
-                                               seen.Add("dialog: " & f.GetType().Name)
-                                           End If
-                                           ' Answered from the dialog's own message loop, so that a box the answer
-                                           ' opens is seen by this timer too.
-                                           f.BeginInvoke(New MethodInvoker(Sub() reply(f)))
-                                       ElseIf Not f.IsDisposed Then
-                                           f.Close()
-                                       End If
-                                   Next
-                               End Sub
-        timer.Start()
-        Try
-            action()
-        Finally
-            timer.Stop()
-            timer.Dispose()
-        End Try
-        For Each line In seen
-            Console.WriteLine("[box] " & line)
-        Next
-        Return seen
-    End Function
-
-    Private Shared Sub Press(f As Form, buttonText As String)
-        f.Controls.OfType(Of Button)().FirstOrDefault(Function(b) b.Text = buttonText)?.PerformClick()
     End Sub
 
     ' Types a file name into a file dialog and clicks its Open button.
@@ -328,11 +285,11 @@ Public Class MainWindowJobsTests
         Assert.Equal({"second", "first"}, Links(main, 0))
         Ui.Boxes(Sub() Ui.Call_(HomeItem(main, 28282, 28499), "PerformClick"))
         Assert.True(CType(HomeItem(main, 28282, 28499), RibbonToggleButton).Pressed)
-        Dim boxes = Answer(Sub() ClickLink(main, 0, 0), Sub(f) Press(f, "Yes"))
+        Dim boxes = Ui.AnswerYes(Sub() ClickLink(main, 0, 0))
         Assert.Contains(boxes, Function(b) b.StartsWith("msgConfirmMainFormText"))
         Assert.Equal({"first"}, Settings(main).MainForm.RecentDataSources.Select(Function(d) d.Name))
         Assert.Equal({"first"}, Links(main, 0))
-        Answer(Sub() ClickLink(main, 0, 0), Sub(f) Press(f, "Yes"))
+        Ui.AnswerYes(Sub() ClickLink(main, 0, 0))
         Assert.Empty(Settings(main).MainForm.RecentDataSources)
         Assert.Null(main.TopicBar.Pages(0).Links.Single().Tag)
     End Sub
@@ -351,16 +308,16 @@ Public Class MainWindowJobsTests
         main.SaveRecentDataSources(spn)
 
         Dim other = Start()
-        Dim boxes = Answer(Sub() Ui.Call_(HomeItem(other, 28282, 28319), "PerformClick"), Sub(f) ChooseFile(f, spn))
+        Dim boxes = Ui.Answer(Sub() Ui.Call_(HomeItem(other, 28282, 28319), "PerformClick"), Sub(f) ChooseFile(f, spn))
         Assert.Equal({"dialog: DialogForm"}, boxes)
         Assert.Equal({"second", "first"}, Links(other, 0))
 
         Dim wrong = Path.Combine(_folder, "wrong.SPN")
         File.WriteAllText(wrong, "not a list of data sources")
-        boxes = Answer(Sub() Ui.Call_(HomeItem(other, 28282, 28319), "PerformClick"),
-                       Sub(f)
-                           If f.GetType().Name = "MessageBoxForm" Then Press(f, "Yes") Else ChooseFile(f, wrong)
-                       End Sub)
+        boxes = Ui.Answer(Sub() Ui.Call_(HomeItem(other, 28282, 28319), "PerformClick"),
+                          Sub(f)
+                              If f.GetType().Name = "MessageBoxForm" Then Ui.Press(f, DialogResult.Yes) Else ChooseFile(f, wrong)
+                          End Sub)
         Assert.Contains(boxes, Function(b) b.StartsWith("NewDataSourceText"))
         Assert.Contains(boxes, Function(b) b.StartsWith("FileNewError"))
         Assert.Equal({"second", "first"}, Links(other, 0))
@@ -401,31 +358,31 @@ Public Class MainWindowJobsTests
         s.Data.AccessList.Add("/data/old.mdb")
         Dim compareBefore = s.Compare
         Dim pages As New List(Of Object)
-        Dim boxes = Answer(Sub() Ui.Click(main.MainRibbon, StringLookup.GetString(28106)),
-                           Sub(f)
-                               Dim o = TryCast(f, frmOptions)
-                               If o Is Nothing Then Return
-                               Dim edit = Sub(change As Action)
-                                              change()
-                                              Ui.Call_(o.OptionsGrid, "OnPropertyValueChanged", New PropertyValueChangedEventArgs(Nothing, Nothing))
-                                          End Sub
-                               ' Reset all, from the Compare page.
-                               o.CompareRadio.Checked = True
-                               pages.Add(o.OptionsGrid.SelectedObject)
-                               s.Compare.KeyDelimiter = "|"
-                               o.ResetAllButton.PerformClick()
-                               pages.Add(o.OptionsGrid.SelectedObject)
-                               ' Reset the General page, then change it.
-                               o.GeneralRadio.Checked = True
-                               pages.Add(o.OptionsGrid.SelectedObject)
-                               edit(Sub() s.MainForm.TableAllowEditing = True)
-                               o.ResetButton.PerformClick()
-                               pages.Add(s.MainForm.TableAllowEditing)
-                               edit(Sub()
-                                        s.MainForm.VisualStyle = VisualStyle.Office2007Blue
-                                        s.MainForm.MaxRecentDataSources = 2
-                                        s.MainForm.ClearRecentCompares = True
-                                    End Sub)
+        Dim boxes = Ui.Answer(Sub() Ui.Click(main.MainRibbon, StringLookup.GetString(28106)),
+                              Sub(f)
+                                  Dim o = TryCast(f, frmOptions)
+                                  If o Is Nothing Then Return
+                                  Dim edit = Sub(change As Action)
+                                                 change()
+                                                 Ui.Call_(o.OptionsGrid, "OnPropertyValueChanged", New PropertyValueChangedEventArgs(Nothing, Nothing))
+                                             End Sub
+                                  ' Reset all, from the Compare page.
+                                  o.CompareRadio.Checked = True
+                                  pages.Add(o.OptionsGrid.SelectedObject)
+                                  s.Compare.KeyDelimiter = "|"
+                                  o.ResetAllButton.PerformClick()
+                                  pages.Add(o.OptionsGrid.SelectedObject)
+                                  ' Reset the General page, then change it.
+                                  o.GeneralRadio.Checked = True
+                                  pages.Add(o.OptionsGrid.SelectedObject)
+                                  edit(Sub() s.MainForm.TableAllowEditing = True)
+                                  o.ResetButton.PerformClick()
+                                  pages.Add(s.MainForm.TableAllowEditing)
+                                  edit(Sub()
+                                           s.MainForm.VisualStyle = VisualStyle.Office2007Blue
+                                           s.MainForm.MaxRecentDataSources = 2
+                                           s.MainForm.ClearRecentCompares = True
+                                       End Sub)
                                ' Reset the Data page, then ask for its lists to be cleared.
                                o.DataExplorerRadio.Checked = True
                                pages.Add(o.OptionsGrid.SelectedObject)
@@ -464,14 +421,14 @@ Public Class MainWindowJobsTests
     Public Sub About_ShowsTheProgramAndItsWebsiteLinkEndsAtTheStart()
         Dim main = Start()
         Dim shown As New List(Of String)
-        Dim boxes = Answer(Sub() WithoutOpener(Sub() Ui.Click(main.MainRibbon, StringLookup.GetString(28070))),
-                           Sub(f)
-                               Dim about = TryCast(f, frmAbout)
-                               If about Is Nothing Then Return
-                               shown.AddRange({about.Text, about.LabelVersion.Text, about.LabelCopyright.Text})
-                               Ui.Call_(about.LinkWebsite, "OnLinkClicked", New LinkLabelLinkClickedEventArgs(about.LinkWebsite.Links(0)))
-                               about.OKButton.PerformClick()
-                           End Sub)
+        Dim boxes = Ui.Answer(Sub() WithoutOpener(Sub() Ui.Click(main.MainRibbon, StringLookup.GetString(28070))),
+                              Sub(f)
+                                  Dim about = TryCast(f, frmAbout)
+                                  If about Is Nothing Then Return
+                                  shown.AddRange({about.Text, about.LabelVersion.Text, about.LabelCopyright.Text})
+                                  Ui.Call_(about.LinkWebsite, "OnLinkClicked", New LinkLabelLinkClickedEventArgs(about.LinkWebsite.Links(0)))
+                                  about.OKButton.PerformClick()
+                              End Sub)
         Assert.Equal("dialog: frmAbout", boxes(0))
         Assert.StartsWith("ErrorMessage", boxes(1))
         Assert.Contains("Process.Start", AppGlobal.LastError)
@@ -489,15 +446,15 @@ Public Class MainWindowJobsTests
 
         AppGlobal.LastError = "Error: the last failure"
         Dim report As String = Nothing, product As String = Nothing
-        Dim boxes = Answer(Sub() WithoutOpener(Sub() Ui.Click(main.MainRibbon, StringLookup.GetString(27981))),
-                           Sub(f)
-                               Dim dlg = TryCast(f, frmLastError)
-                               If dlg Is Nothing Then Return
-                               report = dlg.ErrorTextBox.Text
-                               product = dlg._errorText
-                               dlg.EmailButton.PerformClick()
-                               dlg.OkButton.PerformClick()
-                           End Sub)
+        Dim boxes = Ui.Answer(Sub() WithoutOpener(Sub() Ui.Click(main.MainRibbon, StringLookup.GetString(27981))),
+                              Sub(f)
+                                  Dim dlg = TryCast(f, frmLastError)
+                                  If dlg Is Nothing Then Return
+                                  report = dlg.ErrorTextBox.Text
+                                  product = dlg._errorText
+                                  dlg.EmailButton.PerformClick()
+                                  dlg.OkButton.PerformClick()
+                              End Sub)
         Assert.Equal("dialog: frmLastError", boxes(0))
         Assert.StartsWith("General Error", boxes(1))
         Assert.Contains("Last Error: Error: the last failure", report)

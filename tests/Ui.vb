@@ -1,5 +1,5 @@
 ' Test helpers: call the program's private members, and catch every message box a step shows
-' (under Xvfb a modal box would block the run), reading back its text.
+' (under Xvfb a modal box would block the run), reading back its text or answering it.
 Friend Module Ui
     Friend Function Call_(target As Object, name As String, ParamArray args As Object()) As Object
         Dim t = target.GetType()
@@ -76,18 +76,25 @@ Friend Module Ui
         Call_(RibbonItem(ribbon, id), "PerformClick")
     End Sub
 
-    ' Runs the action on this thread; every message box or dialog it opens is closed. Returns the
-    ' text of each message box, and "dialog: TypeName" for each other dialog.
-    Friend Function Boxes(action As Action) As List(Of String)
-        Dim seen As New List(Of String)
+    ' Runs the action on this thread; each message box or dialog it opens is handed once to reply,
+    ' which may fill it in and click its buttons; one still open at the next look is closed. Returns
+    ' (and prints) the text of each message box with the LastError of that moment, "text :: error",
+    ' and "dialog: TypeName" for each other dialog.
+    Friend Function Answer(action As Action, reply As Action(Of Form)) As List(Of String)
+        Dim seen As New List(Of String), handled As New HashSet(Of Form)
         Dim timer As New Timer() With {.Interval = 50}
         AddHandler timer.Tick, Sub()
-                                   For Each f As Form In Application.OpenForms.Cast(Of Form)().ToList()
-                                       If f.Modal AndAlso Not f.GetType().Name.Contains("MessageBox") Then
-                                           seen.Add("dialog: " & f.GetType().Name)
-                                           f.Close()
-                                       ElseIf f.GetType().Name.Contains("MessageBox") Then
-                                           seen.Add(String.Join(" | ", f.GetType().GetFields(BindingFlags.Instance Or BindingFlags.NonPublic).Where(Function(x) x.FieldType Is GetType(String)).Select(Function(x) CStr(x.GetValue(f))).Where(Function(s) s <> "")) & " :: " & Selvirix.AppGlobal.LastError)
+                                   For Each f In Application.OpenForms.Cast(Of Form)().Where(Function(x) x.Modal).ToList()
+                                       If handled.Add(f) Then
+                                           If f.GetType().Name = "MessageBoxForm" Then
+                                               seen.Add(CStr(Field(f, "msgbox_text")) & " :: " & Selvirix.AppGlobal.LastError)
+                                           Else
+                                               seen.Add("dialog: " & f.GetType().Name)
+                                           End If
+                                           ' Answered from the dialog's own message loop, so that a box the answer
+                                           ' opens is seen by this timer too.
+                                           f.BeginInvoke(New MethodInvoker(Sub() reply(f)))
+                                       ElseIf Not f.IsDisposed Then
                                            f.Close()
                                        End If
                                    Next
@@ -99,9 +106,56 @@ Friend Module Ui
             timer.Stop()
             timer.Dispose()
         End Try
-        For Each boxText In seen
-            Console.WriteLine("[box] " & boxText)
+        For Each line In seen
+            Console.WriteLine("[box] " & line)
         Next
         Return seen
     End Function
+
+    ' Runs the action; every message box or dialog it opens is closed (see Answer).
+    Friend Function Boxes(action As Action) As List(Of String)
+        Return Answer(action, Sub(f) f.Close())
+    End Function
+
+    ' Runs the action, answering Yes to each question box (see Answer).
+    Friend Function AnswerYes(action As Action) As List(Of String)
+        Return Answer(action, Sub(f) Press(f, DialogResult.Yes))
+    End Function
+
+    ' Clicks the button of the message box or dialog that gives result (by its DialogResult or its text).
+    Friend Sub Press(f As Form, result As DialogResult)
+        AllControls(f).OfType(Of Button)().FirstOrDefault(Function(b) b.DialogResult = result OrElse b.Text.Replace("&", "") = result.ToString())?.PerformClick()
+    End Sub
+
+    ' Every control inside c, at any depth.
+    Friend Function AllControls(c As Control) As IEnumerable(Of Control)
+        Return c.Controls.Cast(Of Control)().SelectMany(Function(x) {x}.Concat(AllControls(x)))
+    End Function
 End Module
+
+' The fixture of the tests on a data tab: the main window behind the check, shown, with a data tab
+' opened from its application-menu item and the Data Explorer ribbon tab selected.
+Public MustInherit Class DataTabTests
+    Implements IDisposable
+
+    Protected ReadOnly _main As Selvirix.frmMain
+    Protected ReadOnly _explorer As Selvirix.ucDataExplorer
+    Protected ReadOnly _data As Selvirix.ucData
+
+    Protected Sub New()
+        Dim main As Selvirix.frmMain = Nothing
+        Ui.Boxes(Sub()
+                     main = Ui.StartBehindCheck()
+                     main.Show()
+                 End Sub)
+        _main = main
+        _explorer = CType(Ui.Field(_main, "_dataExplorer"), Selvirix.ucDataExplorer)
+        Ui.Boxes(Sub() Ui.Click(_main.MainRibbon, StringLookup.GetString(26697)))
+        _data = CType(_explorer.DataTabControl.SelectedTab.Controls(0), Selvirix.ucData)
+        _main.MainRibbon.SelectedTab = _main.MainRibbon.Tabs(StringLookup.GetString(28682))
+    End Sub
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        _main.Dispose()
+    End Sub
+End Class
