@@ -12,15 +12,6 @@ Public Class CompareWizardTests
     Private Const UnequalNode As String = "Tree.Results.Compare.Label.Unequal"
 
 #Region "Helpers"
-    Private Shared Sub Pump(done As Func(Of Boolean))
-        Dim until = DateTime.Now.AddSeconds(30)
-        While Not done() AndAlso DateTime.Now < until
-            Application.DoEvents()
-            Threading.Thread.Sleep(10)
-        End While
-        Application.DoEvents()
-    End Sub
-
     Private Shared Function FindNode(nodes As TreeNodeCollection, text As String) As TreeNode
         For Each n As TreeNode In nodes
             If n.Text = text Then Return n
@@ -89,7 +80,7 @@ Public Class CompareWizardTests
                                 schema.Columns.Add(name)
                             Next
                             data.NavigationTree.SelectedNode = FindNode(data.NavigationTree.Nodes, table)
-                            Pump(Function() data.IsLoaded AndAlso data.DataGrid.DataSource IsNot Nothing)
+                            Ui.Pump(Function() data.IsLoaded AndAlso data.DataGrid.DataSource IsNot Nothing)
                         End Sub)
     End Function
 

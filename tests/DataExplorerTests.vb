@@ -13,15 +13,6 @@ Public Class DataExplorerTests
     End Property
 
 #Region "Helpers"
-    Private Shared Sub Pump(done As Func(Of Boolean))
-        Dim until = DateTime.Now.AddSeconds(30)
-        While Not done() AndAlso DateTime.Now < until
-            Application.DoEvents()
-            Threading.Thread.Sleep(10)
-        End While
-        Application.DoEvents()
-    End Sub
-
     Private Sub ChooseType(type As DataSourceTypeEnum)
         Editor.DataSourceList.SelectedItem = Editor.DataSourceList.Items.Cast(Of ucDataSources.DataSourceItem)().First(Function(i) i.DataSourceType = type)
     End Sub
@@ -67,17 +58,10 @@ Public Class DataExplorerTests
     End Function
 
     ' Selects the node as the user clicks it, and waits for a load it starts.
-    Private Function Pick(n As TreeNode) As List(Of String)
-        Return Ui.Boxes(Sub()
-                            _data.NavigationTree.SelectedNode = n
-                            Pump(Function() Not _data.IsLoading)
-                        End Sub)
-    End Function
-
     Private Function Click(button As Control) As List(Of String)
         Return Ui.Boxes(Sub()
                             Ui.Call_(button, "OnClick", EventArgs.Empty)
-                            Pump(Function() Not _data.IsLoading)
+                            Ui.Pump(Function() Not _data.IsLoading)
                         End Sub)
     End Function
 
@@ -247,12 +231,12 @@ Public Class DataExplorerTests
             run("LOCK TABLES customers WRITE")
             Dim boxes = Ui.Boxes(Sub()
                                      _data.NavigationTree.SelectedNode = TableNode("customers")
-                                     Pump(Function() _data.LoadProgress.Value >= 50)
+                                     Ui.Pump(Function() _data.LoadProgress.Value >= 50)
                                      Assert.True(_data.IsLoading)
                                      Assert.Equal("MsgBox_cancel", _data.ActionButton.Text)
                                      _data.ActionButton.PerformClick()
                                      run("UNLOCK TABLES")
-                                     Pump(Function() Not _data.IsLoading)
+                                     Ui.Pump(Function() Not _data.IsLoading)
                                  End Sub)
             Assert.Empty(boxes)
         End Using
@@ -361,7 +345,7 @@ Public Class DataExplorerTests
         Return Ui.Boxes(Sub()
                             _data.SearchBox.Text = sql
                             ToolByText("AutoSaveButton").PerformClick()
-                            Pump(Function() Not _data.IsLoading)
+                            Ui.Pump(Function() Not _data.IsLoading)
                         End Sub)
     End Function
 
@@ -396,7 +380,7 @@ Public Class DataExplorerTests
         _data.SearchBox.SelectionStart = 1
         Assert.Empty(Ui.Boxes(Sub()
                                   KeyDown(_data.SearchBox, Keys.Enter)
-                                  Pump(Function() Not _data.IsLoading)
+                                  Ui.Pump(Function() Not _data.IsLoading)
                               End Sub))
         Assert.Contains("SQL syntax", _data.InputBox.Text)
         Tool(53691).PerformClick()
@@ -525,7 +509,7 @@ Public Class DataExplorerTests
         boxes = Ui.Boxes(Sub()
                              odbc.SearchBox.Text = "SELECT * FROM customers_b ORDER BY id"
                              odbc.MainToolStrip2.Items.Cast(Of ToolStripItem)().First(Function(i) i.Text = "AutoSaveButton").PerformClick()
-                             Pump(Function() Not odbc.IsLoading)
+                             Ui.Pump(Function() Not odbc.IsLoading)
                          End Sub)
         Assert.Empty(boxes)
         Dim g = odbc.DataGrid

@@ -42,15 +42,6 @@ Public Class GridToolsTests
         End Get
     End Property
 
-    Private Shared Sub Pump(done As Func(Of Boolean))
-        Dim until = DateTime.Now.AddSeconds(30)
-        While Not done() AndAlso DateTime.Now < until
-            Application.DoEvents()
-            Threading.Thread.Sleep(10)
-        End While
-        Application.DoEvents()
-    End Sub
-
     Private Shared Function TableNode(nodes As TreeNodeCollection, name As String) As TreeNode
         For Each n As TreeNode In nodes
             If TypeOf n.Tag Is CDataTable AndAlso n.Text = name Then Return n
@@ -67,13 +58,6 @@ Public Class GridToolsTests
     End Sub
 
     ' Selects the node as the user clicks it, and waits for a load it starts.
-    Private Function Pick(node As TreeNode) As List(Of String)
-        Return Ui.Boxes(Sub()
-                            _data.NavigationTree.SelectedNode = node
-                            Pump(Function() Not _data.IsLoading)
-                        End Sub)
-    End Function
-
     ' The data column's values, top to bottom, of the grid rows the user sees.
     Private Function Shown(column As String) As String()
         Dim c = Grid.Cols(column).Index

@@ -112,6 +112,16 @@ Friend Module Ui
         Return seen
     End Function
 
+    ' Runs the message loop until done is true (30 s at most).
+    Friend Sub Pump(done As Func(Of Boolean))
+        Dim until = DateTime.Now.AddSeconds(30)
+        While Not done() AndAlso DateTime.Now < until
+            Application.DoEvents()
+            Threading.Thread.Sleep(10)
+        End While
+        Application.DoEvents()
+    End Sub
+
     ' Runs the action; every message box or dialog it opens is closed (see Answer).
     Friend Function Boxes(action As Action) As List(Of String)
         Return Answer(action, Sub(f) f.Close())
@@ -154,6 +164,14 @@ Public MustInherit Class DataTabTests
         _data = CType(_explorer.DataTabControl.SelectedTab.Controls(0), Selvirix.ucData)
         _main.MainRibbon.SelectedTab = _main.MainRibbon.Tabs(StringLookup.GetString(28682))
     End Sub
+
+    ' Selects a node of the tab's source tree as the user does and waits for the load it starts.
+    Protected Function Pick(node As TreeNode) As List(Of String)
+        Return Ui.Boxes(Sub()
+                            _data.NavigationTree.SelectedNode = node
+                            Ui.Pump(Function() Not _data.IsLoading)
+                        End Sub)
+    End Function
 
     Public Sub Dispose() Implements IDisposable.Dispose
         _main.Dispose()

@@ -207,16 +207,45 @@ Namespace C1.Win.C1FlexGrid
         End Sub
     End Class
 
-    Public Class RowCollection
-        Implements IEnumerable
-        Private ReadOnly _grid As C1FlexGrid
-        Friend ReadOnly Raw As New List(Of Row)
+    ' What the row and column collections share: the fixed (header) and frozen counts.
+    Public MustInherit Class RowColCollection
+        Protected ReadOnly _grid As C1FlexGrid
         Private _fixed As Integer = 1
         Private _frozen As Integer
-        Private _defaultSize As Integer = -1
 
         Friend Sub New(grid As C1FlexGrid)
             _grid = grid
+        End Sub
+
+        Public Property Fixed As Integer
+            Get
+                Return _fixed
+            End Get
+            Set(value As Integer)
+                _fixed = Math.Max(0, value)
+                _grid.OnCountChanged()
+            End Set
+        End Property
+
+        Public Property Frozen As Integer
+            Get
+                Return _frozen
+            End Get
+            Set(value As Integer)
+                _frozen = Math.Max(0, value)
+                _grid.OnCountChanged()
+            End Set
+        End Property
+    End Class
+
+    Public Class RowCollection
+        Inherits RowColCollection
+        Implements IEnumerable
+        Friend ReadOnly Raw As New List(Of Row)
+        Private _defaultSize As Integer = -1
+
+        Friend Sub New(grid As C1FlexGrid)
+            MyBase.New(grid)
         End Sub
 
         ' The rows, brought up to date with the bound view first.
@@ -237,26 +266,6 @@ Namespace C1.Win.C1FlexGrid
                     Raw.Add(New Row(_grid))
                 End While
                 If Raw.Count > value Then Raw.RemoveRange(Math.Max(0, value), Raw.Count - Math.Max(0, value))
-                _grid.OnCountChanged()
-            End Set
-        End Property
-
-        Public Property Fixed As Integer
-            Get
-                Return _fixed
-            End Get
-            Set(value As Integer)
-                _fixed = Math.Max(0, value)
-                _grid.OnCountChanged()
-            End Set
-        End Property
-
-        Public Property Frozen As Integer
-            Get
-                Return _frozen
-            End Get
-            Set(value As Integer)
-                _frozen = Math.Max(0, value)
                 _grid.OnCountChanged()
             End Set
         End Property
@@ -283,14 +292,12 @@ Namespace C1.Win.C1FlexGrid
     End Class
 
     Public Class ColumnCollection
+        Inherits RowColCollection
         Implements IEnumerable
-        Private ReadOnly _grid As C1FlexGrid
         Friend ReadOnly Raw As New List(Of Column)
-        Private _fixed As Integer = 1
-        Private _frozen As Integer
 
         Friend Sub New(grid As C1FlexGrid)
-            _grid = grid
+            MyBase.New(grid)
         End Sub
 
         Public Property Count As Integer
@@ -302,26 +309,6 @@ Namespace C1.Win.C1FlexGrid
                     Raw.Add(New Column(_grid))
                 End While
                 If Raw.Count > value Then Raw.RemoveRange(Math.Max(0, value), Raw.Count - Math.Max(0, value))
-                _grid.OnCountChanged()
-            End Set
-        End Property
-
-        Public Property Fixed As Integer
-            Get
-                Return _fixed
-            End Get
-            Set(value As Integer)
-                _fixed = Math.Max(0, value)
-                _grid.OnCountChanged()
-            End Set
-        End Property
-
-        Public Property Frozen As Integer
-            Get
-                Return _frozen
-            End Get
-            Set(value As Integer)
-                _frozen = Math.Max(0, value)
                 _grid.OnCountChanged()
             End Set
         End Property

@@ -278,6 +278,21 @@ Namespace C1.Win.C1Ribbon
         End Sub
     End Class
 
+    ' An item that holds other items (group, menus, toolbars, combo box).
+    Public MustInherit Class RibbonItemContainer
+        Inherits RibbonItem
+
+        Protected Sub New()
+            SubItems = New RibbonItemCollection(Me)
+        End Sub
+
+        Public ReadOnly Property Items As RibbonItemCollection
+            Get
+                Return SubItems
+            End Get
+        End Property
+    End Class
+
     Public Class RibbonTab
         Inherits RibbonItem
 
@@ -309,22 +324,14 @@ Namespace C1.Win.C1Ribbon
     End Class
 
     Public Class RibbonGroup
-        Inherits RibbonItem
+        Inherits RibbonItemContainer
 
         Public Sub New()
-            SubItems = New RibbonItemCollection(Me)
         End Sub
 
         Public Sub New(text As String)
-            Me.New()
             Me.Text = text
         End Sub
-
-        Public ReadOnly Property Items As RibbonItemCollection
-            Get
-                Return SubItems
-            End Get
-        End Property
     End Class
 
     Public Class RibbonButton
@@ -394,83 +401,36 @@ Namespace C1.Win.C1Ribbon
     End Class
 
     Public Class RibbonSplitButton
-        Inherits RibbonItem
+        Inherits RibbonItemContainer
 
         Public Sub New(text As String, smallImage As Image, largeImage As Image)
-            SubItems = New RibbonItemCollection(Me)
             Me.Text = text
             Me.SmallImage = smallImage
             Me.LargeImage = largeImage
         End Sub
-
-        Public ReadOnly Property Items As RibbonItemCollection
-            Get
-                Return SubItems
-            End Get
-        End Property
     End Class
 
     Public Class RibbonMenu
-        Inherits RibbonItem
-
-        Public Sub New()
-            SubItems = New RibbonItemCollection(Me)
-        End Sub
-
-        Public ReadOnly Property Items As RibbonItemCollection
-            Get
-                Return SubItems
-            End Get
-        End Property
+        Inherits RibbonItemContainer
     End Class
 
     Public Class RibbonToolBar
-        Inherits RibbonItem
-
-        Public Sub New()
-            SubItems = New RibbonItemCollection(Me)
-        End Sub
-
-        Public ReadOnly Property Items As RibbonItemCollection
-            Get
-                Return SubItems
-            End Get
-        End Property
+        Inherits RibbonItemContainer
     End Class
 
     Public Class RibbonToggleGroup
-        Inherits RibbonItem
-
-        Public Sub New()
-            SubItems = New RibbonItemCollection(Me)
-        End Sub
-
-        Public ReadOnly Property Items As RibbonItemCollection
-            Get
-                Return SubItems
-            End Get
-        End Property
+        Inherits RibbonItemContainer
 
         Public Property AllowAllButtonsUp As Boolean = True
     End Class
 
     Public Class RibbonComboBox
-        Inherits RibbonItem
+        Inherits RibbonItemContainer
 
         Private _index As Integer = -1, _text As String = ""
         Private _textBox As TextBox
 
         Public Event SelectedIndexChanged As EventHandler
-
-        Public Sub New()
-            SubItems = New RibbonItemCollection(Me)
-        End Sub
-
-        Public ReadOnly Property Items As RibbonItemCollection
-            Get
-                Return SubItems
-            End Get
-        End Property
 
         Public Property SelectedIndex As Integer
             Get
@@ -593,17 +553,7 @@ Namespace C1.Win.C1Ribbon
     End Class
 
     Public Class RibbonConfigToolBar
-        Inherits RibbonItem
-
-        Public Sub New()
-            SubItems = New RibbonItemCollection(Me)
-        End Sub
-
-        Public ReadOnly Property Items As RibbonItemCollection
-            Get
-                Return SubItems
-            End Get
-        End Property
+        Inherits RibbonItemContainer
     End Class
 
     Public Class RibbonQat

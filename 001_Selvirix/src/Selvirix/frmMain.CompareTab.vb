@@ -11,130 +11,67 @@ Partial Class frmMain
     ''' groups do.
     ''' </summary>
     Private Sub BuildCompareTab()
-        Dim rbrTemp As C1.Win.C1Ribbon.RibbonTab
-        Dim rbgTemp As C1.Win.C1Ribbon.RibbonGroup
-        Dim rbbtnTemp As C1.Win.C1Ribbon.RibbonButton
-        Dim tgbTemp As C1.Win.C1Ribbon.RibbonToggleButton
-        Dim nIndex As Integer
-        Dim i As Integer
-
         'Compare Tab
-        rbrTemp = New C1.Win.C1Ribbon.RibbonTab(_mainResources.GetString(StringLookup.Decode(24818)))
+        Dim rbrTemp As New C1.Win.C1Ribbon.RibbonTab(_mainResources.GetString(StringLookup.Decode(24818)))
         rbrTemp.ID = StringLookup.Decode(24818)
-        nIndex = MainRibbon.Tabs.Add(rbrTemp)
+        MainRibbon.Tabs.Add(rbrTemp)
 
         'Step Group: the check of the step shown, on the two source steps and the map step
-        rbgTemp = New C1.Win.C1Ribbon.RibbonGroup(_mainResources.GetString(StringLookup.Decode(24839)))
-        rbgTemp.ID = StringLookup.Decode(24839)
-        rbgTemp.CanBeAddedToQat = False
-        nIndex = rbrTemp.Groups.Add(rbgTemp)
-
-        rbbtnTemp = New C1.Win.C1Ribbon.RibbonButton(_mainResources.GetString("UpdateStepStatus"), Nothing, Nothing)
-        rbbtnTemp.ID = "UpdateStepStatus"
-        rbbtnTemp.TextImageRelation = C1.Win.C1Ribbon.TextImageRelation.ImageAboveText
-        rbbtnTemp.CanBeAddedToQat = False
-        AddHandler rbbtnTemp.Click, AddressOf _compareView.UpdateStepStatus
-        i = rbgTemp.Items.Add(rbbtnTemp)
+        Dim rbgTemp = AddCompareGroup(rbrTemp, 24839)
+        AddCompareButton(rbgTemp, "UpdateStepStatus", AddressOf _compareView.UpdateStepStatus)
 
         'Map Group: fill the column map from the two sources
-        rbgTemp = New C1.Win.C1Ribbon.RibbonGroup(_mainResources.GetString(StringLookup.Decode(24870)))
-        rbgTemp.ID = StringLookup.Decode(24870)
-        rbgTemp.CanBeAddedToQat = False
-        nIndex = rbrTemp.Groups.Add(rbgTemp)
-
-        rbbtnTemp = New C1.Win.C1Ribbon.RibbonButton(_mainResources.GetString("RelayEventOne"), Nothing, Nothing)
-        rbbtnTemp.ID = "RelayEventOne"
-        rbbtnTemp.TextImageRelation = C1.Win.C1Ribbon.TextImageRelation.ImageAboveText
-        rbbtnTemp.CanBeAddedToQat = False
-        AddHandler rbbtnTemp.Click, AddressOf _compareView.RelayEventOne
-        i = rbgTemp.Items.Add(rbbtnTemp)
-
-        rbbtnTemp = New C1.Win.C1Ribbon.RibbonButton(_mainResources.GetString("RelayEventTwo"), Nothing, Nothing)
-        rbbtnTemp.ID = "RelayEventTwo"
-        rbbtnTemp.TextImageRelation = C1.Win.C1Ribbon.TextImageRelation.ImageAboveText
-        rbbtnTemp.CanBeAddedToQat = False
-        AddHandler rbbtnTemp.Click, AddressOf _compareView.RelayEventTwo
-        i = rbgTemp.Items.Add(rbbtnTemp)
-
-        rbbtnTemp = New C1.Win.C1Ribbon.RibbonButton(_mainResources.GetString("RelayEventThree"), Nothing, Nothing)
-        rbbtnTemp.ID = "RelayEventThree"
-        rbbtnTemp.TextImageRelation = C1.Win.C1Ribbon.TextImageRelation.ImageAboveText
-        rbbtnTemp.CanBeAddedToQat = False
-        AddHandler rbbtnTemp.Click, AddressOf _compareView.RelayEventThree
-        i = rbgTemp.Items.Add(rbbtnTemp)
+        rbgTemp = AddCompareGroup(rbrTemp, 24870)
+        AddCompareButton(rbgTemp, "RelayEventOne", AddressOf _compareView.RelayEventOne)
+        AddCompareButton(rbgTemp, "RelayEventTwo", AddressOf _compareView.RelayEventTwo)
+        AddCompareButton(rbgTemp, "RelayEventThree", AddressOf _compareView.RelayEventThree)
 
         'Map Rows Group: flags and deletion of map rows
-        rbgTemp = New C1.Win.C1Ribbon.RibbonGroup(_mainResources.GetString(StringLookup.Decode(24923)))
-        rbgTemp.ID = StringLookup.Decode(24923)
-        rbgTemp.CanBeAddedToQat = False
-        nIndex = rbrTemp.Groups.Add(rbgTemp)
-
-        rbbtnTemp = New C1.Win.C1Ribbon.RibbonButton(_mainResources.GetString("RelayEventFour"), Nothing, Nothing)
-        rbbtnTemp.ID = "RelayEventFour"
-        rbbtnTemp.TextImageRelation = C1.Win.C1Ribbon.TextImageRelation.ImageAboveText
-        rbbtnTemp.CanBeAddedToQat = False
-        AddHandler rbbtnTemp.Click, AddressOf _compareView.RelayEventFour
-        i = rbgTemp.Items.Add(rbbtnTemp)
-
-        rbbtnTemp = New C1.Win.C1Ribbon.RibbonButton(_mainResources.GetString("RelayEventFive"), Nothing, Nothing)
-        rbbtnTemp.ID = "RelayEventFive"
-        rbbtnTemp.TextImageRelation = C1.Win.C1Ribbon.TextImageRelation.ImageAboveText
-        rbbtnTemp.CanBeAddedToQat = False
-        AddHandler rbbtnTemp.Click, AddressOf _compareView.RelayEventFive
-        i = rbgTemp.Items.Add(rbbtnTemp)
-
-        rbbtnTemp = New C1.Win.C1Ribbon.RibbonButton(_mainResources.GetString("RelayEventSix"), Nothing, Nothing)
-        rbbtnTemp.ID = "RelayEventSix"
-        rbbtnTemp.TextImageRelation = C1.Win.C1Ribbon.TextImageRelation.ImageAboveText
-        rbbtnTemp.CanBeAddedToQat = False
-        AddHandler rbbtnTemp.Click, AddressOf _compareView.RelayEventSix
-        i = rbgTemp.Items.Add(rbbtnTemp)
-
-        rbbtnTemp = New C1.Win.C1Ribbon.RibbonButton(_mainResources.GetString("RelayEventSeven"), Nothing, Nothing)
-        rbbtnTemp.ID = "RelayEventSeven"
-        rbbtnTemp.TextImageRelation = C1.Win.C1Ribbon.TextImageRelation.ImageAboveText
-        rbbtnTemp.CanBeAddedToQat = False
-        AddHandler rbbtnTemp.Click, AddressOf _compareView.RelayEventSeven
-        i = rbgTemp.Items.Add(rbbtnTemp)
-
-        rbbtnTemp = New C1.Win.C1Ribbon.RibbonButton(_mainResources.GetString("RelayEventEight"), Nothing, Nothing)
-        rbbtnTemp.ID = "RelayEventEight"
-        rbbtnTemp.TextImageRelation = C1.Win.C1Ribbon.TextImageRelation.ImageAboveText
-        rbbtnTemp.CanBeAddedToQat = False
-        AddHandler rbbtnTemp.Click, AddressOf _compareView.RelayEventEight
-        i = rbgTemp.Items.Add(rbbtnTemp)
+        rbgTemp = AddCompareGroup(rbrTemp, 24923)
+        AddCompareButton(rbgTemp, "RelayEventFour", AddressOf _compareView.RelayEventFour)
+        AddCompareButton(rbgTemp, "RelayEventFive", AddressOf _compareView.RelayEventFive)
+        AddCompareButton(rbgTemp, "RelayEventSix", AddressOf _compareView.RelayEventSix)
+        AddCompareButton(rbgTemp, "RelayEventSeven", AddressOf _compareView.RelayEventSeven)
+        AddCompareButton(rbgTemp, "RelayEventEight", AddressOf _compareView.RelayEventEight)
 
         ' The shared groups, in the order BuildSupportTab adds them; each view sets their state
         ' when it is shown.
-        nIndex = rbrTemp.Groups.Add(_firstGroup)
+        rbrTemp.Groups.Add(_firstGroup)
         rbrTemp.Groups.Add(_primaryGroup)
-        nIndex = rbrTemp.Groups.Add(_quinaryGroup)
-        nIndex = rbrTemp.Groups.Add(_fourthGroup)
+        rbrTemp.Groups.Add(_quinaryGroup)
+        rbrTemp.Groups.Add(_fourthGroup)
         rbrTemp.Groups.Add(_fifthGroup)
 
         'Results Group: the key columns of the results grid
-        rbgTemp = New C1.Win.C1Ribbon.RibbonGroup(_mainResources.GetString(StringLookup.Decode(25009)))
-        rbgTemp.ID = StringLookup.Decode(25009)
+        rbgTemp = AddCompareGroup(rbrTemp, 25009)
+        For Each toggleId In {32877, 32958}
+            Dim tgbTemp As New C1.Win.C1Ribbon.RibbonToggleButton(Nothing)
+            tgbTemp.ID = StringLookup.Decode(toggleId)
+            tgbTemp.Text = _mainResources.GetString(StringLookup.Decode(toggleId))
+            tgbTemp.TextImageRelation = C1.Win.C1Ribbon.TextImageRelation.ImageAboveText
+            tgbTemp.CanBeAddedToQat = False
+            AddHandler tgbTemp.Click, AddressOf DispatchToggleClick
+            tgbTemp.Pressed = False
+            rbgTemp.Items.Add(tgbTemp)
+        Next
+    End Sub
+
+    Private Function AddCompareGroup(ByVal tab As C1.Win.C1Ribbon.RibbonTab, ByVal groupId As Integer) As C1.Win.C1Ribbon.RibbonGroup
+        Dim rbgTemp As New C1.Win.C1Ribbon.RibbonGroup(_mainResources.GetString(StringLookup.Decode(groupId)))
+        rbgTemp.ID = StringLookup.Decode(groupId)
         rbgTemp.CanBeAddedToQat = False
-        nIndex = rbrTemp.Groups.Add(rbgTemp)
+        tab.Groups.Add(rbgTemp)
+        Return rbgTemp
+    End Function
 
-        tgbTemp = New C1.Win.C1Ribbon.RibbonToggleButton(Nothing)
-        tgbTemp.ID = StringLookup.Decode(32877)
-        tgbTemp.Text = _mainResources.GetString(StringLookup.Decode(32877))
-        tgbTemp.TextImageRelation = C1.Win.C1Ribbon.TextImageRelation.ImageAboveText
-        tgbTemp.CanBeAddedToQat = False
-        AddHandler tgbTemp.Click, AddressOf DispatchToggleClick
-        tgbTemp.Pressed = False
-        i = rbgTemp.Items.Add(tgbTemp)
-
-        tgbTemp = New C1.Win.C1Ribbon.RibbonToggleButton(Nothing)
-        tgbTemp.ID = StringLookup.Decode(32958)
-        tgbTemp.Text = _mainResources.GetString(StringLookup.Decode(32958))
-        tgbTemp.TextImageRelation = C1.Win.C1Ribbon.TextImageRelation.ImageAboveText
-        tgbTemp.CanBeAddedToQat = False
-        AddHandler tgbTemp.Click, AddressOf DispatchToggleClick
-        tgbTemp.Pressed = False
-        i = rbgTemp.Items.Add(tgbTemp)
+    ' A command button whose ID, and caption key, is the name of the compare view's handler.
+    Private Sub AddCompareButton(ByVal group As C1.Win.C1Ribbon.RibbonGroup, ByVal id As String, ByVal handler As EventHandler)
+        Dim rbbtnTemp As New C1.Win.C1Ribbon.RibbonButton(_mainResources.GetString(id), Nothing, Nothing)
+        rbbtnTemp.ID = id
+        rbbtnTemp.TextImageRelation = C1.Win.C1Ribbon.TextImageRelation.ImageAboveText
+        rbbtnTemp.CanBeAddedToQat = False
+        AddHandler rbbtnTemp.Click, handler
+        group.Items.Add(rbbtnTemp)
     End Sub
 
 End Class
