@@ -62,8 +62,6 @@ Public Class CompareWizardTests
     ' Step 1 or 2: the user fills the MySQL fields of the step's connection editor, saves the
     ' source and selects the table in its tree; the rows load into the step's grid. The editor
     ' of the wizard's tabs (External mode) has no Save button, so its click handler is called.
-    ' As in DataExplorerTests, the "ColumnSchema" table that the load's LoadColumnSchemas reads
-    ' (no provider fills one) is supplied after connecting.
     Private Shared Function OpenTable(data As ucData, table As String) As List(Of String)
         Dim ed = data.DataSourcesControl
         Return Ui.Boxes(Sub()
@@ -75,10 +73,6 @@ Public Class CompareWizardTests
                             Dim save = ed.ActionToolStrip.Items(StringLookup.GetString(72534))
                             If save IsNot Nothing Then save.PerformClick() Else Ui.Call_(ed, "OnSaveClick", Nothing, EventArgs.Empty)
                             Application.DoEvents()
-                            Dim schema = CType(Ui.Field(data, "_dataSet"), DataSet).Tables.Add("ColumnSchema")
-                            For Each name In {StringLookup.GetResString(54796), StringLookup.GetResString(54769), "TABLE_NAME", "COLUMN_NAME"}
-                                schema.Columns.Add(name)
-                            Next
                             data.NavigationTree.SelectedNode = FindNode(data.NavigationTree.Nodes, table)
                             Ui.Pump(Function() data.IsLoaded AndAlso data.DataGrid.DataSource IsNot Nothing)
                         End Sub)
@@ -467,7 +461,7 @@ Public Class CompareWizardTests
                         Ui.Boxes(Sub() Ui.Click(main.MainRibbon, StringLookup.GetString(26614)))
                         Application.DoEvents()
                         Dim label = Ui.AllControls(main.TopicBar).OfType(Of LinkLabel)().First(Function(l) l.Text = Path.GetFileNameWithoutExtension(file))
-                        Ui.Boxes(Sub() Ui.Call_(label, "OnLinkClicked", New LinkLabelLinkClickedEventArgs(label.Links(0))))
+                        Assert.Empty(Ui.Boxes(Sub() Ui.Call_(label, "OnLinkClicked", New LinkLabelLinkClickedEventArgs(label.Links(0)))))
                     End Sub,
                     Sub()
                         Ui.Boxes(Sub() Ui.Click(main.MainRibbon, StringLookup.GetString(26614)))

@@ -33,15 +33,9 @@ Public Class DataExplorerTests
                         End Sub)
     End Function
 
-    ' Connects the test database through the editor's Save button. LoadColumnSchemas, which the
-    ' load runs, reads a "ColumnSchema" table whose schema and catalogue columns it names by the
-    ' hidden strings 54796 and 54769; no provider fills such a table, so it is supplied here.
+    ' Connects the test database through the editor's Save button.
     Private Sub Connect()
         Assert.Empty(MySql(72534))
-        Dim schema = CType(Ui.Field(_data, "_dataSet"), DataSet).Tables.Add("ColumnSchema")
-        For Each name In {StringLookup.GetResString(54796), StringLookup.GetResString(54769), "TABLE_NAME", "COLUMN_NAME"}
-            schema.Columns.Add(name)
-        Next
     End Sub
 
     Private Function Node(match As Func(Of TreeNode, Boolean), Optional nodes As TreeNodeCollection = Nothing) As TreeNode
@@ -247,8 +241,8 @@ Public Class DataExplorerTests
         Assert.Equal({"Ann", "Bob", "Cid", "Dee", "Eve"}, Column("name"))
     End Sub
 
-    ' In manual-load mode (ribbon toggle) selecting a table shows the Load button instead of
-    ' loading; Load loads the table.
+    ' In manual-load mode (ribbon toggle) selecting a table, or Load now on the ribbon, shows the
+    ' Load button instead of loading; Load loads the table.
     <Fact>
     Public Sub ManualLoad_LoadsOnlyWhenLoadIsClicked()
         Connect()
@@ -259,6 +253,12 @@ Public Class DataExplorerTests
         Assert.Equal(LBL_LOADALL, _data.ActionButton.Tag)
         Assert.Empty(Click(_data.ActionButton))
         Assert.Equal({"Ann", "Bobby", "Cid", "Eve", "Fay"}, Column("name"))
+        Assert.True(_data.DataGrid.Visible)
+        Assert.Empty(Ui.Boxes(Sub() Ui.Click(_main.MainRibbon, StringLookup.GetString(29048))))
+        Assert.False(_data.DataGrid.Visible)
+        Assert.True(_data.ActionButton.Visible)
+        Assert.Empty(Click(_data.ActionButton))
+        Assert.True(_data.DataGrid.Visible)
     End Sub
 
     ' A schema collection node opens the collection in the grid.
@@ -351,6 +351,7 @@ Public Class DataExplorerTests
 
     Private Sub OpenSqlEditor()
         Connect()
+        Assert.Empty(Pick(TableNode("customers")))
         Assert.Empty(Pick(Node(Function(n) TypeOf n.Tag Is CSQLEditor)))
         Assert.True(_data.SearchBox.Visible)
     End Sub

@@ -13,10 +13,7 @@ Public Class GridToolsTests
         Connect()
     End Sub
 
-    ' Connects the test database through the connection editor's Save button. LoadColumnSchemas,
-    ' which every table load runs, reads a "ColumnSchema" table whose schema and catalogue columns
-    ' it names by the hidden strings 54796 and 54769; no provider fills such a table, so it is
-    ' supplied here, with the customers table's columns.
+    ' Connects the test database through the connection editor's Save button.
     Private Sub Connect()
         Dim editor = _data.DataSourcesControl
         Assert.Empty(Ui.Boxes(Sub()
@@ -27,13 +24,6 @@ Public Class GridToolsTests
                                   editor.KeyTextBox.Text = "selvirix"
                                   editor.ActionToolStrip.Items(Compare.StringLookup.GetString(72534)).PerformClick()
                               End Sub))
-        Dim schema = CType(Ui.Field(_data, "_dataSet"), DataSet).Tables.Add("ColumnSchema")
-        For Each name In {StringLookup.GetResString(54796), StringLookup.GetResString(54769), "TABLE_NAME", "COLUMN_NAME"}
-            schema.Columns.Add(name)
-        Next
-        For Each column In {"id", "name", "city", "joined", "amount"}
-            schema.Rows.Add("selvirix_test", "def", "customers", column)
-        Next
     End Sub
 
     Private ReadOnly Property Grid As C1FlexGrid
@@ -424,6 +414,10 @@ Public Class GridToolsTests
         Assert.Empty(Ui.Boxes(Sub() doubled.Checked = True))
         Assert.Equal({"21.00", "40.00", "10.50", "199.98", "0.00"}, Shown("doubled"))
         Assert.Contains(_data.Settings.Expressions.Single(Function(t) t.Table = "customers").Expressions, Function(x) x.Name = "doubled" AndAlso x.Active)
+        ' Reopened, the table comes back with its calculated column.
+        Open("customers_b")
+        Open()
+        Assert.Equal({"21.00", "40.00", "10.50", "199.98", "0.00"}, Shown("doubled"))
 
         ' The function and column menus paste into the expression.
         Dim label = AddExpression("label", "String", "")

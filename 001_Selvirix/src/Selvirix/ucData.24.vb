@@ -86,7 +86,7 @@ Partial Public Class ucData
 
     End Function
     ''' <summary>
-    ''' Removes layouts whose table is no longer listed in the ADOTABLES table of _dataSet.
+    ''' Removes layouts whose table is no longer listed in the Tables collection of _dataSet.
     ''' Parameter layouts are always removed. Layouts of any other type are kept.
     ''' </summary>
     Private Sub PruneLayouts()
@@ -109,7 +109,7 @@ Partial Public Class ucData
 
                         ' ADODB sources match on schema and table only (columns 1 and 2), so the
                         ' catalog is ignored here.
-                        Dim oResultSet = From oRow As DataRow In _dataSet.Tables("ADOTABLES")
+                        Dim oResultSet = From oRow As DataRow In _dataSet.Tables("Tables")
                                          Select SchemaName = CStr(oRow.Item(1)), TableName = CStr(oRow.Item(2))
                                          Where SchemaName = sCurrentSchema And TableName = sCurrentTable
 
@@ -128,7 +128,7 @@ Partial Public Class ucData
                         sCurrentTable = _dataSettings.Layouts(aiLayout).Table
 
                         ' Other connection types also require the catalog in column 0 to match.
-                        Dim oOLEDBResultSet = From oRow As DataRow In _dataSet.Tables("ADOTABLES")
+                        Dim oOLEDBResultSet = From oRow As DataRow In _dataSet.Tables("Tables")
                                               Select CatalogName = CStr(oRow.Item(0)), SchemaName = CStr(oRow.Item(1)), TableName = CStr(oRow.Item(2))
                                               Where CatalogName = sCurrentCatalog And SchemaName = sCurrentSchema And TableName = sCurrentTable
 

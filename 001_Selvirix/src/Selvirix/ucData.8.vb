@@ -31,6 +31,17 @@ Partial Public Class ucData
 
         '[MINE/YOUR]
         If _dataSet IsNot Nothing Then
+            ' LoadColumnSchemas reads the source's column list as "ColumnSchema", its catalogue and
+            ' schema columns (the collection's first two) under the names held in these two fields;
+            ' PruneMissingExpressions reads the table list under the name 2310.
+            Dim columnSchema As DataTable = _dataSet.Tables(CSTDATACOLUMN_NAME).Copy()
+            columnSchema.TableName = "ColumnSchema"
+            columnSchema.Columns(0).ColumnName = _catalogColumn
+            columnSchema.Columns(1).ColumnName = _columnKeyName
+            _dataSet.Tables.Add(columnSchema)
+            Dim tableList As DataTable = _dataSet.Tables("Tables").Copy()
+            tableList.TableName = Compare.StringLookup.GetString(2310)
+            _dataSet.Tables.Add(tableList)
             Dim dtSource As DataTable
             dtSource = TALBETOR.DataUtils.GetSchemaCollection("MetaDataCollections", _dataSettings.DataSource)
             nodeAux = ndData.Nodes.Add("MINE/YOUR", FormResources.MainResources.GetString("lblMineYour"), "folder", "database")
