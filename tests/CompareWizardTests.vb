@@ -60,8 +60,8 @@ Public Class CompareWizardTests
     End Function
 
     ' Step 1 or 2: the user fills the MySQL fields of the step's connection editor, saves the
-    ' source and selects the table in its tree; the rows load into the step's grid. The editor
-    ' of the wizard's tabs (External mode) has no Save button, so its click handler is called.
+    ' source with the editor's Save button and selects the table in its tree; the rows load into
+    ' the step's grid.
     Private Shared Function OpenTable(data As ucData, table As String) As List(Of String)
         Dim ed = data.DataSourcesControl
         Return Ui.Boxes(Sub()
@@ -70,8 +70,7 @@ Public Class CompareWizardTests
                             ed.DatabaseTextBox2.Text = "selvirix_test"
                             ed.DatabaseTextBox.Text = "selvirix"
                             ed.KeyTextBox.Text = "selvirix"
-                            Dim save = ed.ActionToolStrip.Items(StringLookup.GetString(72534))
-                            If save IsNot Nothing Then save.PerformClick() Else Ui.Call_(ed, "OnSaveClick", Nothing, EventArgs.Empty)
+                            ed.ActionToolStrip.Items(StringLookup.GetString(72534)).PerformClick()
                             Application.DoEvents()
                             data.NavigationTree.SelectedNode = FindNode(data.NavigationTree.Nodes, table)
                             Ui.Pump(Function() data.IsLoaded AndAlso data.DataGrid.DataSource IsNot Nothing)
@@ -323,6 +322,21 @@ Public Class CompareWizardTests
             Assert.Equal({"4/Source1/Dee"}, GridRows(w, Source1OnlyNode))
             Assert.Equal({"6/Source2/Fay"}, GridRows(w, Source2OnlyNode))
             Assert.Equal({"2/Source1/Bob", "2/Source2/Bobby"}, GridRows(w, UnequalNode))
+
+            ' Every node of the tree, selected once: a folder shows nothing, a category its rows
+            ' (an unequal key has a row from each source).
+            Dim res = w.CompareResults
+            Dim shown As New List(Of String)
+            Dim pending As New Queue(Of TreeNode)(res.ResultTree.Nodes.Cast(Of TreeNode)())
+            While pending.Count > 0
+                Dim n = pending.Dequeue()
+                Assert.Empty(Ui.Boxes(Sub() res.ResultTree.SelectedNode = n))
+                shown.Add(n.Text & "=" & If(res.ResultGrid.Visible, CStr(res.ResultGrid.Rows.Count - res.ResultGrid.Rows.Fixed), "-"))
+                For Each c As TreeNode In n.Nodes
+                    pending.Enqueue(c)
+                Next
+            End While
+            Assert.Equal({"strColumnList=-", "strResults=7", "strNotMatched=-", "strNotMatched=-", "strSource1OnlyTotal=-", "strEqual=7", "strEqual (3)=3", "strSource1Only (1)=1", "strSource2Only (1)=1", "strUnequal (1)=2", "strSource1Total customers (5)=5", "strSource2Total customers_b (5)=5"}, shown)
         Finally
             main.Dispose()
         End Try
@@ -453,7 +467,7 @@ Public Class CompareWizardTests
             Assert.Equal(Path.GetFileNameWithoutExtension(file), main.TopicBar.Pages(1).Links(0).Text)
             ' Ctrl+S saves again under the title without asking.
             IO.File.Delete(file)
-            Assert.Empty(Ui.Boxes(Sub() Ui.Click(main.MainRibbon, StringLookup.GetString(27080))))
+            Assert.Empty(Ui.Boxes(Sub() Ui.Call_(main, "OnKeyDown", New KeyEventArgs(Keys.Control Or Keys.S))))
             Assert.True(IO.File.Exists(file))
 
             For Each reopen As Action In {

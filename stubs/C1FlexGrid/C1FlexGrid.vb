@@ -117,7 +117,8 @@ Namespace C1.Win.C1FlexGrid
 #Region "Binding"
 
         ' A DataTable (shown through its DefaultView), a DataView, another C1FlexGrid (its cells
-        ' are copied) or Nothing. The getter returns the object that was set.
+        ' are copied) or Nothing; a DataView without a table, like Nothing, shows no data. The
+        ' getter returns the object that was set.
         Public Property DataSource As Object
             Get
                 Return _dataSource
@@ -129,7 +130,7 @@ Namespace C1.Win.C1FlexGrid
                 _dataSource = value
                 If TypeOf value Is C1FlexGrid Then
                     CopyFrom(DirectCast(value, C1FlexGrid))
-                ElseIf TypeOf value Is DataView OrElse TypeOf value Is DataTable Then
+                ElseIf TypeOf value Is DataTable OrElse (TypeOf value Is DataView AndAlso CType(value, DataView).Table IsNot Nothing) Then
                     _view = If(TryCast(value, DataView), DirectCast(value, DataTable).DefaultView)
                     AddHandler _view.ListChanged, AddressOf OnListChanged
                     If AutoGenerateColumns Then

@@ -15,6 +15,7 @@ Namespace C1.Win.C1Ribbon
         Private ReadOnly _tips As New ToolTip()
         Private _selected As RibbonTab
         Private _dirty As Boolean
+        Private _form As Form
 
         Public Event SelectedTabChanged As EventHandler
 
@@ -64,8 +65,36 @@ Namespace C1.Win.C1Ribbon
 
         Protected Overrides Sub OnHandleCreated(e As EventArgs)
             MyBase.OnHandleCreated(e)
+            Dim form = FindForm()
+            If form IsNot Nothing AndAlso form IsNot _form Then
+                If _form IsNot Nothing Then RemoveHandler _form.KeyDown, AddressOf FormKeyDown
+                _form = form
+                form.KeyPreview = True
+                AddHandler form.KeyDown, AddressOf FormKeyDown
+            End If
             If _dirty Then Rebuild()
         End Sub
+
+        ' A key press on the ribbon's form (which previews its controls' keys) that matches an
+        ' enabled item's ShortcutKeys clicks that item.
+        Private Sub FormKeyDown(sender As Object, e As KeyEventArgs)
+            If e.KeyData = Keys.None Then Return
+            Dim item = FindShortcut(ApplicationMenu.LeftPaneItems.Concat(ApplicationMenu.BottomPaneItems).Concat(Tabs.SelectMany(Function(t) t.Groups)), e.KeyData)
+            If item Is Nothing Then Return
+            e.Handled = True
+            item.PerformClick()
+        End Sub
+
+        Private Shared Function FindShortcut(items As IEnumerable(Of RibbonItem), keys As Keys) As RibbonItem
+            For Each x In items
+                If x.ShortcutKeys = keys AndAlso x.Enabled Then Return x
+                If x.SubItems IsNot Nothing Then
+                    Dim inner = FindShortcut(x.SubItems, keys)
+                    If inner IsNot Nothing Then Return inner
+                End If
+            Next
+            Return Nothing
+        End Function
 
         Private Sub Rebuild()
             If IsDisposed OrElse Not _dirty Then Return

@@ -190,20 +190,18 @@ Partial Class ucDataSources
     Private Sub BuildToolStrip()
         Dim button As System.Windows.Forms.ToolStripButton
         With ActionToolStrip
-            ' Mode 0 is the only mode that gets a save button and its trailing separator; validate
-            ' and reset are always added.
-            If _dataSourceMode = 0 Then
-                button = New System.Windows.Forms.ToolStripButton(FormResources.MainResources.GetString(Compare.StringLookup.GetString(72534)), FormResources.ImageResources.imgStd16.Images(Compare.StringLookup.GetString(3530)), AddressOf OnSaveClick)
-                ' Each button's Name is set to its resource key, so the button can be found by
-                ' that key in Items.
-                button.Name = Compare.StringLookup.GetString(72534)
-                button.ToolTipText = FormResources.MainResources.GetString(Compare.StringLookup.GetString(72534))
-                ' Save shows text as well as its image; the other two buttons show only their
-                ' images.
-                button.DisplayStyle = System.Windows.Forms.ToolStripItemDisplayStyle.ImageAndText
-                .Items.Add(button)
-                .Items.Add(New System.Windows.Forms.ToolStripSeparator())
-            End If
+            ' Save, validate and reset are added in every mode: the explorer's tabs and the compare
+            ' wizard's steps both connect their source with Save.
+            button = New System.Windows.Forms.ToolStripButton(FormResources.MainResources.GetString(Compare.StringLookup.GetString(72534)), FormResources.ImageResources.imgStd16.Images(Compare.StringLookup.GetString(3530)), AddressOf OnSaveClick)
+            ' Each button's Name is set to its resource key, so the button can be found by
+            ' that key in Items.
+            button.Name = Compare.StringLookup.GetString(72534)
+            button.ToolTipText = FormResources.MainResources.GetString(Compare.StringLookup.GetString(72534))
+            ' Save shows text as well as its image; the other two buttons show only their
+            ' images.
+            button.DisplayStyle = System.Windows.Forms.ToolStripItemDisplayStyle.ImageAndText
+            .Items.Add(button)
+            .Items.Add(New System.Windows.Forms.ToolStripSeparator())
             button = New System.Windows.Forms.ToolStripButton(FormResources.MainResources.GetString(Compare.StringLookup.GetString(72549)), FormResources.ImageResources.imgStd16.Images(Compare.StringLookup.GetString(3231)), AddressOf OnValidateClick)
             button.Name = Compare.StringLookup.GetString(72549)
             button.ToolTipText = FormResources.MainResources.GetString(Compare.StringLookup.GetString(72549))
