@@ -21,13 +21,11 @@ Public Class CompareWizardTests
         Return Nothing
     End Function
 
-    ' The main window behind the check, shown. (Ui.StartBehindCheck does not yet run the new
-    ' builder step BuildCompareTab that FormLoad runs; it is run here when the tab is missing.)
+    ' The main window behind the check, shown.
     Private Shared Function StartMain() As frmMain
         Dim main As frmMain = Nothing
         Ui.Boxes(Sub()
                      main = Ui.StartBehindCheck()
-                     If main.MainRibbon.Tabs(StringLookup.GetString(24818)) Is Nothing Then Ui.Call_(main, "BuildCompareTab")
                      main.Show()
                      Application.DoEvents()
                  End Sub)
@@ -63,14 +61,8 @@ Public Class CompareWizardTests
     ' source with the editor's Save button and selects the table in its tree; the rows load into
     ' the step's grid.
     Private Shared Function OpenTable(data As ucData, table As String) As List(Of String)
-        Dim ed = data.DataSourcesControl
         Return Ui.Boxes(Sub()
-                            ed.DataSourceList.SelectedItem = ed.DataSourceList.Items.Cast(Of ucDataSources.DataSourceItem).First(Function(i) i.DataSourceType = DataSourceTypeEnum.MySQL)
-                            ed.UserTextBox.Text = "127.0.0.1"
-                            ed.DatabaseTextBox2.Text = "selvirix_test"
-                            ed.DatabaseTextBox.Text = "selvirix"
-                            ed.KeyTextBox.Text = "selvirix"
-                            ed.ActionToolStrip.Items(StringLookup.GetString(72534)).PerformClick()
+                            Ui.FillMySql(data.DataSourcesControl)
                             Application.DoEvents()
                             data.NavigationTree.SelectedNode = FindNode(data.NavigationTree.Nodes, table)
                             Ui.Pump(Function() data.IsLoaded AndAlso data.DataGrid.DataSource IsNot Nothing)

@@ -23,14 +23,7 @@ Public Class DataExplorerTests
 
     ' Fills the MySQL fields (server, database, user, password) and clicks the editor's button.
     Private Function MySql(button As Integer, Optional server As String = "127.0.0.1", Optional database As String = "selvirix_test", Optional password As String = "selvirix") As List(Of String)
-        Return Ui.Boxes(Sub()
-                            ChooseType(DataSourceTypeEnum.MySQL)
-                            Editor.UserTextBox.Text = server
-                            Editor.DatabaseTextBox2.Text = database
-                            Editor.DatabaseTextBox.Text = "selvirix"
-                            Editor.KeyTextBox.Text = password
-                            EditorButton(button)
-                        End Sub)
+        Return Ui.Boxes(Sub() Ui.FillMySql(Editor, button, server, database, password))
     End Function
 
     ' Connects the test database through the editor's Save button.
@@ -170,19 +163,22 @@ Public Class DataExplorerTests
         Assert.Empty(Editor.SqlDatabaseComboBox.Items)
     End Sub
 
-    ' Browse opens the file dialog for the source type; the chosen file goes into the file box.
+    ' Browse opens the file dialog for the source type; the chosen file goes into the file box,
+    ' for a text source the chosen file's folder.
     <Fact>
     Public Sub Browse_PutsTheChosenFileInTheFileBox()
-        ChooseType(DataSourceTypeEnum.Access)
-        Dim title As String = Nothing
-        Dim seen = Ui.Answer(Sub() Editor.SaveButton.PerformClick(),
-                             Sub(f)
-                                 title = f.Text
-                                 PickFile(f, "/data/sales.mdb")
-                             End Sub)
-        Assert.Equal({"dialog: DialogForm"}, seen)
-        Assert.Equal("FileOpen_Token1", title)
-        Assert.Equal("/data/sales.mdb", Editor.FileNameBox.Text)
+        For Each kind In {(DataSourceTypeEnum.Access, "FileOpen_Token1", "/data/files/sales.mdb"), (DataSourceTypeEnum.Text, "FileOpen_Token5", "/data/files")}
+            ChooseType(kind.Item1)
+            Dim title As String = Nothing
+            Dim seen = Ui.Answer(Sub() Editor.SaveButton.PerformClick(),
+                                 Sub(f)
+                                     title = f.Text
+                                     PickFile(f, "/data/files/sales.mdb")
+                                 End Sub)
+            Assert.Equal({"dialog: DialogForm"}, seen)
+            Assert.Equal(kind.Item2, title)
+            Assert.Equal(kind.Item3, Editor.FileNameBox.Text)
+        Next
     End Sub
 
     ' The remembered file and Oracle database lists fill their boxes when the box gets focus.

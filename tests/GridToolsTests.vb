@@ -15,15 +15,7 @@ Public Class GridToolsTests
 
     ' Connects the test database through the connection editor's Save button.
     Private Sub Connect()
-        Dim editor = _data.DataSourcesControl
-        Assert.Empty(Ui.Boxes(Sub()
-                                  editor.DataSourceList.SelectedItem = editor.DataSourceList.Items.Cast(Of ucDataSources.DataSourceItem)().First(Function(i) i.DataSourceType = DataSourceTypeEnum.MySQL)
-                                  editor.UserTextBox.Text = "127.0.0.1"
-                                  editor.DatabaseTextBox2.Text = "selvirix_test"
-                                  editor.DatabaseTextBox.Text = "selvirix"
-                                  editor.KeyTextBox.Text = "selvirix"
-                                  editor.ActionToolStrip.Items(Compare.StringLookup.GetString(72534)).PerformClick()
-                              End Sub))
+        Assert.Empty(Ui.Boxes(Sub() Ui.FillMySql(_data.DataSourcesControl)))
     End Sub
 
     Private ReadOnly Property Grid As C1FlexGrid

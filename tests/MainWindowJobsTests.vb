@@ -81,16 +81,13 @@ Public Class MainWindowJobsTests
         Ui.Call_(label, "OnLinkClicked", New LinkLabelLinkClickedEventArgs(label.Links(0)))
     End Sub
 
-    ' A data source the test database answers, kept as the settings of a data tab.
-    Private Shared Function Source(name As String) As DataSettings
-        Return New DataSettings() With {.Name = name, .DataSource = DatabaseTests.MySqlSource()}
+    ' Opens a new data tab from the application menu and connects the test database in it with
+    ' the editor's Save button, under this name of its server; returns the source's name.
+    Private Shared Function Connect(main As frmMain, server As String) As String
+        Click(main, 26697)
+        Assert.Empty(Ui.Boxes(Sub() Ui.FillMySql(SelectedData(main).DataSourcesControl, server:=server)))
+        Return "selvirix@" & server & "/selvirix_test"
     End Function
-
-    ' The connected source of a data tab reaches the main window as the tab's UpdateData event.
-    Private Shared Sub Connect(data As ucData, settings As DataSettings)
-        data.Settings = settings
-        CType(Ui.Field(data, "_profileChangedHandler"), [Delegate]).DynamicInvoke(settings)
-    End Sub
 
     ' Types a file name into a file dialog and clicks its Open button.
     Private Shared Sub ChooseFile(f As Form, fileName As String)
@@ -257,38 +254,33 @@ Public Class MainWindowJobsTests
     <Fact>
     Public Sub RecentDataSources_AConnectedSourceIsListedSavedOnCloseAndOpensInANewTabAtTheNextStart()
         Dim main = Start()
-        Click(main, 26697)
-        Ui.Boxes(Sub() Connect(SelectedData(main), Source("customers db")))
-        Assert.Equal({"customers db"}, Links(main, 0))
+        Dim name = Connect(main, "127.0.0.1")
+        Assert.Equal({name}, Links(main, 0))
         Assert.Empty(Ui.Boxes(Sub() main.Close()))
         Assert.True(File.Exists(RecentsFile(main)))
 
         Dim again = Start()
-        Assert.Equal({"customers db"}, Links(again, 0))
+        Assert.Equal({name}, Links(again, 0))
         Assert.Equal(0, Explorer(again).DataTabControl.TabPages.Count)
         Ui.Boxes(Sub() ClickLink(again, 0, 0))
         Assert.Equal(StringLookup.GetString(28682), again.MainRibbon.SelectedTab.ID)
         Assert.Equal(1, Explorer(again).DataTabControl.TabPages.Count)
-        Assert.Equal("customers db", Explorer(again).DataTabControl.SelectedTab.Text)
+        Assert.Equal(name, Explorer(again).DataTabControl.SelectedTab.Text)
         Assert.Contains("selvirix_test", SelectedData(again).Settings.DataSource.ConnectString)
-        Assert.Equal({"customers db"}, Links(again, 0))
+        Assert.Equal({name}, Links(again, 0))
     End Sub
 
     <Fact>
     Public Sub RecentDataSources_WithTheRemoveTogglePressedALinkClickRemovesTheSource()
         Dim main = Start()
-        Click(main, 26697)
-        Ui.Boxes(Sub()
-                     Connect(SelectedData(main), Source("first"))
-                     Connect(SelectedData(main), Source("second"))
-                 End Sub)
-        Assert.Equal({"second", "first"}, Links(main, 0))
+        Dim first = Connect(main, "127.0.0.1"), second = Connect(main, "localhost")
+        Assert.Equal({second, first}, Links(main, 0))
         Ui.Boxes(Sub() Ui.Call_(HomeItem(main, 28282, 28499), "PerformClick"))
         Assert.True(CType(HomeItem(main, 28282, 28499), RibbonToggleButton).Pressed)
         Dim boxes = Ui.AnswerYes(Sub() ClickLink(main, 0, 0))
         Assert.Contains(boxes, Function(b) b.StartsWith("msgConfirmMainFormText"))
-        Assert.Equal({"first"}, Settings(main).MainForm.RecentDataSources.Select(Function(d) d.Name))
-        Assert.Equal({"first"}, Links(main, 0))
+        Assert.Equal({first}, Settings(main).MainForm.RecentDataSources.Select(Function(d) d.Name))
+        Assert.Equal({first}, Links(main, 0))
         Ui.AnswerYes(Sub() ClickLink(main, 0, 0))
         Assert.Empty(Settings(main).MainForm.RecentDataSources)
         Assert.Null(main.TopicBar.Pages(0).Links.Single().Tag)
@@ -299,18 +291,14 @@ Public Class MainWindowJobsTests
         Dim main = Start()
         Assert.Empty(Settings(main).MainForm.RecentDataSources)
         Assert.Null(main.TopicBar.Pages(0).Links.Single().Tag)
-        Click(main, 26697)
-        Ui.Boxes(Sub()
-                     Connect(SelectedData(main), Source("first"))
-                     Connect(SelectedData(main), Source("second"))
-                 End Sub)
+        Dim first = Connect(main, "127.0.0.1"), second = Connect(main, "localhost")
         Dim spn = Path.Combine(_folder, "sources.SPN")
         main.SaveRecentDataSources(spn)
 
         Dim other = Start()
         Dim boxes = Ui.Answer(Sub() Ui.Call_(HomeItem(other, 28282, 28319), "PerformClick"), Sub(f) ChooseFile(f, spn))
         Assert.Equal({"dialog: DialogForm"}, boxes)
-        Assert.Equal({"second", "first"}, Links(other, 0))
+        Assert.Equal({second, first}, Links(other, 0))
 
         Dim wrong = Path.Combine(_folder, "wrong.SPN")
         File.WriteAllText(wrong, "not a list of data sources")
@@ -320,7 +308,7 @@ Public Class MainWindowJobsTests
                           End Sub)
         Assert.Contains(boxes, Function(b) b.StartsWith("NewDataSourceText"))
         Assert.Contains(boxes, Function(b) b.StartsWith("FileNewError"))
-        Assert.Equal({"second", "first"}, Links(other, 0))
+        Assert.Equal({second, first}, Links(other, 0))
     End Sub
 
     <Fact>
@@ -347,13 +335,8 @@ Public Class MainWindowJobsTests
     <Fact>
     Public Sub Options_ThreePagesResetAPageResetAll_TheWindowAppliesAndSavesWhatTheDialogSets()
         Dim main = Start()
-        Click(main, 26697)
-        Ui.Boxes(Sub()
-                     For Each name In {"a", "b", "c"}
-                         Connect(SelectedData(main), Source(name))
-                     Next
-                     Ui.Call_(main, "AddRecentCompare", Path.Combine(_folder, "orders.xml"))
-                 End Sub)
+        Dim names = {"127.0.0.1", "localhost", "127.1"}.Select(Function(server) Connect(main, server)).ToArray()
+        Ui.Boxes(Sub() Ui.Call_(main, "AddRecentCompare", Path.Combine(_folder, "orders.xml")))
         Dim s = Settings(main)
         s.Data.AccessList.Add("/data/old.mdb")
         Dim compareBefore = s.Compare
@@ -404,7 +387,7 @@ Public Class MainWindowJobsTests
         ' The window applies what the dialog set: theme, the lower limit, the cleared lists.
         Assert.Equal(VisualStyle.Office2007Blue, main.MainRibbon.VisualStyle)
         Assert.Equal(C1.Win.C1Command.VisualStyle.Office2007Blue, main.TopicBar.VisualStyle)
-        Assert.Equal({"c", "b"}, Links(main, 0))
+        Assert.Equal({names(2), names(1)}, Links(main, 0))
         Assert.Null(main.TopicBar.Pages(1).Links.Single().Tag)
         Assert.Empty(s.Data.AccessList)
         Assert.False(s.MainForm.ClearRecentCompares OrElse s.Data.ClearDBLists)
@@ -413,7 +396,7 @@ Public Class MainWindowJobsTests
         Dim again = Start()
         Assert.Equal(VisualStyle.Office2007Blue, again.MainRibbon.VisualStyle)
         Assert.Equal(2, Settings(again).MainForm.MaxRecentDataSources)
-        Assert.Equal({"c", "b"}, Links(again, 0))
+        Assert.Equal({names(2), names(1)}, Links(again, 0))
         Assert.Empty(Settings(again).MainForm.RecentCompares)
     End Sub
 
@@ -485,10 +468,7 @@ Public Class MainWindowJobsTests
         Dim evaluation = Ui.MainWindow()
         _windows.Add(evaluation)
         Ui.SetField(evaluation, "_licenseState", LicenseStateEnum.Evaluation)
-        Ui.SetField(evaluation, "_isStartupRunning", True)
-        For Each stepName In {"InitializeLayout", "InitializeRibbon", "BuildRibbon", "InitializeApplicationMenu", "BuildRibbon2"}
-            Ui.Call_(evaluation, stepName)
-        Next
+        Ui.Boxes(Sub() Ui.Call_(evaluation, "CompleteStartup"))
         For Each item In {Ui.RibbonItem(evaluation.MainRibbon, StringLookup.GetString(27599)), HomeItem(evaluation, 28589, 28616)}
             WithoutOpener(Sub() boxes = Ui.Boxes(Sub() Ui.Call_(item, "PerformClick")))
             Assert.StartsWith("WebError", boxes.Single())

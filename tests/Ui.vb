@@ -28,29 +28,23 @@ Friend Module Ui
         target.GetType().GetField(name, BindingFlags.Instance Or BindingFlags.NonPublic Or BindingFlags.Public).SetValue(target, value)
     End Sub
 
-    ' Runs what frmMain's Load runs after the licence check, in the same order (the eight
-    ' Home-group look-ups of Load are left out: no builder creates those groups).
+    ' Creates the main window and runs what its Load runs once the licence check lets the start go on.
     Friend Function StartBehindCheck() As Selvirix.frmMain
         Dim main = MainWindow()
-        SetField(main, "_isStartupRunning", True)
-        For Each stepName In {"InitializeLayout", "InitializeRibbon", "BuildRibbon", "InitializeApplicationMenu", "BuildRibbon2", "BuildSupportTab", "BuildCompareTab", "InitializeTableSelectControls", "AddStatusBarLabels"}
-            Call_(main, stepName)
-        Next
-        SetField(main, "_initialized", False)
-        Call_(main, "RestoreWindowState")
-        Dim settings = Field(main, "_appSettings")
-        CType(Field(main, "_compareView"), Compare.CompareStepsControl).FormResources.ApplicatonSettings = settings
-        CType(Field(main, "_dataExplorer"), Selvirix.ucDataExplorer).FormResources.ApplicatonSettings = settings
-        main.Text = Application.ProductName
-        For Each item In {Selvirix.ActiveItemEnum.Compare, Selvirix.ActiveItemEnum.DataExplorer, Selvirix.ActiveItemEnum.Home}
-            Call_(main, "ShowActiveItem", item)
-        Next
-        main.LoadRecentDataSources(main.VersionText & StringLookup.GetString(24475) & GetType(Selvirix.frmMain).Assembly.GetCustomAttribute(Of AssemblyTitleAttribute)().Title & StringLookup.GetString(24478), False)
-        Call_(main, "RebuildRecentDataSourceLinks")
-        main.GettingStartedButton.SizeMode = Selvirix.ucInfoButton.SizeModeEnum.Large
-        SetField(main, "_isStartupRunning", False)
+        Call_(main, "CompleteStartup")
         Return main
     End Function
+
+    ' Chooses the MySQL kind in a connection editor, fills its fields (server, database, user,
+    ' password) for the test database and clicks the editor's button (Save, unless told).
+    Friend Sub FillMySql(editor As Selvirix.ucDataSources, Optional button As Integer = 72534, Optional server As String = "127.0.0.1", Optional database As String = "selvirix_test", Optional password As String = "selvirix")
+        editor.DataSourceList.SelectedItem = editor.DataSourceList.Items.Cast(Of Selvirix.ucDataSources.DataSourceItem)().First(Function(i) i.DataSourceType = DataSourceTypeEnum.MySQL)
+        editor.UserTextBox.Text = server
+        editor.DatabaseTextBox2.Text = database
+        editor.DatabaseTextBox.Text = "selvirix"
+        editor.KeyTextBox.Text = password
+        editor.ActionToolStrip.Items(Compare.StringLookup.GetString(button)).PerformClick()
+    End Sub
 
     ' Every ribbon item (application menu, tabs, groups and the items inside them) with this ID.
     Friend Function RibbonItem(ribbon As C1.Win.C1Ribbon.C1Ribbon, id As String) As C1.Win.C1Ribbon.RibbonItem

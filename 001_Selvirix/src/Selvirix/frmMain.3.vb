@@ -36,11 +36,23 @@ Partial Public Class frmMain
                     End
             End Select
 
-            ' Pending window messages are processed before the long UI build.
-            Application.DoEvents()
+            CompleteStartup()
+        Catch ex As Exception
+            AppGlobal.LastError = "Error: " & ex.ToString
+            Dim resp As DialogResult = MessageBox.Show(AppGlobal.ErrorFormat(_errorResources.GetString("ApplicationStartupError"), ex.Message, ""), Application.ProductName & vbCrLf & vbCrLf & _errorResources.GetString("LoadAppError1"), MessageBoxButtons.OK, MessageBoxIcon.Information)
+        End Try
+    End Sub
 
-            _isStartupRunning = True
+    ''' <summary>
+    ''' What Load runs once the licence check lets the start go on: the ribbon, the window state
+    ''' and settings, the three views, the recent data sources and the tile size.
+    ''' </summary>
+    Private Sub CompleteStartup()
+        ' Pending window messages are processed before the long UI build.
+        Application.DoEvents()
 
+        _isStartupRunning = True
+        Try
             ' The tab and group lookups by name further down depend on these builders having
             ' created them first.
             InitializeLayout()
@@ -72,15 +84,6 @@ Partial Public Class frmMain
             If _licenseState = LicenseStateEnum.Evaluation Then
                 Me.Text += "EvalText"
             End If
-            ' These groups stay disabled until data is opened.
-            Me.MainRibbon.Tabs(StringLookup.Decode(28182)).Groups("ProjectFunctions").Enabled = False
-            Me.MainRibbon.Tabs(StringLookup.Decode(28182)).Groups("FileFunctions").Enabled = False
-            Me.MainRibbon.Tabs(StringLookup.Decode(28182)).Groups("HistoryFunctions").Enabled = False
-            Me.MainRibbon.Tabs(StringLookup.Decode(28182)).Groups("Filter").Enabled = False
-            Me.MainRibbon.Tabs(StringLookup.Decode(28182)).Groups("Grouping").Enabled = False
-            Me.MainRibbon.Tabs(StringLookup.Decode(28182)).Groups("PageBreaksText").Enabled = False
-            Me.MainRibbon.Tabs(StringLookup.Decode(28182)).Groups("DataExport").Enabled = False
-            Me.MainRibbon.Tabs(StringLookup.Decode(28182)).Groups("SelectColumns").Enabled = False
             ' Each view is shown once in turn, ending on Home so that is the view the user sees.
             ShowActiveItem(ActiveItemEnum.Compare)
             ShowActiveItem(ActiveItemEnum.DataExplorer)
@@ -89,9 +92,6 @@ Partial Public Class frmMain
             Me.LoadRecentDataSources(Me.VersionText & StringLookup.GetString(24475) & My.Application.Info.Title & StringLookup.GetString(24478), False)
             RebuildRecentDataSourceLinks()
             GettingStartedButton.SizeMode = ucInfoButton.SizeModeEnum.Large
-        Catch ex As Exception
-            AppGlobal.LastError = "Error: " & ex.ToString
-            Dim resp As DialogResult = MessageBox.Show(AppGlobal.ErrorFormat(_errorResources.GetString("ApplicationStartupError"), ex.Message, ""), Application.ProductName & vbCrLf & vbCrLf & _errorResources.GetString("LoadAppError1"), MessageBoxButtons.OK, MessageBoxIcon.Information)
         Finally
             ' Reset in Finally, so the flag is True only while the load sequence runs, even when
             ' startup throws.

@@ -308,6 +308,8 @@ Partial Public Class ucData
             If nDataSource Is Nothing Then
                 If _displayNameChanged IsNot Nothing Then _displayNameChanged.Invoke("")
             Else
+                ' The tab's settings are named after the source: the recent-source link shows this name.
+                _dataSettings.Name = nDataSource.DisplayName
                 If _displayNameChanged IsNot Nothing Then _displayNameChanged.Invoke(nDataSource.DisplayName)
                 If _profileChangedHandler IsNot Nothing Then _profileChangedHandler.Invoke(_dataSettings)
                 UpdateSourceView(True)
