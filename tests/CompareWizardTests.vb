@@ -69,11 +69,11 @@ Public Class CompareWizardTests
                         End Sub)
     End Function
 
-    ' New comparison from the application menu, then Next, customers, Next, customers_b, Next:
-    ' the map step.
+    ' New comparison from the application menu (an unsaved one is not saved), then Next,
+    ' customers, Next, customers_b, Next: the map step.
     Private Shared Function ToMapStep(main As frmMain) As CompareStepsControl
         Dim w = Wizard(main)
-        Ui.Boxes(Sub() Ui.Click(main.MainRibbon, StringLookup.GetString(26614)))
+        Dialogs(DialogResult.No, Nothing, Sub() Ui.Click(main.MainRibbon, StringLookup.GetString(26614)))
         Ui.Boxes(Sub() w.ExportButton.PerformClick())
         OpenTable(w.LeftData, "customers")
         Ui.Boxes(Sub() w.ExportButton.PerformClick())
@@ -329,6 +329,12 @@ Public Class CompareWizardTests
                 Next
             End While
             Assert.Equal({"strColumnList=-", "strResults=7", "strNotMatched=-", "strNotMatched=-", "strSource1OnlyTotal=-", "strEqual=7", "strEqual (3)=3", "strSource1Only (1)=1", "strSource2Only (1)=1", "strUnequal (1)=2", "strSource1Total customers (5)=5", "strSource2Total customers_b (5)=5"}, shown)
+
+            ' A second compare in the same window: the map step's role cell sets its key again.
+            w = ToMapStep(main)
+            RunToResults(main, w)
+            Assert.Equal(CompareStepsEnum.ViewResults, w.ActiveStep)
+            Assert.Equal(counts, ResultNode(w, EqualNode).Parent.Nodes.Cast(Of TreeNode)().Select(Function(n) n.Text).ToList())
         Finally
             main.Dispose()
         End Try
