@@ -435,6 +435,13 @@ Public Class GridToolsTests
                                   Assert.Equal({"doubled"}, _data.ExpressionTree.Nodes.Cast(Of TreeNode)().Select(Function(n) n.Text).ToArray())
                               End Sub))
 
+        ' Another table picked, then the list cleared, each with an entry of two selected.
+        AddExpression("tripled", "Decimal", "amount * 3")
+        _data.ExpressionTree.SelectedNode = _data.ExpressionTree.Nodes(0)
+        Open("customers_b")
+        Open()
+        Assert.Equal(2, _data.ExpressionTree.Nodes.Count)
+        _data.ExpressionTree.SelectedNode = _data.ExpressionTree.Nodes(0)
         ' Clear empties this table's list; reset empties the lists of every table.
         Assert.Single(Ui.AnswerYes(Sub() ExpressionTools(2).PerformClick()))
         Assert.DoesNotContain("doubled", VisibleColumns())

@@ -23,11 +23,11 @@ Partial Public Class ucData
                         node.Checked = False
                     End If
                 Next
-                _currentExpression = Nothing
                 ' This empties only the current table's expression list; ResetExpressionsClick
                 ' clears the expressions of every table instead.
                 _tableExpressions.Expressions.Clear()
                 ExpressionTree.Nodes.Clear()
+                _currentExpression = Nothing
                 ExpressionTree.CheckBoxes = False
                 ExpressionTree.ImageList = FormResources.ImageResources.imgTreeView
                 ExpressionTree.ShowNodeToolTips = True

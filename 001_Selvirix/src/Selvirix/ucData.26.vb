@@ -34,8 +34,8 @@ Partial Public Class ucData
         Try
             ' Everything is cleared and disabled first, so an error part way through leaves no
             ' stale expression editable.
-            _currentExpression = Nothing
             ExpressionTree.Nodes.Clear()
+            _currentExpression = Nothing
 
             TypeComboBox.SelectedItem = Nothing
             ExpressionNameTextBox.Text = ""
