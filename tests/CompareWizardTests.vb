@@ -101,7 +101,7 @@ Public Class CompareWizardTests
         Ui.AnswerYes(Sub() Ui.Click(main.MainRibbon, "RelayEventOne"))
         ClickRole(w, 0)
         Ui.Boxes(Sub() w.ExportButton.PerformClick())
-        Ui.Boxes(Sub() w.CompareResults.btnGetDabasetA.PerformClick())
+        Assert.Empty(Ui.Boxes(Sub() w.CompareResults.btnGetDabasetA.PerformClick()))
         Ui.Boxes(Sub() w.CloseButton.PerformClick())
     End Sub
 
@@ -484,7 +484,7 @@ Public Class CompareWizardTests
                 Assert.Equal(CompareStepsEnum.CompareData, w.ActiveStep)
                 Assert.Equal(ItemStateEnum.Opened, w.ItemState)
                 Assert.Equal(map, MapRows(w))
-                Ui.Boxes(Sub() w.CompareResults.btnGetDabasetA.PerformClick())
+                Assert.Empty(Ui.Boxes(Sub() w.CompareResults.btnGetDabasetA.PerformClick()))
                 Ui.Boxes(Sub() w.CloseButton.PerformClick())
                 Assert.Equal(bars, ChartBars(w))
                 Assert.Equal({"2/Source1/Bob", "2/Source2/Bobby"}, GridRows(w, UnequalNode))

@@ -256,10 +256,12 @@ Partial Public Class ucCompareResults
     Private Sub HandleLoad2(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnGetDabasetA.Click
         Try
             ' A compare starts only when the step is unlocked and the document reports it is
-            ' ready. The tree is cleared before the compare starts.
+            ' ready. The tree is cleared, its selection first (under Mono a clear selects the
+            ' next node, of results that may be gone), before the compare starts.
             If Not Me.Document.IsStepLocked Then
                 If Me.Document.CheckReadyToCompare(True) Then
                     Me._canCompare = False
+                    Me.ResultTree.SelectedNode = Nothing
                     Me.ResultTree.Nodes.Clear()
                     Me.Document.RunComparison(True)
                 End If
