@@ -109,6 +109,12 @@ Public Class CompareWizardTests
         Return w.CompareResults.ResultTree.Nodes(StringLookup.GetString(49024)).Nodes(StringLookup.GetString(43431)).Nodes(key)
     End Function
 
+    ' The category nodes of the compare results (the folder of the unequal node), each text with
+    ' its count.
+    Private Shared Function Categories(w As CompareStepsControl) As List(Of String)
+        Return ResultNode(w, UnequalNode).Parent.Nodes.Cast(Of TreeNode)().Select(Function(n) n.Text).ToList()
+    End Function
+
     ' Selects a category in the results tree and reads the grid: key/source/name of each row.
     Private Shared Function GridRows(w As CompareStepsControl, key As String) As List(Of String)
         Dim res = w.CompareResults
@@ -304,7 +310,7 @@ Public Class CompareWizardTests
             Assert.Contains("UI_Compare_All_Compare_All_Complete", w.CompareResults.LogBox.Text)
             Assert.Equal(100, w.CompareResults.OverallProgress.Value)
 
-            Dim counts = ResultNode(w, EqualNode).Parent.Nodes.Cast(Of TreeNode)().Select(Function(n) n.Text).ToList()
+            Dim counts = Categories(w)
             Assert.Equal({"strEqual", "strEqual (3)", "strSource1Only (1)", "strSource2Only (1)", "strUnequal (1)"}, counts)
             Assert.True(w.CompareResults.ResultChart.Visible)
             Assert.Equal({"Equal=3", "Source1Only=1", "Source2Only=1", "Unequal=1", "Error=0", "Source1Rows=5", "Source2Rows=5"}, ChartBars(w))
@@ -334,7 +340,7 @@ Public Class CompareWizardTests
             w = ToMapStep(main)
             RunToResults(main, w)
             Assert.Equal(CompareStepsEnum.ViewResults, w.ActiveStep)
-            Assert.Equal(counts, ResultNode(w, EqualNode).Parent.Nodes.Cast(Of TreeNode)().Select(Function(n) n.Text).ToList())
+            Assert.Equal(counts, Categories(w))
         Finally
             main.Dispose()
         End Try
@@ -368,7 +374,7 @@ Public Class CompareWizardTests
             Ui.Boxes(Sub() res.btnGetDabasetA.PerformClick())
             Ui.Boxes(Sub() w.CloseButton.PerformClick())
             Assert.Equal({-1, -1, 1, 1}, {res.Results.EqualCount, res.Results.Source2OnlyCount, res.Results.Source1OnlyCount, res.Results.UnequalCount})
-            Assert.Equal({"strEqual", "strSource1Only (1)", "strUnequal (1)"}, ResultNode(w, UnequalNode).Parent.Nodes.Cast(Of TreeNode)().Select(Function(n) n.Text))
+            Assert.Equal({"strEqual", "strSource1Only (1)", "strUnequal (1)"}, Categories(w))
         Finally
             main.Dispose()
         End Try

@@ -198,7 +198,7 @@ Namespace C1.Win.C1TrueDBGrid
 
         Private Sub Bind(view As DataView, holdFields As Boolean)
             HideDropDown()
-            If Not holdFields OrElse _cols.Count = 0 OrElse _view Is Nothing OrElse view Is Nothing OrElse view.Table Is Nothing OrElse
+            If Not holdFields OrElse view Is Nothing OrElse view.Table Is Nothing OrElse
                     Not view.Table.Columns.Cast(Of DataColumn).Select(Function(c) c.ColumnName).SequenceEqual(_cols.List.Select(Function(c) c.DataField)) Then
                 BuildColumns(view)
             End If
