@@ -309,6 +309,10 @@ Public Class CompareWizardTests
             Assert.Equal(CompareStepsEnum.ViewResults, w.ActiveStep)
             Assert.Contains("UI_Compare_All_Compare_All_Complete", w.CompareResults.LogBox.Text)
             Assert.Equal(100, w.CompareResults.OverallProgress.Value)
+            ' From the start page back to the report: the start page's content is hidden again.
+            Assert.Empty(Ui.Boxes(Sub() w.FirstStepButton.PerformClick()))
+            Assert.Empty(Ui.Boxes(Sub() w.CloseButton.PerformClick()))
+            Assert.False(w.ContentPanel.Visible)
 
             Dim counts = Categories(w)
             Assert.Equal({"strEqual", "strEqual (3)", "strSource1Only (1)", "strSource2Only (1)", "strUnequal (1)"}, counts)

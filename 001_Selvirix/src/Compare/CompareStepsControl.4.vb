@@ -272,6 +272,7 @@ Partial Friend Class CompareStepsControl
                     ' Summary likewise disables Back.
                     ExportButton.Enabled = False
 
+                    ContentPanel.Visible = False
                     DataPanel.Visible = False
                     LeftData.Visible = False
                     RightData.Visible = False
