@@ -40,6 +40,9 @@ Partial Friend Class CompareStepsControl2
     ''' </summary>
     Friend Editor As CompareStepsControl
 
+    ' Bold font shared by the MAPPED_YES key cells; rebuilt only when the cell font changes.
+    Private mBoldCellFont As Font
+
 #End Region
 
 #Region " Properties "
@@ -743,8 +746,10 @@ Partial Friend Class CompareStepsControl2
                 Select Case e.Column.DataColumn.DataField
                     Case CompareMap.DATACOL_KEY
                         If Me.MapGrid(e.Row, CompareMap.DATACOL_KEY).ToString = CompareMap.MAPPED_YES Then
-                            Dim newFont As Font = New Font(e.CellStyle.Font.Name, e.CellStyle.Font.Size, FontStyle.Bold)
-                            e.CellStyle.Font = newFont
+                            If mBoldCellFont Is Nothing OrElse mBoldCellFont.Name <> e.CellStyle.Font.Name OrElse mBoldCellFont.Size <> e.CellStyle.Font.Size Then
+                                mBoldCellFont = New Font(e.CellStyle.Font.Name, e.CellStyle.Font.Size, FontStyle.Bold)
+                            End If
+                            e.CellStyle.Font = mBoldCellFont
                             e.CellStyle.BackColor = System.Drawing.Color.LightGreen
                         End If
                     ' Yellow marks the same problems ComputeCompareStatus reports: a blank name,
