@@ -315,10 +315,10 @@ Namespace Selvirix
                 ' Font object.
                 sTableFontFamily = value.FontFamily.Name
                 dTableFontSize = value.Size
-                If value.FontFamily.IsStyleAvailable(FontStyle.Bold) Then iTableFontStyle = (value.Bold = True)
-                If value.FontFamily.IsStyleAvailable(FontStyle.Italic) Then iTableFontStyle = (iTableFontStyle Or (value.Italic = True))
-                If value.FontFamily.IsStyleAvailable(FontStyle.Underline) Then iTableFontStyle = (iTableFontStyle Or (value.Underline = True))
-                If value.FontFamily.IsStyleAvailable(FontStyle.Strikeout) Then iTableFontStyle = (iTableFontStyle Or (value.Strikeout = True))
+                If value.FontFamily.IsStyleAvailable(FontStyle.Bold) Then iTableFontStyle = CInt(If(value.Bold, FontStyle.Bold, FontStyle.Regular))
+                If value.FontFamily.IsStyleAvailable(FontStyle.Italic) Then iTableFontStyle = (iTableFontStyle Or CInt(If(value.Italic, FontStyle.Italic, FontStyle.Regular)))
+                If value.FontFamily.IsStyleAvailable(FontStyle.Underline) Then iTableFontStyle = (iTableFontStyle Or CInt(If(value.Underline, FontStyle.Underline, FontStyle.Regular)))
+                If value.FontFamily.IsStyleAvailable(FontStyle.Strikeout) Then iTableFontStyle = (iTableFontStyle Or CInt(If(value.Strikeout, FontStyle.Strikeout, FontStyle.Regular)))
             End Set
         End Property
 
