@@ -316,7 +316,8 @@ Public Class GridToolsTests
         Toggle(29929, True)
         Ui.Call_(Grid, "OnMouseDown", click)
         Assert.True(zoom.Visible)
-        Assert.True(zoom.Width > cell.Width AndAlso zoom.Bounds.Contains(New Point(cell.X + 2, cell.Y + 2)))
+        Assert.InRange(zoom.Width, CInt(cell.Width * 1.35) - 2, CInt(cell.Width * 1.35) + 2)
+        Assert.True(zoom.Bounds.Contains(New Point(cell.X + 2, cell.Y + 2)))
         Toggle(29929, False)
         Assert.False(zoom.Visible)
     End Sub

@@ -76,6 +76,7 @@ Public Class ZoomCell
         Dim style As C1.Win.C1FlexGrid.CellStyle = grid.GetCellStyleDisplay(r, c)
 
         'Create image of cell
+        If Image IsNot Nothing Then Image.Dispose()
         Image = New System.Drawing.Bitmap(rc.Width, rc.Height)
         Using g As Graphics = Graphics.FromImage(Image)
             Dim pt = rc.Location
@@ -87,7 +88,7 @@ Public Class ZoomCell
         End Using
 
         'enlarge the rectangle
-        rc.Inflate(CInt(rc.Width * (_ZoomPercentage - 1)), CInt(rc.Height * (_ZoomPercentage - 1)))
+        rc.Inflate(CInt(rc.Width * (_ZoomPercentage - 1) / 2), CInt(rc.Height * (_ZoomPercentage - 1) / 2))
 
         'show cell zoom
         Me.Bounds = rc
