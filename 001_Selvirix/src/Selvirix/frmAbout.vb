@@ -25,7 +25,7 @@ Public NotInheritable Class frmAbout
             Title = System.IO.Path.GetFileNameWithoutExtension(My.Application.Info.AssemblyName)
         End If
         ' Initialize all of the text displayed on the About Box.
-        Me.LabelProductName.Text = Me.Text
+        Me.LabelProductName.Text = My.Application.Info.ProductName
         Me.LabelVersion.Text = String.Format("Version {0}", My.Application.Info.Version.ToString)
         Me.LabelCopyright.Text = My.Application.Info.Copyright & ". " & Resources.MainResources.GetString("MainFormAllRightsReserved")
         Me.LabelCompanyName.Text = My.Application.Info.CompanyName
