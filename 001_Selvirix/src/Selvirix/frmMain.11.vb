@@ -38,10 +38,12 @@ Partial Public Class frmMain
                 co.Proxy.Credentials = System.Net.CredentialCache.DefaultCredentials
                 co.UseDefaultCredentials = True
             End If
-            Dim cn As Stream = co.OpenRead("http://updates.example/" & c)
-            Dim sReader As New StreamReader(cn)
-            Dim sVersion() As String = sReader.ReadToEnd().Split(";"c)
-            sReader.Close()
+            Dim sVersion() As String
+            Using cn As Stream = co.OpenRead("http://updates.example/" & c)
+                Using sReader As New StreamReader(cn)
+                    sVersion = sReader.ReadToEnd().Split(";"c)
+                End Using
+            End Using
             Dim nv As Version
             If sVersion.GetUpperBound(0) >= 0 Then
                 nv = New Version(sVersion(0))
@@ -69,12 +71,14 @@ Partial Public Class frmMain
                     Dim res As DialogResult = MessageBox.Show(_mainResources.GetString("GoodVersion"), _mainResources.GetString("NoUpdate"), MessageBoxButtons.OK, MessageBoxIcon.Information)
                 End If
             End If
-        Catch ex As HttpListenerException
+        Catch ex As WebException
             LastError = "CheckForUpdates error: " & ex.ToString
             Dim res As DialogResult = MessageBox.Show(ErrorFormat(_errorResources.GetString("ConnectionError") & ": Version Check", ex.Message, ""), Application.ProductName & " " & _errorResources.GetString("Error"), MessageBoxButtons.OK, MessageBoxIcon.Information)
         Catch ex As Exception
             LastError = "CheckForUpdates error: " & ex.ToString
             Dim res As DialogResult = MessageBox.Show(ErrorFormat(_errorResources.GetString("ConnectionError"), ex.Message, ""), Application.ProductName & " " & _errorResources.GetString("Error"), MessageBoxButtons.OK, MessageBoxIcon.Information)
+        Finally
+            co.Dispose()
         End Try
 
     End Sub
