@@ -110,29 +110,30 @@ Partial Public Class frmMain
             ' This Static local lasts as long as the form instance, so later Save As dialogs are
             ' prefilled with the last name that saved.
             Static lastFileName As String = ""
-            Dim dlg As New SaveFileDialog()
+            Using dlg As New SaveFileDialog()
 
-            ' An empty list is reported and the dialog is never shown.
-            If _appSettings.MainForm.RecentDataSources.Count = 0 Then
-                MessageBox.Show(_mainResources.GetString(Compare.StringLookup.GetText(36250)), _mainResources.GetString(Compare.StringLookup.GetText(36295)), MessageBoxButtons.OK, MessageBoxIcon.Information)
-                Exit Sub
-            End If
+                ' An empty list is reported and the dialog is never shown.
+                If _appSettings.MainForm.RecentDataSources.Count = 0 Then
+                    MessageBox.Show(_mainResources.GetString(Compare.StringLookup.GetText(36250)), _mainResources.GetString(Compare.StringLookup.GetText(36295)), MessageBoxButtons.OK, MessageBoxIcon.Information)
+                    Exit Sub
+                End If
 
-            dlg.Filter = Compare.StringLookup.GetText(36079)
-            dlg.FilterIndex = 1
-            If lastFileName <> "" Then
-                ' Only the file name part is reused, not its folder.
-                dlg.FileName = System.IO.Path.GetFileName(lastFileName)
-            End If
-            dlg.RestoreDirectory = True
-            dlg.Title = _mainResources.GetString(Compare.StringLookup.GetText(36295))
+                dlg.Filter = Compare.StringLookup.GetText(36079)
+                dlg.FilterIndex = 1
+                If lastFileName <> "" Then
+                    ' Only the file name part is reused, not its folder.
+                    dlg.FileName = System.IO.Path.GetFileName(lastFileName)
+                End If
+                dlg.RestoreDirectory = True
+                dlg.Title = _mainResources.GetString(Compare.StringLookup.GetText(36295))
 
-            If dlg.ShowDialog() = DialogResult.OK Then
-                Me.SaveRecentDataSources(dlg.FileName)
-                ' This is reached only after SaveRecentDataSources returns, so a failed save keeps
-                ' the previous name.
-                lastFileName = dlg.FileName
-            End If
+                If dlg.ShowDialog() = DialogResult.OK Then
+                    Me.SaveRecentDataSources(dlg.FileName)
+                    ' This is reached only after SaveRecentDataSources returns, so a failed save keeps
+                    ' the previous name.
+                    lastFileName = dlg.FileName
+                End If
+            End Using
         Catch ex As Exception
             AppGlobal.LastError = Compare.StringLookup.GetText(36332) & ex.ToString
             MessageBox.Show(AppGlobal.ErrorFormat(_errorResources.GetString(Compare.StringLookup.GetText(36387)), ex.Message, ""), Application.ProductName & Compare.StringLookup.GetText(1967) & _errorResources.GetString(Compare.StringLookup.GetText(4793)), MessageBoxButtons.OK, MessageBoxIcon.Information)
