@@ -120,10 +120,10 @@ Partial Public Class frmMain
         If Not IO.File.Exists(filename) Then Exit Sub
 
         Dim recents As New List(Of TALBETOR.DataSettings)
-        Dim txr As New StreamReader(filename)
-        Dim ser As New XmlSerializer(recents.GetType)
-        recents = CType(ser.Deserialize(txr), List(Of TALBETOR.DataSettings))
-        txr.Close()
+        Using txr As New StreamReader(filename)
+            Dim ser As New XmlSerializer(recents.GetType)
+            recents = CType(ser.Deserialize(txr), List(Of TALBETOR.DataSettings))
+        End Using
 
         ' Clear empties the old list object itself, so any other reference to it sees an empty
         ' list.
