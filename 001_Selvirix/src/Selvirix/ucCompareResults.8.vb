@@ -22,6 +22,7 @@ Partial Public Class ucCompareResults
             .ChartGroups(0).ChartData.SeriesList.Clear()
             ' This undoes the hiding done by the no-data branch on an earlier build.
             ResultChart.ChartArea.Visible = True
+            .BackgroundImage = Nothing
             .ColorGeneration = C1.Win.C1Chart.ColorGeneration.ColorSchemePastel
 
             .ToolTip.Enabled = True
