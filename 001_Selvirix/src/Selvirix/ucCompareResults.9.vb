@@ -83,7 +83,7 @@ Partial Public Class ucCompareResults
 
             End Select
         Catch ex As Exception
-
+            System.Diagnostics.Trace.TraceError(ex.ToString())
         End Try
     End Sub
 
