@@ -51,7 +51,7 @@ Partial Public Class ucData
         For Each row In p_orderedDataTable
             'catalog level
             If p_include_catalog Then
-                If p_old_catalog <> row.TableCatalog Then
+                If p_catalog_tn Is Nothing OrElse p_old_catalog <> row.TableCatalog Then
 
                     If row.TableCatalog = "" Then
                         ' An empty catalog gets the "ZZZaDUMMY" key and the localized unassigned
@@ -69,6 +69,7 @@ Partial Public Class ucData
                     ' even when their names match those of the previous catalog.
                     p_old_schema = ""
                     p_old_type = ""
+                    p_schema_tn = Nothing
 
                 End If
             End If
@@ -113,7 +114,7 @@ Partial Public Class ucData
                         q_node_text = row.TableType.ToString
                 End Select
 
-                If p_old_type <> q_node_text Then
+                If p_datafield_tn Is Nothing OrElse p_datafield_tn.Parent IsNot p_schema_tn OrElse p_old_type <> q_node_text Then
                     ' The previous folder is dropped when it is empty. That happens when
                     ' ExcludeDataObject filtered out every object in it.
                     If p_datafield_tn IsNot Nothing Then
@@ -200,7 +201,7 @@ Partial Public Class ucData
             If p_schema_tn IsNot Nothing Then
 
                 ' Folders use the raw TableType with no label mapping.
-                If p_old_tabletype <> row.TableType Then
+                If p_datafield_tn Is Nothing OrElse p_datafield_tn.Parent IsNot p_schema_tn OrElse p_old_tabletype <> row.TableType Then
                     If p_datafield_tn IsNot Nothing Then
                         If p_datafield_tn.Nodes.Count = 0 Then
                             p_datafield_tn.Remove()
@@ -276,7 +277,7 @@ Partial Public Class ucData
 
             'table/view level
             If p_type_tn IsNot Nothing Then
-                If p_old_sourcetype <> row.TableType Then
+                If p_datafield_tn Is Nothing OrElse p_datafield_tn.Parent IsNot p_type_tn OrElse p_old_sourcetype <> row.TableType Then
                     If p_datafield_tn IsNot Nothing Then
                         If p_datafield_tn.Nodes.Count = 0 Then
                             p_datafield_tn.Remove()
