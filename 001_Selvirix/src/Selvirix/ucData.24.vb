@@ -110,7 +110,7 @@ Partial Public Class ucData
                         ' ADODB sources match on schema and table only (columns 1 and 2), so the
                         ' catalog is ignored here.
                         Dim oResultSet = From oRow As DataRow In _dataSet.Tables("Tables")
-                                         Select SchemaName = CStr(oRow.Item(1)), TableName = CStr(oRow.Item(2))
+                                         Select SchemaName = If(oRow.IsNull(1), "", CStr(oRow.Item(1))), TableName = If(oRow.IsNull(2), "", CStr(oRow.Item(2)))
                                          Where SchemaName = sCurrentSchema And TableName = sCurrentTable
 
                         If oResultSet.Count = 0 Then _dataSettings.Layouts.Remove(_dataSettings.Layouts(aiLayout))
@@ -129,7 +129,7 @@ Partial Public Class ucData
 
                         ' Other connection types also require the catalog in column 0 to match.
                         Dim oOLEDBResultSet = From oRow As DataRow In _dataSet.Tables("Tables")
-                                              Select CatalogName = CStr(oRow.Item(0)), SchemaName = CStr(oRow.Item(1)), TableName = CStr(oRow.Item(2))
+                                              Select CatalogName = If(oRow.IsNull(0), "", CStr(oRow.Item(0))), SchemaName = If(oRow.IsNull(1), "", CStr(oRow.Item(1))), TableName = If(oRow.IsNull(2), "", CStr(oRow.Item(2)))
                                               Where CatalogName = sCurrentCatalog And SchemaName = sCurrentSchema And TableName = sCurrentTable
 
                         If oOLEDBResultSet.Count = 0 Then _dataSettings.Layouts.Remove(_dataSettings.Layouts(aiLayout))
