@@ -376,7 +376,7 @@ Partial Public Class ucData
 
             d = MessageBox.Show(ErrorFormat(FormResources.ErrorResources.GetString("ERROR00011"), ex.Message, ""), Application.ProductName & ": " & FormResources.ErrorResources.GetString("Error"), MessageBoxButtons.OK, MessageBoxIcon.Information)
         Finally
-            If dataCol IsNot Nothing Then
+            If dataCol IsNot Nothing AndAlso dataCol.Table Is Nothing Then
                 dataCol.Dispose()
                 dataCol = Nothing
             End If
