@@ -416,8 +416,8 @@ Public Class GridToolsTests
         Dim label = AddExpression("label", "String", "")
         Assert.Empty(Ui.Boxes(Sub()
                                   CType(_data.ExpressionToolStrip.Items(1), ToolStripDropDownButton).DropDownItems.OfType(Of ToolStripComboBox)().Single().SelectedItem = "name"
-                                  CType(_data.ExpressionToolStrip.Items(5), ToolStripDropDownButton).DropDown.Items.Cast(Of ToolStripItem)().First(Function(i) i.Text = "Len()").PerformClick()
-                                  Assert.Equal("nameLen()", _data.ExpressionNameTextBox.Text)
+                                  CType(_data.ExpressionToolStrip.Items(5), ToolStripDropDownButton).DropDown.Items.Cast(Of ToolStripItem)().First(Function(i) i.Text = "Left()").PerformClick()
+                                  Assert.Equal("nameLeft()", _data.ExpressionNameTextBox.Text)
                                   _data.ExpressionNameTextBox.Text = "name + '!'"
                                   label.Checked = True
                                   Assert.Equal("Ann!", Shown("label")(0))

@@ -211,7 +211,7 @@ Partial Public Class ucData
         oMenu = New ToolStripDropDown()
         oMenuButton = New ToolStripDropDownButton()
         oMenuButton.Image = FormResources.ImageResources.imgStd16.Images("ExpressionMenuString")
-        oMenuButton.ToolTipText = "ExpressionMenuString"
+        oMenuButton.ToolTipText = FormResources.MainResources.GetString("ExpressionMenuString")
         oMenuButton.DropDownDirection = ToolStripDropDownDirection.BelowRight
         oMenuButton.ShowDropDownArrow = True
         oMenuButton.DropDown = oMenu
@@ -243,7 +243,7 @@ Partial Public Class ucData
         oMenu.Items.Add(oMenuItem)
         oMenuItem = New ToolStripButton()
         oMenuItem.Text = "Left()"
-        oMenuItem.Tag = "Chr()"
+        oMenuItem.Tag = "Left()"
         AddHandler oMenuItem.Click, AddressOf ExpressionMenuItem_Click
         oMenu.Items.Add(oMenuItem)
         oMenuItem = New ToolStripButton()
