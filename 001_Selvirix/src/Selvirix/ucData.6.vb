@@ -118,8 +118,6 @@ Partial Public Class ucData
     Friend Property FilteredTable As DataTable
         Get
             Dim dr As DataRow
-            Dim t As Type
-            Dim fi As System.Reflection.FieldInfo
             Dim al As List(Of Integer)
             Dim i As Integer
             Dim idx As Integer
@@ -129,19 +127,16 @@ Partial Public Class ucData
 
             If (Me._excludeHiddenRows = True) Then
                 al = New List(Of Integer)
-                t = GetType(DataRow)
                 '//remove invisible rows thru datarows as not sure if sort matchs rowindex of C1Flexgrid.rows
                 _dataTable = CType(Me.DataGrid.DataSource, DataTable).Copy() '//copy all rows
                 _dataTable.DefaultView.Sort = CType(Me.DataGrid.DataSource, DataTable).DefaultView.Sort '//translate to datarow.
-                ' Reads the non-public "_rowIndex" field of DataRow; its value minus one is used
-                ' as the row's position in the copy, which relies on Copy keeping the source row
-                ' order.
-                fi = t.GetField("_rowIndex", System.Reflection.BindingFlags.NonPublic Or System.Reflection.BindingFlags.Instance Or System.Reflection.BindingFlags.IgnoreCase)
+                ' The row's position in the source Rows collection is used as its position in the
+                ' copy, which relies on Copy keeping the source row order.
                 '//remove all invisible rows check backwards
                 For i = 1 To Me.DataGrid.Rows.Count - 1 '//start from 1 as I think it's the bindingsource that resets -1 value
                     If (Me.DataGrid.Rows(i).Visible = False) Then
                         dr = CType(Me.DataGrid.Rows(i).DataSource, DataRowView).Row
-                        al.Add(CInt(fi.GetValue(dr)) - 1)  '//row index starts from zero
+                        al.Add(CType(Me.DataGrid.DataSource, DataTable).Rows.IndexOf(dr))  '//row index starts from zero
                     End If
                 Next
                 If (al.Count > 0) Then
@@ -307,7 +302,7 @@ Partial Public Class ucData
                     ' In schema mode the placeholder node named msSchema also forces a rebuild, so
                     ' the tree is built once a source arrives even if the connection string
                     ' matches.
-                    If (Me._dataSettings.DataSource.ConnectString <> _findStatusText) Or (Me.NavigationTree.Nodes(0).Name = msSchema) Then
+                    If (Me._dataSettings.DataSource.ConnectString <> _findStatusText) OrElse (Me.NavigationTree.Nodes.Count = 0) OrElse (Me.NavigationTree.Nodes(0).Name = msSchema) Then
                         BuildSourceTree() '//as connect string changed update schemtreeview, last
                         _findStatusText = Me._dataSettings.DataSource.ConnectString
                     End If
