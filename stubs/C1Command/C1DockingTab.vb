@@ -29,6 +29,7 @@ Namespace C1.Win.C1Command
 
     Public Class TabPageCancelEventArgs
         Inherits CancelEventArgs
+        Public Property TabPage As C1DockingTabPage
     End Class
 
     Public Class C1DockingTabPage
@@ -162,7 +163,7 @@ Namespace C1.Win.C1Command
         ' one (Mono then leaves the next page hidden).
         Private Sub ClosePage(page As TabPage)
             MyBase.SelectedTab = page
-            Dim args As New TabPageCancelEventArgs()
+            Dim args As New TabPageCancelEventArgs() With {.TabPage = TryCast(page, C1DockingTabPage)}
             RaiseEvent TabPageClosing(Me, args)
             If args.Cancel Then Return
             Dim i = MyBase.TabPages.IndexOf(page)

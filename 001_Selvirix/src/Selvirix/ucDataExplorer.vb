@@ -154,7 +154,7 @@ Public Class ucDataExplorer
 
     ''' <summary>
     ''' The ribbon groups are looked up by string key. Renaming a group in the ribbon breaks this
-    ''' lookup by throwing, and the catch below then hides that throw.
+    ''' lookup by throwing, and the catch below passes that throw on to the caller.
     ''' </summary>
     Friend Sub UpdateRibbonState()
         Try
@@ -204,6 +204,7 @@ Public Class ucDataExplorer
                 UpdateRibbonToggles()
             End If
         Catch ex As Exception
+            Throw
         End Try
     End Sub
 
@@ -377,7 +378,7 @@ Public Class ucDataExplorer
                 DataTabControl.VisualStyle = C1.Win.C1Command.VisualStyle.Office2007Blue
                 DataTabControl.TabStyle = TabStyleEnum.Office2007
             Case C1.Win.C1Ribbon.VisualStyle.Office2007Silver
-                DataTabControl.VisualStyle = C1.Win.C1Command.VisualStyle.Office2010Silver
+                DataTabControl.VisualStyle = C1.Win.C1Command.VisualStyle.Office2007Silver
                 DataTabControl.TabStyle = TabStyleEnum.Office2007
             ' Windows7 has no tab-control equivalent here, so it uses Office2007Blue with
             ' Office2007 tabs.
@@ -706,12 +707,12 @@ Public Class ucDataExplorer
         End Try
     End Sub
     ''' <summary>
-    ''' Normalizes the selected tab's table before it closes. Errors are reported but e.Cancel is
+    ''' Normalizes the closing tab's table before it closes. Errors are reported but e.Cancel is
     ''' never set, so the tab still closes.
     ''' </summary>
     Private Sub DataTabControl_TabPageClosing(ByVal sender As Object, ByVal e As C1.Win.C1Command.TabPageCancelEventArgs) Handles DataTabControl.TabPageClosing
         Try
-            Dim ucData As ucData = CType(DataTabControl.SelectedTab.Controls(0), ucData)
+            Dim ucData As ucData = CType(e.TabPage.Controls(0), ucData)
             ucData.NormalizeSelectedTable()
             ucData = Nothing
         Catch ex As Exception
