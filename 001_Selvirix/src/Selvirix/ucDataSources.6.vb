@@ -109,9 +109,9 @@ Partial Public Class ucDataSources
             Case ConnectionTypeEnum.ODBC
                 With oDeliveryMethods
                     .Add(New NamedValue("ftp", "ID_ftp"))
-                    .Add(New NamedValue("UNC", "ID_https"))
-                    .Add(New NamedValue("Local", "ID_http"))
-                    .Add(New NamedValue("http", "ID_unc"))
+                    .Add(New NamedValue("UNC", "ID_unc"))
+                    .Add(New NamedValue("Local", "ID_local"))
+                    .Add(New NamedValue("http", "ID_http"))
 
                 End With
             Case Else
@@ -247,7 +247,7 @@ Partial Public Class ucDataSources
         Try
             Dim nWidth As Integer = FileNameBox.Width
             ' A 1x1 bitmap gives a Graphics object used only to measure text in the box's font.
-            Using g As Graphics = Graphics.FromImage(New Bitmap(1, 1))
+            Using bmp As New Bitmap(1, 1), g As Graphics = Graphics.FromImage(bmp)
 
                 For i As Integer = 0 To FileNameBox.Items.Count - 1
                     Dim s As SizeF = g.MeasureString(FileNameBox.Items(i).ToString, FileNameBox.Font)
