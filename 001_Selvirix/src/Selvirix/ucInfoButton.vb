@@ -218,10 +218,12 @@ Public Class ucInfoButton
                 newheight = m_normalHeight * m_largeimagefactor
                 DescriptionBox.Visible = True
                 Me.BackColor = m_largebackcolor
+                Me.BackgroundImage = m_largebackimage
                 ImageBox.Image = m_largeImage
             Else
                 newheight = m_normalHeight
                 DescriptionBox.Visible = False
+                Me.BackgroundImage = m_smallbackimage
             End If
             ' This exits before the Small branch below sets the small back color and image. Load
             ' sets the image itself for that reason.
@@ -266,7 +268,7 @@ Public Class ucInfoButton
             If DescriptionBox.Visible Then AdjustTextboxSize()
         Catch ex As Exception
             If m_sizemode = SizeModeEnum.Small Then
-                Me.Height = m_normalHeight * m_largeimagefactor
+                Me.Height = m_normalHeight
                 DescriptionBox.Visible = False
                 Me.BackColor = m_smallbackcolor
                 ImageBox.Image = m_smallImage
@@ -288,8 +290,8 @@ Public Class ucInfoButton
             For Each s As String In DescriptionBox.Lines
                 If s.Length > 0 Then
                     ' This estimates wrapped lines per paragraph. A 500 px line in a 205 px box
-                    ' gives 500 / 255, rounded up to 2.
-                    lines += Math.Ceiling(TextRenderer.MeasureText(s, DescriptionBox.Font).Width / (DescriptionBox.Width + 50))
+                    ' gives 500 / 205, rounded up to 3.
+                    lines += Math.Ceiling(TextRenderer.MeasureText(s, DescriptionBox.Font).Width / DescriptionBox.Width)
                 Else
                     lines += 1
                 End If
@@ -334,11 +336,13 @@ Public Class ucInfoButton
     Private Sub ucInfoButton_MouseHover_1(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.MouseHover, ImageBox.MouseHover, TitleLabel.MouseHover
         If m_sizemode = SizeModeEnum.Small Then
             Me.BackColor = m_highlightbackcolor
+            Me.BackgroundImage = m_highlightbackimage
         End If
     End Sub
     Private Sub ucInfoButton_MouseLeave(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.MouseLeave, ImageBox.MouseLeave, TitleLabel.MouseLeave
         If m_sizemode = SizeModeEnum.Small Then
             Me.BackColor = m_smallbackcolor
+            Me.BackgroundImage = m_smallbackimage
         End If
     End Sub
     Private Sub ucInfoButton_Resize(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Resize
@@ -381,11 +385,13 @@ Public Class ucInfoButton
     Private Sub ucInfoButton_GotFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.GotFocus
         If m_sizemode = SizeModeEnum.Small Then
             Me.BackColor = m_highlightbackcolor
+            Me.BackgroundImage = m_highlightbackimage
         End If
     End Sub
     Private Sub ucInfoButton_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.LostFocus
         If m_sizemode = SizeModeEnum.Small Then
             Me.BackColor = m_smallbackcolor
+            Me.BackgroundImage = m_smallbackimage
         End If
     End Sub
 
