@@ -208,7 +208,7 @@ Partial Public Class ucDataSources
                     Case ConnectionTypeEnum.OLE
                         Dim _SQL As CDataSourceSQL
                         _SQL = CType(oDataSource.DataSourceSettings, CDataSourceSQL)
-                        _ConnectionString.Append("Data Source=" & _SQL.Server & ";initial catalog=" & _SQL.Database & ";")
+                        _ConnectionString.Append("provider=SQLOLEDB;Data Source=" & _SQL.Server & ";initial catalog=" & _SQL.Database & ";")
                         If _SQL.UseNTLogin Then
                             _ConnectionString.Append("integrated security=SSPI;")
                         Else
