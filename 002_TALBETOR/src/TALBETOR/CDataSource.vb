@@ -429,7 +429,7 @@ Public Class CDataSource
             With oReturnValue
                 ' Each cast assumes the settings class matches the type, as the DataSourceType
                 ' setter creates it. An object of another class assigned through
-                ' DataSourceSettings throws InvalidCastException. Text and unlisted types keep the
+                ' DataSourceSettings throws InvalidCastException. Unlisted types keep the
                 ' same settings instance as the original.
                 Select Case .DataSourceType
                     Case DataSourceTypeEnum.Access
@@ -451,6 +451,8 @@ Public Class CDataSource
                     Case DataSourceTypeEnum.SQLServer
                         .DataSourceSettings = CType(oDataSourceSettings, CDataSourceSQL).Clone
                     Case DataSourceTypeEnum.XML
+                        .DataSourceSettings = CType(oDataSourceSettings, CDataSourceFile).Clone
+                    Case DataSourceTypeEnum.Text
                         .DataSourceSettings = CType(oDataSourceSettings, CDataSourceFile).Clone
                 End Select
                 ' The copy counts as unsaved whatever the original's state.
