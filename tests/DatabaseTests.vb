@@ -124,6 +124,11 @@ Public Class DatabaseTests
             editor.AddSQLToList()
         Next
         Assert.Equal({"SELECT 1", "SELECT 3"}, editor.SQLStatements.ToArray())
+        ' Bare line feeds in the history become CR LF.
+        editor.SQL = "SELECT 4" & vbLf & "FROM customers"
+        editor.AddSQLToList()
+        editor.UpdateLineFeeds()
+        Assert.Equal({"SELECT 3", "SELECT 4" & vbCrLf & "FROM customers"}, editor.SQLStatements.ToArray())
     End Sub
 
     Private Shared Function Column(ds As CDataSource, name As String, systemType As String, prefix As String) As CDataColumn

@@ -128,7 +128,7 @@ Public Class CSQLEditor
     ''' </summary>
     Public Sub UpdateLineFeeds()
         For i = 0 To lstSQLStatements.Count - 1
-            lstSQLStatements(i) = lstSQLStatements(i).Replace(vbLf, vbCrLf).Replace(Chr(10), vbCrLf)
+            lstSQLStatements(i) = lstSQLStatements(i).Replace(vbLf, vbCrLf)
         Next
     End Sub
 
