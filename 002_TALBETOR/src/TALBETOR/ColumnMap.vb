@@ -57,10 +57,20 @@ Namespace TALBETOR
 	End Function
 
 	Public Sub Remove(ByVal index As Integer)
-		Dictionary.Remove(index)
+		Dictionary.Remove(KeyAt(index))
 		bBeforeModified = True
 		bAfterModified = True
 	End Sub
+
+	' Index follows the Hashtable enumeration, the same order as the name arrays.
+	Private Function KeyAt(ByVal index As Integer) As Object
+		Dim position As Integer = 0
+		For Each key As Object In Dictionary.Keys
+			If position = index Then Return key
+			position = position + 1
+		Next
+		Throw New ArgumentOutOfRangeException("index")
+	End Function
 
 	Public Sub Remove(ByVal name As String)
 		Dictionary.Remove(name)
@@ -125,27 +135,30 @@ Namespace TALBETOR
 		End Get
 		Set(ByVal Value As MappedNames)
 			Dictionary.Item(name) = Value
+			bBeforeModified = True
+			bAfterModified = True
 		End Set
 	End Property
 
 	Public ReadOnly Property [Name](ByVal index As Integer) As String	'set is disallowed
 		Get
-			Dim item As MappedNames = Dictionary.Item("name")
+			Dim item As MappedNames = Dictionary.Item(KeyAt(index))
 			Return item.Name
 		End Get
 	End Property
 
 	Public Property BeforeColumnName(ByVal index As Integer) As String
 		Get
-			Dim item As MappedNames = Dictionary.Item(index)
+			Dim item As MappedNames = Dictionary.Item(KeyAt(index))
 			Return item.Before
 		End Get
 		Set(ByVal Value As String)
-			Dim item As MappedNames = Dictionary.Item(index)
+			Dim key As Object = KeyAt(index)
+			Dim item As MappedNames = Dictionary.Item(key)
 			item.Before = Value
 			' The edited entry is stored back because MappedNames is used as a value, as Add fills
 			' it without New.
-			Dictionary.Item(index) = item
+			Dictionary.Item(key) = item
 			' Only the Before cache is flagged, since the After names are untouched.
 			bBeforeModified = True
 		End Set
@@ -166,13 +179,14 @@ Namespace TALBETOR
 
 	Public Property AfterColumnName(ByVal index As Integer) As String
 		Get
-			Dim item As MappedNames = Dictionary.Item(index)
+			Dim item As MappedNames = Dictionary.Item(KeyAt(index))
 			Return item.After
 		End Get
 		Set(ByVal Value As String)
-			Dim item As MappedNames = Dictionary.Item(index)
+			Dim key As Object = KeyAt(index)
+			Dim item As MappedNames = Dictionary.Item(key)
 			item.After = Value
-			Dictionary.Item(index) = item
+			Dictionary.Item(key) = item
 			bAfterModified = True
 		End Set
 	End Property
