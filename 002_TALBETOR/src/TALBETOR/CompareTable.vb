@@ -8,10 +8,9 @@ Public Class CompareTables
     Inherits DictionaryBase
 
     ''' <summary>
-    ''' This field has no default. Tables added through the overloads below before KeySeparator is
-    ''' assigned receive Nothing, which replaces the "|" they were built with.
+    ''' This field defaults to "|", the same separator each new table is built with.
     ''' </summary>
-    Private sKeySeparator As String
+    Private sKeySeparator As String = "|"
 
     ''' <summary>
     ''' This overload stores the table as given and does not copy the collection's KeySeparator onto
@@ -38,8 +37,8 @@ Public Class CompareTables
                                   ByVal afterTableName As String, ByVal keyColumns As TALBETOR.ColumnMap, _
                                   ByVal compareColumns As TALBETOR.ColumnMap) As Int32
         ' The parameterless constructor first creates empty maps and sets "|" on them. The maps
-        ' passed in replace those maps, so they only pick up a separator if the value assigned
-        ' below differs from "|".
+        ' passed in replace those maps, so the table's separator and delimiter are written into
+        ' them directly below.
         Dim ctTable As New CompareTable
         ctTable.Name = name
         ctTable.Before = beforeTableName
@@ -47,6 +46,9 @@ Public Class CompareTables
         ctTable.KeyColumns = keyColumns
         ctTable.CompareColumns = compareColumns
         ctTable.KeySeparator = Me.KeySeparator
+        keyColumns.KeySeparator = ctTable.KeySeparator
+        keyColumns.ColumnStringDelimiter = ctTable.ColumnStringDelimiter
+        compareColumns.ColumnStringDelimiter = ctTable.ColumnStringDelimiter
         MyBase.Dictionary.Add(name, ctTable)
     End Function
     Public Overloads Function Add(ByVal name As String, ByVal keyColumns As TALBETOR.ColumnMap, _
@@ -58,6 +60,9 @@ Public Class CompareTables
         ctTable.KeyColumns = keyColumns
         ctTable.CompareColumns = compareColumns
         ctTable.KeySeparator = Me.KeySeparator
+        keyColumns.KeySeparator = ctTable.KeySeparator
+        keyColumns.ColumnStringDelimiter = ctTable.ColumnStringDelimiter
+        compareColumns.ColumnStringDelimiter = ctTable.ColumnStringDelimiter
         MyBase.Dictionary.Add(name, ctTable)
     End Function
 	
