@@ -100,32 +100,34 @@ Public Class DataUtils
                     dbProviderFactory = DbProviderFactories.GetFactory("System.Data.OleDb")
             End Select
             connection = dbProviderFactory.CreateConnection()
-            connection.ConnectionString = DataSource.ConnectString
-            connection.Open()
-            Select Case DataSource.DataSourceType
-                Case DataSourceTypeEnum.Access, _
-                     DataSourceTypeEnum.Excel, _
-                     DataSourceTypeEnum.Access97_2003, _
-                     DataSourceTypeEnum.Excel97_2003, _
-                     DataSourceTypeEnum.Text
-                    ' restrictions(3) declares four slots, indexes 0 to 3. For the OleDb Tables
-                    ' collection these are catalog, schema, table name and type. Only the type is
-                    ' set and the empty slots restrict nothing, so only TABLE rows come back.
-                    restrictions(3) = "TABLE"
-                    dataTable = connection.GetSchema("Tables", restrictions)
-                Case Else
-                    ' Every other source type gets the whole Tables collection. Depending on the
-                    ' provider, that can include views and system objects; ExcludeDataObject is
-                    ' the helper that hides known system names.
-                    dataTable = connection.GetSchema("Tables")
-            End Select
+            Using connection
+                connection.ConnectionString = DataSource.ConnectString
+                connection.Open()
+                Select Case DataSource.DataSourceType
+                    Case DataSourceTypeEnum.Access, _
+                         DataSourceTypeEnum.Excel, _
+                         DataSourceTypeEnum.Access97_2003, _
+                         DataSourceTypeEnum.Excel97_2003, _
+                         DataSourceTypeEnum.Text
+                        ' restrictions(3) declares four slots, indexes 0 to 3. For the OleDb Tables
+                        ' collection these are catalog, schema, table name and type. Only the type is
+                        ' set and the empty slots restrict nothing, so only TABLE rows come back.
+                        restrictions(3) = "TABLE"
+                        dataTable = connection.GetSchema("Tables", restrictions)
+                    Case Else
+                        ' Every other source type gets the whole Tables collection. Depending on the
+                        ' provider, that can include views and system objects; ExcludeDataObject is
+                        ' the helper that hides known system names.
+                        dataTable = connection.GetSchema("Tables")
+                End Select
 
-            For Each dataRow In dataTable.Rows
-                ' Each schema row must carry a TABLE_NAME column. The name is passed on exactly as
-                ' reported, without delimiters.
-                xTableList.Add(New CDataTable(dataRow.Item("TABLE_NAME").ToString, DataSource))
-            Next dataRow
-            Return xTableList
+                For Each dataRow In dataTable.Rows
+                    ' Each schema row must carry a TABLE_NAME column. The name is passed on exactly as
+                    ' reported, without delimiters.
+                    xTableList.Add(New CDataTable(dataRow.Item("TABLE_NAME").ToString, DataSource))
+                Next dataRow
+                Return xTableList
+            End Using
         Catch ex As Exception
             Throw New SystemException("GetSchemaTableList: " + ex.Message, ex)
         End Try
@@ -169,28 +171,30 @@ Public Class DataUtils
                     dbProviderFactory = DbProviderFactories.GetFactory("System.Data.OleDb")
             End Select
             connection = dbProviderFactory.CreateConnection()
-            connection.ConnectionString = DataSource.ConnectString
-            connection.Open()
-            ' GetSchema with no name returns the MetaDataCollections table; column 0 of each row
-            ' is a collection name.
-            ProviderTable = connection.GetSchema
+            Using connection
+                connection.ConnectionString = DataSource.ConnectString
+                connection.Open()
+                ' GetSchema with no name returns the MetaDataCollections table; column 0 of each row
+                ' is a collection name.
+                ProviderTable = connection.GetSchema
 
-            If ProviderTable Is Nothing Then Return Nothing
-            'If we got the schema table, try to get the schemas and
-            'add them to the DataSet.
-            If ProviderTable.Rows.Count <= 0 Then Return Nothing
-            For Each ProviderRow In ProviderTable.Rows
-                ' A collection that needs restrictions, or that the provider cannot serve, fails
-                ' here and is left out. The DataSet can therefore hold fewer tables than the
-                ' provider listed.
-                Try
-                    'Add the schema table to the DataSet
-                    dsSchemaCollections.Tables.Add(connection.GetSchema(ProviderRow.Item(0).ToString))
-                Catch ex As Exception
-                    'No Code Necessary. If this fails the user can still try something else.
-                End Try
-            Next
-            Return dsSchemaCollections
+                If ProviderTable Is Nothing Then Return Nothing
+                'If we got the schema table, try to get the schemas and
+                'add them to the DataSet.
+                If ProviderTable.Rows.Count <= 0 Then Return Nothing
+                For Each ProviderRow In ProviderTable.Rows
+                    ' A collection that needs restrictions, or that the provider cannot serve, fails
+                    ' here and is left out. The DataSet can therefore hold fewer tables than the
+                    ' provider listed.
+                    Try
+                        'Add the schema table to the DataSet
+                        dsSchemaCollections.Tables.Add(connection.GetSchema(ProviderRow.Item(0).ToString))
+                    Catch ex As Exception
+                        'No Code Necessary. If this fails the user can still try something else.
+                    End Try
+                Next
+                Return dsSchemaCollections
+            End Using
         Catch ex As Exception
             Throw New SystemException("GetAllSchemaCollections" + ex.Message, ex)
         End Try
@@ -231,26 +235,28 @@ Public Class DataUtils
                     dbProviderFactory = DbProviderFactories.GetFactory("System.Data.OleDb")
             End Select
             connection = dbProviderFactory.CreateConnection()
-            connection.ConnectionString = DataSource.ConnectString
-            connection.Open()
-            dsSchemaCollections.Tables.Add(connection.GetSchema("DataTypes"))
-            dsSchemaCollections.Tables.Add(connection.GetSchema("DataSourceInformation"))
-            dsSchemaCollections.Tables.Add(connection.GetSchema("Tables"))
-            dsSchemaCollections.Tables.Add(connection.GetSchema("Columns"))
-            dsSchemaCollections.Tables.Add(connection.GetSchema("Indexes"))
-            Select Case DataSource.ConnectionType
-                Case ConnectionTypeEnum.Oracle
-                    dsSchemaCollections.Tables.Add(connection.GetSchema("Views"))
-                Case ConnectionTypeEnum.MySQL
-                    dsSchemaCollections.Tables.Add(connection.GetSchema("Views"))
-                    dsSchemaCollections.Tables.Add(connection.GetSchema("ViewColumns"))
-                Case ConnectionTypeEnum.ODBC
-                    Select Case DataSource.DatabaseType
-                        Case DatabaseTypeEnum.MySQL
-                            dsSchemaCollections.Tables.Add(connection.GetSchema("Views"))
-                    End Select
-            End Select
-            Return dsSchemaCollections
+            Using connection
+                connection.ConnectionString = DataSource.ConnectString
+                connection.Open()
+                dsSchemaCollections.Tables.Add(connection.GetSchema("DataTypes"))
+                dsSchemaCollections.Tables.Add(connection.GetSchema("DataSourceInformation"))
+                dsSchemaCollections.Tables.Add(connection.GetSchema("Tables"))
+                dsSchemaCollections.Tables.Add(connection.GetSchema("Columns"))
+                dsSchemaCollections.Tables.Add(connection.GetSchema("Indexes"))
+                Select Case DataSource.ConnectionType
+                    Case ConnectionTypeEnum.Oracle
+                        dsSchemaCollections.Tables.Add(connection.GetSchema("Views"))
+                    Case ConnectionTypeEnum.MySQL
+                        dsSchemaCollections.Tables.Add(connection.GetSchema("Views"))
+                        dsSchemaCollections.Tables.Add(connection.GetSchema("ViewColumns"))
+                    Case ConnectionTypeEnum.ODBC
+                        Select Case DataSource.DatabaseType
+                            Case DatabaseTypeEnum.MySQL
+                                dsSchemaCollections.Tables.Add(connection.GetSchema("Views"))
+                        End Select
+                End Select
+                Return dsSchemaCollections
+            End Using
         Catch ex As Exception
             Throw New SystemException("GetBasicSchemaCollections" + ex.Message, ex)
         End Try
@@ -290,9 +296,11 @@ Public Class DataUtils
                     dbProviderFactory = DbProviderFactories.GetFactory("System.Data.OleDb")
             End Select
             connection = dbProviderFactory.CreateConnection()
-            connection.ConnectionString = DataSource.ConnectString
-            connection.Open()
-            Return connection.GetSchema(CollectionName)
+            Using connection
+                connection.ConnectionString = DataSource.ConnectString
+                connection.Open()
+                Return connection.GetSchema(CollectionName)
+            End Using
         Catch ex As Exception
             Throw New SystemException("GetSchemaCollection" + ex.Message, ex)
         End Try
@@ -334,22 +342,24 @@ Public Class DataUtils
                     dbProviderFactory = DbProviderFactories.GetFactory("System.Data.OleDb")
             End Select
             connection = dbProviderFactory.CreateConnection()
-            connection.ConnectionString = DataSource.ConnectString
-            connection.Open()
-            Select Case DataSource.DataSourceType
-                Case DataSourceTypeEnum.Access
-                    dataTable = connection.GetSchema("Views")
+            Using connection
+                connection.ConnectionString = DataSource.ConnectString
+                connection.Open()
+                Select Case DataSource.DataSourceType
+                    Case DataSourceTypeEnum.Access
+                        dataTable = connection.GetSchema("Views")
 
-                Case DataSourceTypeEnum.Access97_2003
-                    dataTable = connection.GetSchema("Views")
-                Case Else
-                    Return Nothing
-            End Select
+                    Case DataSourceTypeEnum.Access97_2003
+                        dataTable = connection.GetSchema("Views")
+                    Case Else
+                        Return Nothing
+                End Select
 
-            For Each dataRow In dataTable.Rows
-                xTableList.Add(New CDataTable(dataRow.Item("TABLE_NAME").ToString, DataSource))
-            Next dataRow
-            Return xTableList
+                For Each dataRow In dataTable.Rows
+                    xTableList.Add(New CDataTable(dataRow.Item("TABLE_NAME").ToString, DataSource))
+                Next dataRow
+                Return xTableList
+            End Using
         Catch ex As Exception
             Throw New SystemException("GetSchemaTableList: " + ex.Message, ex)
         End Try
@@ -1773,8 +1783,8 @@ Public Class DataUtils
                                                  Optional ByVal UseNTLogin As Boolean = True, _
                                                  Optional ByVal Username As String = "", _
                                                  Optional ByVal Password As String = "") As ArrayList
-        ' Connection errors surface while the databases are enumerated and reach the caller
-        ' unwrapped.
+        ' Connection errors surface while connecting or while the databases are enumerated and
+        ' reach the caller unwrapped.
         Dim xList As New ArrayList
         Dim srv As Microsoft.SqlServer.Management.Smo.Server
         ' "(local)" and an empty name connect to the default local instance with Windows
@@ -1794,6 +1804,7 @@ Public Class DataUtils
                         ssc.LoginSecure = False
                         ssc.Login = Username
                         ssc.Password = Password
+                        ssc.Connect()
                         srv = New Microsoft.SqlServer.Management.Smo.Server(ssc)
                         If ssc.IsOpen = False Then Return Nothing
                     Else
