@@ -80,30 +80,30 @@ Friend Module [Global]
 
     ' The result categories OnResultNodeSelected shows, each the category of the tree node that
     ' PopulateCompareTree builds for it.
-    Friend Const strSummary As String = ENUM_CDU_NODES.Columns
-    Friend Const strTable1 As String = ENUM_CDU_NODES.CompareResults
-    Friend Const strTable2 As String = ENUM_CDU_NODES.Equal
-    Friend Const strGrain As String = ENUM_GENERAL_NODES.Equal
-    Friend Const strCategories As String = ENUM_CDU_NODES.Source1Only
-    Friend Const strRevenue As String = ENUM_CDU_NODES.Source2Only
-    Friend Const strProduct As String = ENUM_CDU_NODES.Unequal
-    Friend ReadOnly strPriceList As String = ENUM_CDU_NODES.ErrorsAll
-    Friend Const strCustomer As String = ENUM_CDU_NODES.BothDuplicateKeys
-    Friend Const strSalesRep As String = ENUM_CDU_NODES.BothMissingKeys
-    Friend Const strVendor As String = ENUM_CDU_NODES.Source1DuplicateKeys
-    Friend Const strOrderStatus As String = ENUM_CDU_NODES.Source1MissingKeys
-    Friend Const strLocation As String = ENUM_CDU_NODES.Source1OneToMany
-    Friend Const strItem As String = ENUM_CDU_NODES.Source2DuplicateKeys
-    Friend Const strOrder As String = ENUM_CDU_NODES.Source2MissingKeys
-    Friend Const strSalesTrans As String = ENUM_CDU_NODES.Source2OneToMany
-    Friend Const strReceipts As String = ENUM_CDU_NODES.Source1Total
-    Friend Const strAdjustments As String = ENUM_CDU_NODES.Source2Total
-    Friend Const strRecon As String = ENUM_CDU_NODES.Folder
+    Friend Const CATEGORY_COLUMNS As String = ENUM_CDU_NODES.Columns
+    Friend Const CATEGORY_SUMMARY As String = ENUM_CDU_NODES.CompareResults
+    Friend Const CATEGORY_EQUAL As String = ENUM_CDU_NODES.Equal
+    Friend Const CATEGORY_EQUAL_COUNTED As String = ENUM_GENERAL_NODES.Equal
+    Friend Const CATEGORY_SOURCE1_ONLY As String = ENUM_CDU_NODES.Source1Only
+    Friend Const CATEGORY_SOURCE2_ONLY As String = ENUM_CDU_NODES.Source2Only
+    Friend Const CATEGORY_UNEQUAL As String = ENUM_CDU_NODES.Unequal
+    Friend ReadOnly CATEGORY_ERRORS_ALL As String = ENUM_CDU_NODES.ErrorsAll
+    Friend Const CATEGORY_BOTH_DUPLICATE_KEYS As String = ENUM_CDU_NODES.BothDuplicateKeys
+    Friend Const CATEGORY_BOTH_MISSING_KEYS As String = ENUM_CDU_NODES.BothMissingKeys
+    Friend Const CATEGORY_SOURCE1_DUPLICATE_KEYS As String = ENUM_CDU_NODES.Source1DuplicateKeys
+    Friend Const CATEGORY_SOURCE1_MISSING_KEYS As String = ENUM_CDU_NODES.Source1MissingKeys
+    Friend Const CATEGORY_SOURCE1_ONE_TO_MANY As String = ENUM_CDU_NODES.Source1OneToMany
+    Friend Const CATEGORY_SOURCE2_DUPLICATE_KEYS As String = ENUM_CDU_NODES.Source2DuplicateKeys
+    Friend Const CATEGORY_SOURCE2_MISSING_KEYS As String = ENUM_CDU_NODES.Source2MissingKeys
+    Friend Const CATEGORY_SOURCE2_ONE_TO_MANY As String = ENUM_CDU_NODES.Source2OneToMany
+    Friend Const CATEGORY_SOURCE1_TOTAL As String = ENUM_CDU_NODES.Source1Total
+    Friend Const CATEGORY_SOURCE2_TOTAL As String = ENUM_CDU_NODES.Source2Total
+    Friend Const CATEGORY_FOLDER As String = ENUM_CDU_NODES.Folder
 
     ' Categories the key-column options treat apart: the group nodes, and a source's own table.
-    Friend Const DATA_FILE_GROUP_KEY As String = ENUM_CDU_NODES.Folder
-    Friend Const WAREHOUSE_GROUP_KEY As String = ENUM_CDU_NODES.CompareResults
-    Friend Const DATA_FILE_KEYS_KEY As String = ENUM_CDU_NODES.Source1Total
+    Friend Const CATEGORY_FOLDER_GROUP As String = ENUM_CDU_NODES.Folder
+    Friend Const CATEGORY_SUMMARY_GROUP As String = ENUM_CDU_NODES.CompareResults
+    Friend Const CATEGORY_SOURCE1_TOTAL_KEYS As String = ENUM_CDU_NODES.Source1Total
 
 End Module
 End Namespace

@@ -88,7 +88,7 @@ Partial Public Class ucCompareResults
                 If (ResultTree.SelectedNode IsNot Nothing) Then
                     Select Case CType(ResultTree.SelectedNode.Tag, CCompareNodeResults).ResultCategory
                         ' Group nodes leave column visibility unchanged.
-                        Case DATA_FILE_GROUP_KEY, WAREHOUSE_GROUP_KEY
+                        Case CATEGORY_FOLDER_GROUP, CATEGORY_SUMMARY_GROUP
 
                         Case Else
                             ResultGrid.Cols(_compareResults.DataKeysCol).Visible = _isPaused
@@ -113,11 +113,11 @@ Partial Public Class ucCompareResults
             Try
                 If (ResultTree.SelectedNode IsNot Nothing) Then
                     Select Case CType(ResultTree.SelectedNode.Tag, CCompareNodeResults).ResultCategory
-                        Case DATA_FILE_GROUP_KEY, WAREHOUSE_GROUP_KEY
+                        Case CATEGORY_FOLDER_GROUP, CATEGORY_SUMMARY_GROUP
 
                         ' For these categories only the duplicate and missing key columns follow
                         ' the flag; the one-to-many column is left as it is.
-                        Case DATA_FILE_KEYS_KEY, ""
+                        Case CATEGORY_SOURCE1_TOTAL_KEYS, ""
                             ResultGrid.Cols(_compareResults.DuplicateKeysCol).Visible = _isCancelled
                             ResultGrid.Cols(_compareResults.MissingKeysCol).Visible = _isCancelled
                         Case Else

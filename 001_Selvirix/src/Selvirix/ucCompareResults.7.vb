@@ -41,36 +41,36 @@ Partial Public Class ucCompareResults
             cnode = CType(e.Node.Tag, TALBETOR.CCompareNodeResults)
 
             ' Output selection is allowed by default and is switched off only for categories bound
-            ' to the Results table. Summary, Table1, Receipts, Adjustments and unlisted categories
+            ' to the Results table. Columns, Summary, the two source totals and unlisted categories
             ' therefore leave it True.
             _canSelectOutput = True
 
-            ' Summary skips binding completely. The grid keeps its previous data source and is
+            ' Columns skips binding completely. The grid keeps its previous data source and is
             ' only hidden further down.
-            If cnode.ResultCategory <> strSummary Then
+            If cnode.ResultCategory <> CATEGORY_COLUMNS Then
 
                 With dv
 
-                    ' Categories not listed here, Recon among them, leave the view without a
+                    ' Categories not listed here, Folder among them, leave the view without a
                     ' table. Both controls are then hidden in the second Select below.
                     Select Case cnode.ResultCategory
-                        Case strTable1 : .Table = _compareResults.Summary
-                        Case strReceipts : .Table = _compareResults.DataTable1
-                        Case strAdjustments : .Table = _compareResults.DataTable2
-                        Case strTable2, _
-                            strGrain, _
-                            strCategories, _
-                            strRevenue, _
-                            strProduct, _
-                            strPriceList, _
-                            strCustomer, _
-                            strSalesRep, _
-                            strVendor, _
-                            strOrderStatus, _
-                            strLocation, _
-                            strItem, _
-                            strOrder, _
-                            strSalesTrans
+                        Case CATEGORY_SUMMARY : .Table = _compareResults.Summary
+                        Case CATEGORY_SOURCE1_TOTAL : .Table = _compareResults.DataTable1
+                        Case CATEGORY_SOURCE2_TOTAL : .Table = _compareResults.DataTable2
+                        Case CATEGORY_EQUAL, _
+                            CATEGORY_EQUAL_COUNTED, _
+                            CATEGORY_SOURCE1_ONLY, _
+                            CATEGORY_SOURCE2_ONLY, _
+                            CATEGORY_UNEQUAL, _
+                            CATEGORY_ERRORS_ALL, _
+                            CATEGORY_BOTH_DUPLICATE_KEYS, _
+                            CATEGORY_BOTH_MISSING_KEYS, _
+                            CATEGORY_SOURCE1_DUPLICATE_KEYS, _
+                            CATEGORY_SOURCE1_MISSING_KEYS, _
+                            CATEGORY_SOURCE1_ONE_TO_MANY, _
+                            CATEGORY_SOURCE2_DUPLICATE_KEYS, _
+                            CATEGORY_SOURCE2_MISSING_KEYS, _
+                            CATEGORY_SOURCE2_ONE_TO_MANY
                             .Table = _compareResults.Results
 
                             ' An empty WhereClause leaves every row in the view. RowFilter uses
@@ -143,7 +143,7 @@ Partial Public Class ucCompareResults
             ' up columns and moves focus.
             Select Case cnode.ResultCategory
 
-                Case strSummary
+                Case CATEGORY_COLUMNS
                     With ResultChart
 
                         .Visible = True
@@ -159,7 +159,7 @@ Partial Public Class ucCompareResults
 
                     End With
 
-                Case strTable1
+                Case CATEGORY_SUMMARY
 
                     With ResultChart
                         .Visible = False
@@ -169,7 +169,7 @@ Partial Public Class ucCompareResults
                         .Visible = True
                         'Set up columns.
                         .Cols(0).AllowResizing = False
-                        ' Table1 binds the Summary table, so its columns are addressed by fixed
+                        ' Summary binds the Summary table, so its columns are addressed by fixed
                         ' position and not by the _compareResults indexes. Cols(1) and Cols(2) are
                         ' the first two Summary columns as long as the grid keeps a single fixed
                         ' column at index 0.
@@ -185,7 +185,7 @@ Partial Public Class ucCompareResults
                         .Focus()
                     End With
 
-                Case strTable2
+                Case CATEGORY_EQUAL
                     With ResultChart
                         .Visible = False
                     End With
@@ -201,13 +201,13 @@ Partial Public Class ucCompareResults
                         .Cols(_compareResults.OneToManyKeysCol).Caption = _formResources.MainResources.GetString("msg_Hdr_OneToManyKeys")
                         .Cols(_compareResults.DataKeysCol).Caption = _formResources.MainResources.GetString("msg_Hdr_DataFields")
                         ' OwnerDraw makes the grid raise OwnerDrawCell for every cell it paints.
-                        ' Every Results-backed category switches it on, while Table1, Receipts and
-                        ' Adjustments switch back to Normal.
+                        ' Every Results-backed category switches it on, while Summary and the two
+                        ' source totals switch back to Normal.
                         .DrawMode = DrawModeEnum.OwnerDraw
                         .Focus()
                     End With
 
-                Case strGrain
+                Case CATEGORY_EQUAL_COUNTED
                     With ResultChart
                         .Visible = False
                     End With
@@ -228,7 +228,7 @@ Partial Public Class ucCompareResults
                         .Focus()
                     End With
 
-                Case strCategories
+                Case CATEGORY_SOURCE1_ONLY
                     With ResultChart
                         .Visible = False
                     End With
@@ -247,7 +247,7 @@ Partial Public Class ucCompareResults
                         .Focus()
                     End With
 
-                Case strRevenue
+                Case CATEGORY_SOURCE2_ONLY
                     With ResultChart
                         .Visible = False
                     End With
@@ -266,7 +266,7 @@ Partial Public Class ucCompareResults
                         .Focus()
                     End With
 
-                Case strProduct
+                Case CATEGORY_UNEQUAL
                     With ResultChart
                         .Visible = False
                     End With
@@ -288,7 +288,7 @@ Partial Public Class ucCompareResults
                         .Focus()
                     End With
 
-                Case strPriceList
+                Case CATEGORY_ERRORS_ALL
                     With ResultChart
                         .Visible = False
                     End With
@@ -310,7 +310,7 @@ Partial Public Class ucCompareResults
                         .Focus()
                     End With
 
-                Case strCustomer
+                Case CATEGORY_BOTH_DUPLICATE_KEYS
                     With ResultChart
                         .Visible = False
                     End With
@@ -329,7 +329,7 @@ Partial Public Class ucCompareResults
                         .Focus()
                     End With
 
-                Case strSalesRep
+                Case CATEGORY_BOTH_MISSING_KEYS
                     With ResultChart
                         .Visible = False
                     End With
@@ -348,7 +348,7 @@ Partial Public Class ucCompareResults
                         .Focus()
                     End With
 
-                Case strVendor
+                Case CATEGORY_SOURCE1_DUPLICATE_KEYS
                     With ResultChart
                         .Visible = False
                     End With
@@ -367,7 +367,7 @@ Partial Public Class ucCompareResults
                         .Focus()
                     End With
 
-                Case strOrderStatus
+                Case CATEGORY_SOURCE1_MISSING_KEYS
                     With ResultChart
                         .Visible = False
                     End With
@@ -386,7 +386,7 @@ Partial Public Class ucCompareResults
                         .Focus()
                     End With
 
-                Case strLocation
+                Case CATEGORY_SOURCE1_ONE_TO_MANY
                     With ResultChart
                         .Visible = False
                     End With
@@ -405,7 +405,7 @@ Partial Public Class ucCompareResults
                         .Focus()
                     End With
 
-                Case strItem
+                Case CATEGORY_SOURCE2_DUPLICATE_KEYS
                     With ResultChart
                         .Visible = False
                     End With
@@ -424,7 +424,7 @@ Partial Public Class ucCompareResults
                         .Focus()
                     End With
 
-                Case strOrder
+                Case CATEGORY_SOURCE2_MISSING_KEYS
                     With ResultChart
                         .Visible = False
                     End With
@@ -442,7 +442,7 @@ Partial Public Class ucCompareResults
                         .Focus()
                     End With
 
-                Case strSalesTrans
+                Case CATEGORY_SOURCE2_ONE_TO_MANY
                     With ResultChart
                         .Visible = False
                     End With
@@ -460,7 +460,7 @@ Partial Public Class ucCompareResults
                         .DrawMode = DrawModeEnum.OwnerDraw
                         .Focus()
                     End With
-                Case strReceipts
+                Case CATEGORY_SOURCE1_TOTAL
                     With ResultChart
                         .Visible = False
                     End With
@@ -473,7 +473,7 @@ Partial Public Class ucCompareResults
                         .Cols(_compareResults.MissingKeysCol).Caption = _formResources.MainResources.GetString("msg_Hdr_MissingKeys")
                         .Cols(_compareResults.OneToManyKeysCol).Caption = _formResources.MainResources.GetString("msg_Hdr_OneToManyKeys")
                         .Cols(_compareResults.DataKeysCol).Caption = _formResources.MainResources.GetString("msg_Hdr_DataFields")
-                        ' Receipts binds DataTable1 but is indexed with the Results column
+                        ' Source1Total binds DataTable1 but is indexed with the Results column
                         ' positions, so DataTable1 must keep the key columns at those same
                         ' indexes. OneToManyKeysCol also stays hidden after the block below,
                         ' whatever the flags are.
@@ -481,7 +481,7 @@ Partial Public Class ucCompareResults
                         If _isLabelSourceChanged = False Then .DrawMode = DrawModeEnum.Normal
                         .Focus()
                     End With
-                Case strAdjustments
+                Case CATEGORY_SOURCE2_TOTAL
                     With ResultChart
                         .Visible = False
                     End With
@@ -494,16 +494,16 @@ Partial Public Class ucCompareResults
                         .Cols(_compareResults.MissingKeysCol).Caption = _formResources.MainResources.GetString("msg_Hdr_MissingKeys")
                         .Cols(_compareResults.OneToManyKeysCol).Caption = _formResources.MainResources.GetString("msg_Hdr_OneToManyKeys")
                         .Cols(_compareResults.DataKeysCol).Caption = _formResources.MainResources.GetString("msg_Hdr_DataFields")
-                        ' Adjustments binds DataTable2 with the Results column positions, so
+                        ' Source2Total binds DataTable2 with the Results column positions, so
                         ' DataTable2 must share that column layout. OneToManyKeysCol stays hidden
                         ' in every case.
                         .Cols(_compareResults.OneToManyKeysCol).Visible = False
                         If _isLabelSourceChanged = False Then .DrawMode = DrawModeEnum.Normal
                         .Focus()
                     End With
-                ' Recon is not bound in the first Select, so both the chart and the grid are
+                ' Folder is not bound in the first Select, so both the chart and the grid are
                 ' hidden.
-                Case strRecon
+                Case CATEGORY_FOLDER
                     With ResultChart
                         .Visible = False
                     End With
@@ -527,9 +527,9 @@ Partial Public Class ucCompareResults
             'Make sure these columns are hidden unless specified True.  For added performance
             _compareDirectionText = CStr(cnode.ResultCategory)
             Select Case cnode.ResultCategory
-                ' Summary, Table1 and Recon are skipped because they do not use the Results column
+                ' Columns, Summary and Folder are skipped because they do not use the Results column
                 ' layout indexed by _compareResults.
-                Case strSummary, strTable1, strRecon
+                Case CATEGORY_COLUMNS, CATEGORY_SUMMARY, CATEGORY_FOLDER
 
                 Case Else
                     ' The key columns are hidden again here after every grid category has
