@@ -159,11 +159,11 @@ Partial Friend Class CompareStepsControl
     End Sub
 
     ''' <summary>
-    ''' Only csSource1, csSource2 and csResults have a view to receive the command; any other step
-    ''' gets a not-implemented notice. There is no Try here, so exceptions from the view reach the
-    ''' caller.
+    ''' Only the two source steps and the report step have a view to receive the command; any other
+    ''' step gets a not-implemented notice. There is no Try here, so exceptions from the view reach
+    ''' the caller.
     ''' </summary>
-    Friend Sub LoadStep()
+    Friend Sub ExportStepExcel()
 
         Select Case ActiveStep
 
@@ -191,10 +191,10 @@ Partial Friend Class CompareStepsControl
     End Sub
 
     ''' <summary>
-    ''' Routed by ActiveStep in the same way as LoadStep. The matching view field must be assigned
-    ''' before this is called, or a NullReferenceException reaches the caller.
+    ''' Routed by ActiveStep in the same way as ExportStepExcel. The matching view field must be
+    ''' assigned before this is called, or a NullReferenceException reaches the caller.
     ''' </summary>
-    Friend Sub SaveStep()
+    Friend Sub ExportStepOpenXml()
 
 
         Select Case ActiveStep
@@ -221,10 +221,10 @@ Partial Friend Class CompareStepsControl
     End Sub
 
     ''' <summary>
-    ''' Same routing as LoadStep. Steps without a view get the not-implemented notice and are not
-    ''' checked.
+    ''' Same routing as ExportStepExcel. Steps without a view get the not-implemented notice and
+    ''' export nothing.
     ''' </summary>
-    Friend Sub ValidateStep()
+    Friend Sub ExportStepText()
 
         Select Case ActiveStep
 
@@ -251,9 +251,9 @@ Partial Friend Class CompareStepsControl
     End Sub
 
     ''' <summary>
-    ''' Same routing as LoadStep. Only the three steps with views are reset.
+    ''' Same routing as ExportStepExcel. Only the three steps with views are exported.
     ''' </summary>
-    Friend Sub ResetStep()
+    Friend Sub ExportStepXml()
 
         Select Case ActiveStep
 

@@ -140,16 +140,16 @@ Partial Public Class frmMain
     Private Sub EmptyClickHandlerSix(ByVal sender As Object, ByVal e As System.EventArgs)
     End Sub
 
-    Private Sub ReloadClick(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub ExportExcelClick(ByVal sender As Object, ByVal e As System.EventArgs)
         Try
-            ' Reload, Save All, Print and Close all route by the selected ribbon tab ID. Only the
+            ' The four export items all route by the selected ribbon tab ID. Only the
             ' data explorer and compare tabs have actions; any other tab just gets an information
             ' message.
             Select Case MainRibbon.SelectedTab.ID
                 Case StringLookup.Decode(28682)
-                    _dataExplorer.RefreshSelectedTabData()
+                    _dataExplorer.ExportSelectedTabExcel()
                 Case StringLookup.Decode(24818)
-                    _compareView.LoadStep()
+                    _compareView.ExportStepExcel()
                 Case Else
                     Dim info As Windows.Forms.DialogResult = MessageBox.Show(_mainResources.GetString("clsUserMessage_NoUndoLast"), _mainResources.GetString("clsUserMessage_NoUndoLast"), MessageBoxButtons.OK, MessageBoxIcon.Information)
             End Select
@@ -159,13 +159,13 @@ Partial Public Class frmMain
         End Try
     End Sub
 
-    Private Sub SaveAllClick(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub ExportOpenXmlClick(ByVal sender As Object, ByVal e As System.EventArgs)
         Try
             Select Case MainRibbon.SelectedTab.ID
                 Case StringLookup.Decode(28682)
-                    _dataExplorer.SaveSelectedTabData()
+                    _dataExplorer.ExportSelectedTabOpenXml()
                 Case StringLookup.Decode(24818)
-                    _compareView.SaveStep()
+                    _compareView.ExportStepOpenXml()
                 Case Else
                     MessageBox.Show(_mainResources.GetString("clsUserMessage_NoUndoLast"), _mainResources.GetString("clsUserMessage_NoUndoLast"), MessageBoxButtons.OK, MessageBoxIcon.Information)
             End Select
@@ -175,15 +175,13 @@ Partial Public Class frmMain
         End Try
     End Sub
 
-    Private Sub PrintClick(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub ExportTextClick(ByVal sender As Object, ByVal e As System.EventArgs)
         Try
-            ' On the explorer tab this loads the selected tab's data; on the sample tab it
-            ' validates the step.
             Select Case MainRibbon.SelectedTab.ID
                 Case StringLookup.Decode(28682)
-                    _dataExplorer.LoadSelectedTabData()
+                    _dataExplorer.ExportSelectedTabText()
                 Case StringLookup.Decode(24818)
-                    _compareView.ValidateStep()
+                    _compareView.ExportStepText()
                 Case Else
                     Dim info As Windows.Forms.DialogResult = MessageBox.Show(_mainResources.GetString("clsUserMessage_NoUndoLast"), _mainResources.GetString("clsUserMessage_NoUndoLast"), MessageBoxButtons.OK, MessageBoxIcon.Information)
             End Select
@@ -193,15 +191,13 @@ Partial Public Class frmMain
         End Try
     End Sub
 
-    Private Sub CloseClick(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub ExportXmlClick(ByVal sender As Object, ByVal e As System.EventArgs)
         Try
-            ' On the explorer tab this resets the selected tab's data; on the sample tab it resets
-            ' the step.
             Select Case MainRibbon.SelectedTab.ID
                 Case StringLookup.Decode(28682)
-                    _dataExplorer.ResetSelectedTabData()
+                    _dataExplorer.ExportSelectedTabXml()
                 Case StringLookup.Decode(24818)
-                    _compareView.ResetStep()
+                    _compareView.ExportStepXml()
                 Case Else
                     MessageBox.Show(_mainResources.GetString("clsUserMessage_NoUndoLast"), _mainResources.GetString("clsUserMessage_NoUndoLast"), MessageBoxButtons.OK, MessageBoxIcon.Information)
             End Select

@@ -129,28 +129,28 @@ Namespace Selvirix
             ' of these two assignments does not matter.
             myBtn.ToolTip = _mainResources.GetString(StringLookup.Decode(1485))
             myBtn.Description = _mainResources.GetString(StringLookup.Decode(27287))
-            AddHandler myBtn.Click, AddressOf ReloadClick
+            AddHandler myBtn.Click, AddressOf ExportExcelClick
             ind = mySplitButton.Items.Add(myBtn)
 
             myBtn = New RibbonButton(_mainResources.GetString(StringLookup.Decode(1736)), Images16.Images(StringLookup.Decode(7426)), Images32.Images(StringLookup.Decode(7426)))
             myBtn.ID = StringLookup.Decode(27318)
             myBtn.ToolTip = _mainResources.GetString(StringLookup.Decode(1736))
             myBtn.Description = _mainResources.GetString(StringLookup.Decode(27351))
-            AddHandler myBtn.Click, AddressOf SaveAllClick
+            AddHandler myBtn.Click, AddressOf ExportOpenXmlClick
             ind = mySplitButton.Items.Add(myBtn)
 
             myBtn = New RibbonButton(_mainResources.GetString(StringLookup.Decode(1828)), Images16.Images(StringLookup.Decode(7453)), Images32.Images(StringLookup.Decode(7453)))
             myBtn.ID = StringLookup.Decode(27386)
             myBtn.ToolTip = _mainResources.GetString(StringLookup.Decode(1828))
             myBtn.Description = _mainResources.GetString(StringLookup.Decode(27413))
-            AddHandler myBtn.Click, AddressOf PrintClick
+            AddHandler myBtn.Click, AddressOf ExportTextClick
             ind = mySplitButton.Items.Add(myBtn)
 
             myBtn = New RibbonButton(_mainResources.GetString(StringLookup.Decode(7476)), Images16.Images(StringLookup.Decode(7495)), Images32.Images(StringLookup.Decode(7495)))
             myBtn.ID = StringLookup.Decode(27442)
             myBtn.ToolTip = _mainResources.GetString(StringLookup.Decode(7476))
             myBtn.Description = _mainResources.GetString(StringLookup.Decode(27467))
-            AddHandler myBtn.Click, AddressOf CloseClick
+            AddHandler myBtn.Click, AddressOf ExportXmlClick
             mySplitButton.Items.Add(myBtn)
 
             ind = MainRibbon.ApplicationMenu.LeftPaneItems.Add(New RibbonSeparator())

@@ -397,7 +397,7 @@ Public Class ucDataExplorer
     ''' With no selected tab this does nothing. Otherwise it calls ExportGridView on the selected
     ''' view.
     ''' </summary>
-    Friend Sub RefreshSelectedTabData()
+    Friend Sub ExportSelectedTabExcel()
         If DataTabControl.SelectedTab Is Nothing Then
             Return
         End If
@@ -410,7 +410,7 @@ Public Class ucDataExplorer
     ''' With no selected tab this does nothing. Otherwise it calls ExportGridViewResult on the
     ''' selected view.
     ''' </summary>
-    Friend Sub SaveSelectedTabData()
+    Friend Sub ExportSelectedTabOpenXml()
         If DataTabControl.SelectedTab Is Nothing Then
             Return
         End If
@@ -423,7 +423,7 @@ Public Class ucDataExplorer
     ''' With no selected tab this does nothing. Otherwise it calls ExportGridCells on the selected
     ''' view.
     ''' </summary>
-    Friend Sub LoadSelectedTabData()
+    Friend Sub ExportSelectedTabText()
         If DataTabControl.SelectedTab Is Nothing Then
             Return
         End If
@@ -436,7 +436,7 @@ Public Class ucDataExplorer
     ''' With no selected tab this does nothing. Otherwise it calls ExportTableDataSet on the
     ''' selected view.
     ''' </summary>
-    Friend Sub ResetSelectedTabData()
+    Friend Sub ExportSelectedTabXml()
         If DataTabControl.SelectedTab Is Nothing Then
             Return
         End If
