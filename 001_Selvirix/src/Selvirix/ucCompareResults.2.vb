@@ -76,10 +76,10 @@ Partial Public Class ucCompareResults
 
     Friend Property ShowDataKeysColumn() As Boolean
         Get
-            Return _isPaused
+            Return _showDataKeysColumn
         End Get
         Set(ByVal value As Boolean)
-            _isPaused = value
+            _showDataKeysColumn = value
 
             ' The flag is stored before the grid is touched, so it keeps the new value even when
             ' no node is selected or any exception below is swallowed, and the column then stays
@@ -91,7 +91,7 @@ Partial Public Class ucCompareResults
                         Case CATEGORY_FOLDER_GROUP, CATEGORY_SUMMARY_GROUP
 
                         Case Else
-                            ResultGrid.Cols(_compareResults.DataKeysCol).Visible = _isPaused
+                            ResultGrid.Cols(_compareResults.DataKeysCol).Visible = _showDataKeysColumn
 
                     End Select
                 End If
@@ -103,10 +103,10 @@ Partial Public Class ucCompareResults
 
     Friend Property ShowKeyIssueColumns() As Boolean
         Get
-            Return _isCancelled
+            Return _showKeyIssueColumns
         End Get
         Set(ByVal value As Boolean)
-            _isCancelled = value
+            _showKeyIssueColumns = value
 
             ' The stored flag is set first, so the getter reports it even when nothing here
             ' changes the grid.
@@ -118,12 +118,12 @@ Partial Public Class ucCompareResults
                         ' For these categories only the duplicate and missing key columns follow
                         ' the flag; the one-to-many column is left as it is.
                         Case CATEGORY_SOURCE1_TOTAL_KEYS, ""
-                            ResultGrid.Cols(_compareResults.DuplicateKeysCol).Visible = _isCancelled
-                            ResultGrid.Cols(_compareResults.MissingKeysCol).Visible = _isCancelled
+                            ResultGrid.Cols(_compareResults.DuplicateKeysCol).Visible = _showKeyIssueColumns
+                            ResultGrid.Cols(_compareResults.MissingKeysCol).Visible = _showKeyIssueColumns
                         Case Else
-                            ResultGrid.Cols(_compareResults.DuplicateKeysCol).Visible = _isCancelled
-                            ResultGrid.Cols(_compareResults.MissingKeysCol).Visible = _isCancelled
-                            ResultGrid.Cols(_compareResults.OneToManyKeysCol).Visible = _isCancelled
+                            ResultGrid.Cols(_compareResults.DuplicateKeysCol).Visible = _showKeyIssueColumns
+                            ResultGrid.Cols(_compareResults.MissingKeysCol).Visible = _showKeyIssueColumns
+                            ResultGrid.Cols(_compareResults.OneToManyKeysCol).Visible = _showKeyIssueColumns
                     End Select
                 End If
             Catch ex As Exception

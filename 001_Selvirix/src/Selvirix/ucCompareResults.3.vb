@@ -263,12 +263,12 @@ Partial Public Class ucCompareResults
 
     Public Property TableCellZoom() As Boolean
         Get
-            Return Me._isExporting
+            Return Me._tableCellZoom
         End Get
         Set(ByVal value As Boolean)
             ' The value is stored before it is applied, so the getter returns it even if applying
             ' it fails and an error is shown.
-            Me._isExporting = value
+            Me._tableCellZoom = value
             Me.SetTableCellZoom(value)
         End Set
     End Property
@@ -278,10 +278,10 @@ Partial Public Class ucCompareResults
     ''' </summary>
     Public Property AutoSizeColumnsOnLoad() As Boolean
         Get
-            Return Me._isSelectingDirection
+            Return Me._autoSizeColumnsOnLoad
         End Get
         Set(ByVal value As Boolean)
-            Me._isSelectingDirection = value
+            Me._autoSizeColumnsOnLoad = value
         End Set
     End Property
 
@@ -290,30 +290,30 @@ Partial Public Class ucCompareResults
     ''' </summary>
     Public Property MultiColumnSort() As Boolean
         Get
-            Return Me._isKeyDelimiterChanged
+            Return Me._multiColumnSort
         End Get
         Set(ByVal value As Boolean)
-            Me._isKeyDelimiterChanged = value
+            Me._multiColumnSort = value
         End Set
     End Property
 
 
     Public Property ShowRowNumber() As Boolean
         Get
-            Return Me._isLabelSourceChanged
+            Return Me._showRowNumber
         End Get
         Set(ByVal value As Boolean)
-            Me._isLabelSourceChanged = value
+            Me._showRowNumber = value
             Me.SetShowRowNumber(value)
         End Set
     End Property
 
     Public Property TableWordWrap() As Boolean
         Get
-            Return Me._isStatusVisible
+            Return Me._tableWordWrap
         End Get
         Set(ByVal value As Boolean)
-            Me._isStatusVisible = value
+            Me._tableWordWrap = value
             Me.SetTableWordWrap(value)
 
         End Set

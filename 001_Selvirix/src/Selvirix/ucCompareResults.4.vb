@@ -92,7 +92,7 @@ Partial Public Class ucCompareResults
         If Not Me.ResultTree.SelectedNode Is Nothing Then
             ' With this flag set, the chosen column is added to the current sort instead of
             ' replacing it. Otherwise the sort becomes that single column alone.
-            If Me._isKeyDelimiterChanged Then
+            If Me._multiColumnSort Then
                 rdNodeCompareResults = DirectCast(Me.ResultTree.SelectedNode.Tag, TALBETOR.CCompareNodeResults)
                 rsSort = DirectCast(Me.ResultGrid.DataSource, DataView).Sort
                 ' A sort equal to the node's OrderByClause is the default order, not a user sort,
@@ -119,7 +119,7 @@ Partial Public Class ucCompareResults
         Dim rsSort As String
 
         If Not Me.ResultTree.SelectedNode Is Nothing Then
-            If Me._isKeyDelimiterChanged Then
+            If Me._multiColumnSort Then
                 rdNodeCompareResults = DirectCast(Me.ResultTree.SelectedNode.Tag, TALBETOR.CCompareNodeResults)
                 rsSort = DirectCast(Me.ResultGrid.DataSource, DataView).Sort
                 ' Same rule as ascending: the default order is replaced, and a user sort is

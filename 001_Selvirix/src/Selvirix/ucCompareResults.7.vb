@@ -40,10 +40,10 @@ Partial Public Class ucCompareResults
 
             cnode = CType(e.Node.Tag, TALBETOR.CCompareNodeResults)
 
-            ' Output selection is allowed by default and is switched off only for categories bound
-            ' to the Results table. Columns, Summary, the two source totals and unlisted categories
-            ' therefore leave it True.
-            _canSelectOutput = True
+            ' Result colouring is skipped by default and switched on only for categories bound to
+            ' the Results table. Columns, Summary, the two source totals and unlisted categories
+            ' therefore leave it skipped.
+            _skipResultColouring = True
 
             ' Columns skips binding completely. The grid keeps its previous data source and is
             ' only hidden further down.
@@ -87,7 +87,7 @@ Partial Public Class ucCompareResults
                                 .Sort = cnode.OrderByClause
                             End If
 
-                            _canSelectOutput = False
+                            _skipResultColouring = False
 
                     End Select
 
@@ -112,18 +112,18 @@ Partial Public Class ucCompareResults
                     End If
 
                     'Resize for grid
-                    If _isSelectingDirection Then
+                    If _autoSizeColumnsOnLoad Then
                         ' AutoSizeCols measures every cell in every column, which grows with the
                         ' row count. When the label source has changed, only the first column is
                         ' sized, and otherwise the widths are left as binding made them.
                         .AutoSizeCols()
-                    ElseIf _isLabelSourceChanged Then
+                    ElseIf _showRowNumber Then
                         'Set up columns.
                         .AutoSizeCol(0)
                     End If
 
                     'Word wrapping
-                    If _isStatusVisible Then SetTableWordWrap(_isStatusVisible)
+                    If _tableWordWrap Then SetTableWordWrap(_tableWordWrap)
 
                     For Each col As Column In .Cols
                         ' Top alignment keeps the text and images of wrapped, multi-line rows
@@ -179,9 +179,9 @@ Partial Public Class ucCompareResults
                         ' Negative counts are shown in parentheses, for example 1234 shows as
                         ' "1,234" and -1234 as "(1,234)".
                         .Cols(2).Format = "#,##0;(#,##0)"
-                        ' When _isLabelSourceChanged is True, DrawMode is not touched, so it keeps
+                        ' When _showRowNumber is True, DrawMode is not touched, so it keeps
                         ' whatever the previous selection set, which may be OwnerDraw.
-                        If _isLabelSourceChanged = False Then .DrawMode = DrawModeEnum.Normal
+                        If _showRowNumber = False Then .DrawMode = DrawModeEnum.Normal
                         .Focus()
                     End With
 
@@ -478,7 +478,7 @@ Partial Public Class ucCompareResults
                         ' indexes. OneToManyKeysCol also stays hidden after the block below,
                         ' whatever the flags are.
                         .Cols(_compareResults.OneToManyKeysCol).Visible = False
-                        If _isLabelSourceChanged = False Then .DrawMode = DrawModeEnum.Normal
+                        If _showRowNumber = False Then .DrawMode = DrawModeEnum.Normal
                         .Focus()
                     End With
                 Case CATEGORY_SOURCE2_TOTAL
@@ -498,7 +498,7 @@ Partial Public Class ucCompareResults
                         ' DataTable2 must share that column layout. OneToManyKeysCol stays hidden
                         ' in every case.
                         .Cols(_compareResults.OneToManyKeysCol).Visible = False
-                        If _isLabelSourceChanged = False Then .DrawMode = DrawModeEnum.Normal
+                        If _showRowNumber = False Then .DrawMode = DrawModeEnum.Normal
                         .Focus()
                     End With
                 ' Folder is not bound in the first Select, so both the chart and the grid are
@@ -533,11 +533,11 @@ Partial Public Class ucCompareResults
 
                 Case Else
                     ' The key columns are hidden again here after every grid category has
-                    ' captioned them. DataKeysCol stays visible only while _isPaused is True, and
-                    ' the other three key columns only while _isCancelled is True, so the captions
+                    ' captioned them. DataKeysCol stays visible only while _showDataKeysColumn is True, and
+                    ' the other three key columns only while _showKeyIssueColumns is True, so the captions
                     ' set above show only in those states.
-                    If _isPaused = False Then ResultGrid.Cols(_compareResults.DataKeysCol).Visible = False
-                    If _isCancelled = False Then
+                    If _showDataKeysColumn = False Then ResultGrid.Cols(_compareResults.DataKeysCol).Visible = False
+                    If _showKeyIssueColumns = False Then
                         ResultGrid.Cols(_compareResults.DuplicateKeysCol).Visible = False
                         ResultGrid.Cols(_compareResults.MissingKeysCol).Visible = False
                         ResultGrid.Cols(_compareResults.OneToManyKeysCol).Visible = False

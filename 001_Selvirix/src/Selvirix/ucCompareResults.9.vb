@@ -14,7 +14,7 @@ Partial Public Class ucCompareResults
     Private Sub PaintResultCell(ByVal sender As Object, ByVal e As OwnerDrawCellEventArgs) Handles ResultGrid.OwnerDrawCell
         Try
             Dim boolInsertChangeBackcolor As Boolean = False
-            If _isLabelSourceChanged = True Then
+            If _showRowNumber = True Then
                 ' Only the last fixed column is numbered, starting at 1 for the first data row.
                 ' With one fixed row, row 1 shows "1" and row 5 shows "5".
                 If e.Row >= ResultGrid.Rows.Fixed And e.Col = ResultGrid.Cols.Fixed - 1 Then
@@ -25,7 +25,7 @@ Partial Public Class ucCompareResults
 
             ' Numbering runs before this exit, so row numbers still show when colouring is
             ' skipped.
-            If e.Row < 1 Or e.Col < 1 Or _canSelectOutput Then Exit Sub
+            If e.Row < 1 Or e.Col < 1 Or _skipResultColouring Then Exit Sub
 
             'set the color based on changes
             Select Case ResultGrid.Item(e.Row, _compareResults.CompareResultsCol).ToString

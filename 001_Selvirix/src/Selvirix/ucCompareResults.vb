@@ -11,15 +11,15 @@ Partial Public Class ucCompareResults
 #Region " Class Declarations "
 
     ''' <summary>
-    ''' A new control starts idle, with comparison and output selection allowed, and with no pause
-    ''' or cancel pending.
+    ''' A new control starts idle, with comparison allowed, result colouring skipped and the key
+    ''' columns hidden.
     ''' </summary>
     Private _exportView As CompareState = CompareState.Unchanged
     Private _isComparing As Boolean = False
     Private _canCompare As Boolean = True
-    Private _canSelectOutput As Boolean = True
-    Private _isPaused As Boolean = False
-    Private _isCancelled As Boolean = False
+    Private _skipResultColouring As Boolean = True
+    Private _showDataKeysColumn As Boolean = False
+    Private _showKeyIssueColumns As Boolean = False
     Private _compareDirectionText As String
 
     ' Compare properties
@@ -39,11 +39,11 @@ Partial Public Class ucCompareResults
     Private _resultSelectedHandlers As ButtonStateChangedHandler
     Private _exportCompletedHandlers As ExportCompletedHandler
     Private _resultsChangedHandlers As ResultsChangedHandler
-    Private _isExporting As Boolean = False
-    Private _isSelectingDirection As Boolean = False
-    Private _isKeyDelimiterChanged As Boolean = False
-    Private _isLabelSourceChanged As Boolean = False
-    Private _isStatusVisible As Boolean = False
+    Private _tableCellZoom As Boolean = False
+    Private _autoSizeColumnsOnLoad As Boolean = False
+    Private _multiColumnSort As Boolean = False
+    Private _showRowNumber As Boolean = False
+    Private _tableWordWrap As Boolean = False
     ''' <summary>
     ''' The default mode is set by its numeric value, so reordering or renumbering the members of
     ''' ClipboardCopyModeEnum changes which mode a new control starts with.
