@@ -260,7 +260,7 @@ Partial Public Class ucCompareResults
             ' next node, of results that may be gone), before the compare starts.
             If Not Me.Document.IsStepLocked Then
                 If Me.Document.CheckReadyToCompare(True) Then
-                    Me._canCompare = False
+                    Me._isCancelRequested = False
                     Me.ResultTree.SelectedNode = Nothing
                     Me.ResultTree.Nodes.Clear()
                     Me.Document.RunComparison(True)

@@ -57,9 +57,9 @@ Partial Public Class ucCompareResults
 
     Friend Sub RunComparison()
 
-        ' _canCompare set here is what UpdateProgress returns to the running loop.
+        ' _isCancelRequested set here is what UpdateProgress returns to the running loop.
         If Document.IsStepLocked Then
-            _canCompare = True
+            _isCancelRequested = True
         ElseIf _exportView = CompareState.Removed Or _exportView = CompareState.Moved Then
             ExportView = CompareState.Unchanged
         End If
@@ -67,8 +67,8 @@ Partial Public Class ucCompareResults
     End Sub
 
     ''' <summary>
-    ''' Any value of -1 or less leaves that part of the display as it is. Returns _canCompare so the
-    ''' caller can poll it between steps.
+    ''' Any value of -1 or less leaves that part of the display as it is. Returns
+    ''' _isCancelRequested so the caller can poll it between steps.
     ''' </summary>
     Friend Function UpdateProgress(ByVal progVal1 As Integer, ByVal progVal2 As Integer, ByVal cStep As Integer, ByVal cRecord As Integer, ByVal status As String, ByVal logmsg As String) As Boolean
 
@@ -111,7 +111,7 @@ Partial Public Class ucCompareResults
             LogBox.ScrollToCaret()
         End If
 
-        Return _canCompare
+        Return _isCancelRequested
 
     End Function
 

@@ -11,12 +11,12 @@ Partial Public Class ucCompareResults
 #Region " Class Declarations "
 
     ''' <summary>
-    ''' A new control starts idle, with comparison allowed, result colouring skipped and the key
-    ''' columns hidden.
+    ''' A new control starts idle, with result colouring skipped and the key columns hidden.
+    ''' UpdateProgress returns _isCancelRequested, which a compare clears as it starts.
     ''' </summary>
     Private _exportView As CompareState = CompareState.Unchanged
     Private _isComparing As Boolean = False
-    Private _canCompare As Boolean = True
+    Private _isCancelRequested As Boolean = True
     Private _skipResultColouring As Boolean = True
     Private _showDataKeysColumn As Boolean = False
     Private _showKeyIssueColumns As Boolean = False
