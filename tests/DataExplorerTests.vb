@@ -76,7 +76,7 @@ Public Class DataExplorerTests
 
 #End Region
 
-    ' ucData's Load (ApplyResourceText) builds the tab; the editor offers Save, Test and Reset;
+    ' ucData's Load (ucData_Load) builds the tab; the editor offers Save, Test and Reset;
     ' each source type shows its own fields, and the custom kind its two connection types.
     <Fact>
     Public Sub Load_BuildsTheTab_AndEachSourceTypeShowsItsFields()

@@ -235,7 +235,7 @@ Partial Public Class ucData
                 Case GetType(String).FullName
                     ' The filter is applied only when search text exists, columns are hidden and
                     ' the detail panel shows; otherwise the user gets an info message.
-                    If (Not (SearchBox.Text = "")) And _isColumnsVisible = False And DetailPanel.Visible = True Then
+                    If (Not (SearchBox.Text = "")) And _isSqlTextEdited = False And DetailPanel.Visible = True Then
 
                         btnApplyFilter_Click(Nothing, Nothing)
                     Else
@@ -275,7 +275,7 @@ Partial Public Class ucData
                 If (ActionButton.Visible = True) Then
                     ' DirectCast throws on a Tag that is not a string; the Catch below reports it.
                     If DirectCast(ActionButton.Tag, String) = LBL_LOADALL Then
-                        Call CancelLoad(Nothing, Nothing)
+                        Call OnActionButtonClick(Nothing, Nothing)
                     End If
                 End If
             End If

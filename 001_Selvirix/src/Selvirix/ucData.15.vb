@@ -84,16 +84,16 @@ Partial Class ucData
                 ' rebuilt only in the first two modes; the third mode shows the last count.
                 ' Example: header plus 10 rows plus the add-new row gives 12 visible rows, so the
                 ' count is 11, then 10 below.
-                _findMatchCount = -1
+                _visibleRowCount = -1
                 For Each row In DataGrid.Rows
                     If row.Visible Then
-                        _findMatchCount = _findMatchCount + 1
+                        _visibleRowCount = _visibleRowCount + 1
                     End If
                 Next
                 ' With AllowAddNew the grid keeps a visible placeholder row at the end, which is
                 ' not data.
                 If DataGrid.AllowAddNew Then
-                    _findMatchCount = _findMatchCount - 1
+                    _visibleRowCount = _visibleRowCount - 1
                 End If
                 If hasTreeFilter Then
                     statusText = FormResources.MainResources.GetString(Compare.StringLookup.GetString(57372)) & Compare.StringLookup.GetString(1967) & FormResources.MainResources.GetString(Compare.StringLookup.GetString(57453))
@@ -134,11 +134,11 @@ Partial Class ucData
             Case Compare.StringLookup.GetString(57398), Compare.StringLookup.GetString(57462), Compare.StringLookup.GetString(57351)
                 ' With no visible data rows the row number box is cleared instead of pointing at a
                 ' row.
-                If _findMatchCount = 0 Then
+                If _visibleRowCount = 0 Then
                     RowNumberBox.ValueIsNull = True
                 End If
                 With CType(StatusBar.RightPaneItems(Compare.StringLookup.GetString(54511)), C1.Win.C1Ribbon.RibbonLabel)
-                    .Text = _findMatchCount.ToString()
+                    .Text = _visibleRowCount.ToString()
                     .ToolTip = FormResources.MainResources.GetString(Compare.StringLookup.GetString(57475)) & Compare.StringLookup.GetString(57013) & .Text
                 End With
                 With CType(StatusBar.RightPaneItems(Compare.StringLookup.GetString(54542)), C1.Win.C1Ribbon.RibbonLabel)
@@ -154,7 +154,7 @@ Partial Class ucData
         End Select
     End Sub
 
-    Private Sub OnDataRefresh(ByVal sender As Object, ByVal e As System.EventArgs) Handles DataGrid.AfterFilter
+    Private Sub OnGridAfterFilter(ByVal sender As Object, ByVal e As System.EventArgs) Handles DataGrid.AfterFilter
         Try
             ' The grid's own filter has just run, so this flag is reset before the status bar is
             ' redrawn.
@@ -168,7 +168,7 @@ Partial Class ucData
         End Try
     End Sub
 
-    Private Sub OnNavPanelGridChanged(ByVal sender As Object, ByVal e As C1.Win.C1FlexGrid.RowColEventArgs) Handles DataGrid.AfterResizeColumn
+    Private Sub OnGridColumnResized(ByVal sender As Object, ByVal e As C1.Win.C1FlexGrid.RowColEventArgs) Handles DataGrid.AfterResizeColumn
         ' Column 0 is the fixed column, and the details are refreshed only while the column panel
         ' is showing.
         If e.Col > 0 And NavigationBar.Panels(NavigationBar.SelectedButtonIndex).Name = Compare.StringLookup.GetString(3539) Then
@@ -184,7 +184,7 @@ Partial Class ucData
                 Exit Sub
             End If
             ' Set only while this handler runs; Finally clears it even if an exception is raised.
-            _isFindWrapped = True
+            _isSyncingColumnCombo = True
             If DataGrid.Col > 0 Then
                 If DataGrid.Cols(DataGrid.Col).Name <> "" Then
                     If DataGrid.Cols(DataGrid.Col).Visible Then
@@ -218,7 +218,7 @@ Partial Class ucData
             AppGlobal.LastError = Compare.StringLookup.GetString(57629) & ex.ToString()
             MessageBox.Show(AppGlobal.ErrorFormat(FormResources.ErrorResources.GetString(Compare.StringLookup.GetString(57678)), ex.Message, ""), Application.ProductName & Compare.StringLookup.GetString(1967) & FormResources.ErrorResources.GetString(Compare.StringLookup.GetString(4793)), MessageBoxButtons.OK, MessageBoxIcon.Asterisk)
         Finally
-            _isFindWrapped = False
+            _isSyncingColumnCombo = False
         End Try
     End Sub
 

@@ -288,7 +288,7 @@ Partial Public Class ucData
     ''' The button's Tag chooses the action, not its text, because the text is localized. Any other
     ''' tag does nothing.
     ''' </summary>
-    Private Sub CancelLoad(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ActionButton.Click
+    Private Sub OnActionButtonClick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ActionButton.Click
 
         Dim strSearchType As String
 

@@ -48,8 +48,8 @@ Partial Public Class ucData
 
     Private Sub OnRibbonColumnSelected(sender As System.Object, e As System.EventArgs) Handles ColsComboBox.SelectedIndexChanged
         Try
-            If _isFindWrapped = False Then
-                ' Selection is ignored while _isFindWrapped is set.
+            If _isSyncingColumnCombo = False Then
+                ' Selection is ignored while _isSyncingColumnCombo is set.
                 Me.DataGrid.Col = Me.DataGrid.Cols(Me.ColsComboBox.SelectedItem.Name).Index
 
                 If Me.DataGrid.Cols(Me.ColsComboBox.SelectedItem.Name).Visible = False Then
@@ -79,7 +79,7 @@ Partial Public Class ucData
                     Dim intIncrement As Integer 'Need this incase first row is not visible
                     Dim i As Integer = Convert.ToInt32(RowNumberBox.Value)
 
-                    If _isAutoFindEnabled = True Then
+                    If _isSpinForward = True Then
                         intIncrement = 1
                     Else
                         intIncrement = -1
@@ -113,9 +113,9 @@ Partial Public Class ucData
             ' A delta of 1 means forward. Any other delta makes the next hidden-row walk go
             ' backward.
             If CType(e, C1.Win.C1Ribbon.SpinButtonClickEventArgs).Delta = 1 Then
-                _isAutoFindEnabled = True
+                _isSpinForward = True
             Else
-                _isAutoFindEnabled = False
+                _isSpinForward = False
             End If
         Catch ex As Exception
             AppGlobal.LastError = "[LastError]" & ex.ToString
@@ -126,7 +126,7 @@ Partial Public Class ucData
     ''' <summary>
     ''' Only the RowData panel updates _focusedControl. Other panels leave it as it was.
     ''' </summary>
-    Private Sub OnPanelSelectionChanged(sender As Object, e As System.EventArgs) Handles NavigationBar.ButtonClick
+    Private Sub OnNavBarButtonClick(sender As Object, e As System.EventArgs) Handles NavigationBar.ButtonClick
         If CType(Me.NavigationBar.Panels(Me.NavigationBar.SelectedButtonIndex), System.Windows.Forms.Control).Name = "pnlDataPictureView" Then
             _focusedControl = DataFocusControlEnum.RowData
         End If

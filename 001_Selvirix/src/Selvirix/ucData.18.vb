@@ -18,7 +18,7 @@ Partial Public Class ucData
     ''' Showing the columns panel refreshes row details, and showing the rows panel refreshes column
     ''' details. An index of -1 means no panel is selected.
     ''' </summary>
-    Private Sub OnPanelSelectionChanged2(ByVal sender As Object, ByVal e As System.EventArgs) Handles NavigationBar.SelectedPanelChanged
+    Private Sub OnSelectedPanelChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles NavigationBar.SelectedPanelChanged
         If NavigationBar.SelectedButtonIndex >= 0 Then
             Select Case NavigationBar.Panels(NavigationBar.SelectedButtonIndex).Name
                 Case "pnlDataPictureView"
@@ -327,22 +327,22 @@ Partial Public Class ucData
     ''' other text.
     ''' </summary>
     Private Sub AddOrSelectComboItem()
-        Dim nSeletectedIndex As Integer = -1
+        Dim nSelectedIndex As Integer = -1
         Dim j As Integer = 0
         While j < FilterComboBox.Items.Count
             If FilterComboBox.Items(j).ToString = FilterComboBox.Text Then
-                nSeletectedIndex = j
+                nSelectedIndex = j
                 Exit While
             End If
             j = j + 1
         End While
         Dim cSelectedValue As String
-        If nSeletectedIndex = -1 Then
+        If nSelectedIndex = -1 Then
             'if not found then insert it at top
             FilterComboBox.Items.Insert(0, FilterComboBox.Text)
         Else
-            cSelectedValue = FilterComboBox.Items(nSeletectedIndex).ToString
-            FilterComboBox.Items.RemoveAt(nSeletectedIndex)
+            cSelectedValue = FilterComboBox.Items(nSelectedIndex).ToString
+            FilterComboBox.Items.RemoveAt(nSelectedIndex)
             'now add it at top
             FilterComboBox.Items.Insert(0, cSelectedValue)
             ' The text is set again so the box shows the item that was moved to the top.

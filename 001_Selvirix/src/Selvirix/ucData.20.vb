@@ -12,11 +12,11 @@ Partial Public Class ucData
         Dim bFixed As Boolean
         ' -1 means no hit yet. initialLine starts at -2 because -1 is already FindRowRegex's
         ' not-found result.
-        Dim initialLine, startRow, nextColY, nextColYX, nextPositionY, nextPositionYX, col, foundLine, rowVisibilty As Integer
+        Dim initialLine, startRow, nextColY, nextColYX, nextPositionY, nextPositionYX, col, foundLine, startRowOffset As Integer
         Dim stext As String = ""
 
         col = -1
-        rowVisibilty = 0
+        startRowOffset = 0
         nextPositionY = -1
         nextColY = -1
         nextPositionYX = -1
@@ -164,11 +164,11 @@ Partial Public Class ucData
                     ' 5, column 3, columns 3 and up start at row 5 and columns 1 to 2 start at row
                     ' 6.
                     If col >= DataGrid.Col Then
-                        rowVisibilty = 0
+                        startRowOffset = 0
                     Else
-                        rowVisibilty = 1
+                        startRowOffset = 1
                     End If
-                    startRow = DataGrid.Row + rowVisibilty
+                    startRow = DataGrid.Row + startRowOffset
                     Do While foundLine <> -1
                         foundLine = DataGrid.FindRowRegex(stext, startRow, col, CaseSensitiveOption.Checked)
 
@@ -188,7 +188,7 @@ Partial Public Class ucData
                     If initialLine <> -2 Then
                         ' A first hit above the start row has wrapped round. It is kept apart so
                         ' hits after the cursor always win.
-                        If initialLine < DataGrid.Row + rowVisibilty Then
+                        If initialLine < DataGrid.Row + startRowOffset Then
                             If nextPositionYX = -1 Then
                                 nextPositionYX = initialLine
                                 nextColYX = col
@@ -226,11 +226,11 @@ Partial Public Class ucData
                     initialLine = -2
                     foundLine = 0
                     If col >= DataGrid.Col Then
-                        rowVisibilty = 0
+                        startRowOffset = 0
                     Else
-                        rowVisibilty = 1
+                        startRowOffset = 1
                     End If
-                    startRow = DataGrid.Row + rowVisibilty
+                    startRow = DataGrid.Row + startRowOffset
                     Do While foundLine <> -1
                         foundLine = DataGrid.FindRowRegex(stext, startRow, col, CaseSensitiveOption.Checked)
 
@@ -248,7 +248,7 @@ Partial Public Class ucData
                         End If
                     Loop
                     If initialLine <> -2 Then
-                        If initialLine < DataGrid.Row + rowVisibilty Then
+                        If initialLine < DataGrid.Row + startRowOffset Then
                             If nextPositionYX = -1 Then
                                 nextPositionYX = initialLine
                                 nextColYX = col
@@ -286,11 +286,11 @@ Partial Public Class ucData
                     ' Here the current column also starts one row lower, unlike the marking mode,
                     ' so find-next always moves off the current cell.
                     If col > DataGrid.Col Then
-                        rowVisibilty = 0
+                        startRowOffset = 0
                     Else
-                        rowVisibilty = 1
+                        startRowOffset = 1
                     End If
-                    row = DataGrid.Row + rowVisibilty
+                    row = DataGrid.Row + startRowOffset
                     foundLine = -2
                     initialLine = -2
                     Do While foundLine <> -1
@@ -299,7 +299,7 @@ Partial Public Class ucData
                             If DataGrid.Rows(foundLine).Visible Then
                                 ' Only the first visible hit per column matters. The loop ends as
                                 ' soon as one is recorded.
-                                If foundLine < DataGrid.Row + rowVisibilty Then
+                                If foundLine < DataGrid.Row + startRowOffset Then
                                     If nextPositionYX = -1 Then
                                         nextPositionYX = foundLine
                                         nextColYX = col

@@ -147,7 +147,7 @@ Partial Public Class ucData
 
             ' The flag is set inside Try so that Finally clears it, even when an exception
             ' escapes. No Catch is present, so errors reach the caller.
-            _isProfileChanging = True
+            _isSavingLayout = True
 
             oGridLayout.DataTableType = cDataTable.DataTableType
             oGridLayout.Catalog = cDataTable.CatalogName & ""
@@ -198,7 +198,7 @@ Partial Public Class ucData
                 End If
             Next
         Finally
-            _isProfileChanging = False
+            _isSavingLayout = False
         End Try
     End Sub
 

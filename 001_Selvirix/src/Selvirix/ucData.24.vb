@@ -10,20 +10,21 @@ Partial Public Class ucData
 #Region "Layout Methods"
 
     ''' <summary>
-    ''' Stores the table's type, catalog, schema and name in the _lastFindText, _lastLookInText and
-    ''' _lastFilterText fields, because MatchesSelectedTable is passed to List.Find and can only
-    ''' receive the layout. These fields must be set before any Find call.
+    ''' Stores the table's type, catalog, schema and name in the _layoutTableType,
+    ''' _layoutCatalogName, _layoutSchemaName and _layoutTableName fields, because
+    ''' MatchesSelectedTable is passed to List.Find and can only receive the layout. These fields
+    ''' must be set before any Find call.
     ''' </summary>
     Private Sub ApplyTableLayout(ByRef oSourceTable As CDataTable)
 
         Try
             'Load Table Layout
-            _dataTableType = oSourceTable.DataTableType
+            _layoutTableType = oSourceTable.DataTableType
             ' Appending "" turns Nothing into an empty string, so a missing name and an empty name
             ' give the same key on both sides of the match.
-            _lastFindText = oSourceTable.CatalogName & ""
-            _lastLookInText = oSourceTable.SchemaName & ""
-            _lastFilterText = oSourceTable.TableName & ""
+            _layoutCatalogName = oSourceTable.CatalogName & ""
+            _layoutSchemaName = oSourceTable.SchemaName & ""
+            _layoutTableName = oSourceTable.TableName & ""
 
             'Set the Grid Layout if there is any
             Dim oLayout As GridLayout = _dataSettings.Layouts.Find(AddressOf MatchesSelectedTable)
@@ -81,7 +82,7 @@ Partial Public Class ucData
         Dim sSchemaName As String = oDLayout.Schema & ""
         Dim sTableName As String = oDLayout.Table & ""
 
-        If dtType = _dataTableType And sCatalogName = _lastFindText And sSchemaName = _lastLookInText And sTableName = _lastFilterText Then Return True
+        If dtType = _layoutTableType And sCatalogName = _layoutCatalogName And sSchemaName = _layoutSchemaName And sTableName = _layoutTableName Then Return True
         Return False
 
     End Function
@@ -128,11 +129,11 @@ Partial Public Class ucData
                         sCurrentTable = _dataSettings.Layouts(aiLayout).Table
 
                         ' Other connection types also require the catalog in column 0 to match.
-                        Dim oOLEDBResultSet = From oRow As DataRow In _dataSet.Tables("Tables")
+                        Dim oResultSet = From oRow As DataRow In _dataSet.Tables("Tables")
                                               Select CatalogName = If(oRow.IsNull(0), "", CStr(oRow.Item(0))), SchemaName = If(oRow.IsNull(1), "", CStr(oRow.Item(1))), TableName = If(oRow.IsNull(2), "", CStr(oRow.Item(2)))
                                               Where CatalogName = sCurrentCatalog And SchemaName = sCurrentSchema And TableName = sCurrentTable
 
-                        If oOLEDBResultSet.Count = 0 Then _dataSettings.Layouts.Remove(_dataSettings.Layouts(aiLayout))
+                        If oResultSet.Count = 0 Then _dataSettings.Layouts.Remove(_dataSettings.Layouts(aiLayout))
                     ElseIf _dataSettings.Layouts(aiLayout).DataTableType = DataTableTypeEnum.SQLEditor Then
                         _dataSettings.Layouts.Remove(_dataSettings.Layouts(aiLayout))
                     End If
@@ -153,10 +154,10 @@ Partial Public Class ucData
         If oDiagResult = Windows.Forms.DialogResult.Yes Then
             If _dataSettings Is Nothing = False AndAlso _dataSettings.SelectedTable Is Nothing = False AndAlso _dataSettings.Layouts Is Nothing = False Then
                 'Remove the Table Layout if there is any
-                _dataTableType = _dataSettings.SelectedTable.DataTableType
-                _lastFindText = _dataSettings.SelectedTable.CatalogName & ""
-                _lastLookInText = _dataSettings.SelectedTable.SchemaName & ""
-                _lastFilterText = _dataSettings.SelectedTable.TableName & ""
+                _layoutTableType = _dataSettings.SelectedTable.DataTableType
+                _layoutCatalogName = _dataSettings.SelectedTable.CatalogName & ""
+                _layoutSchemaName = _dataSettings.SelectedTable.SchemaName & ""
+                _layoutTableName = _dataSettings.SelectedTable.TableName & ""
 
                 Dim oLayout As GridLayout = _dataSettings.Layouts.Find(AddressOf MatchesSelectedTable)
                 ' Find returns the first match only, so only one layout is removed per call.

@@ -205,8 +205,8 @@ Partial Public Class ucData
     Private Sub ExpressionNodeChecked(sender As Object, e As TreeViewEventArgs) Handles ExpressionTree.AfterCheck
         Try
 
-            ' Check changes are ignored while a profile is changing.
-            If _isProfileChanging Then Return
+            ' Check changes are ignored while a layout is being saved.
+            If _isSavingLayout Then Return
 
             Dim expr As Expression = DirectCast(e.Node.Tag, Expression)
             If expr IsNot Nothing Then

@@ -32,7 +32,7 @@ Partial Public Class ucData
 #Region "Form - Initialize"
 
     'Sets the captions, images, grid settings and data option defaults of the control
-    Private Sub ApplyResourceText() Handles MyBase.Load
+    Private Sub ucData_Load() Handles MyBase.Load
 
         ' The tab control needs at least two pages, or this throws.
         MainTabControl.TabPages(0).Text = FormResources.MainResources.GetString("TableInfo")

@@ -104,7 +104,7 @@ Partial Public Class ucData
         DataTree.SelectedNode = newNode
     End Sub
 
-    Private Sub txtSelectCols_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles ucTablesTreebase.TextChanged
+    Private Sub ucTablesTreebase_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles ucTablesTreebase.TextChanged
         ' This writes straight into whichever profile AfterSelect last stored. It gets Nothing
         ' when a node without a Tag was chosen.
         _profile.SelectCols = ucTablesTreebase.Text
@@ -134,7 +134,7 @@ Partial Public Class ucData
     End Sub
 
 
-    Private Sub txtSearchTables_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub RunEditorStatement(ByVal sender As Object, ByVal e As System.EventArgs)
 
         Try
             Dim intLen As Integer
@@ -143,7 +143,7 @@ Partial Public Class ucData
             Dim strFirstChar As String
 
             If SearchBox.Text <> "" Then
-                If _isColumnsVisible Then 'Text changed by user;
+                If _isSqlTextEdited Then 'Text changed by user;
 
                     'Start analyzing SQL to see if we have a SELECT statement;
                     '   This is done to allow the user to concentrate on the SELECT statement by not requiring
@@ -174,22 +174,22 @@ Partial Public Class ucData
 
                     'If Selct requires updating;
                     If SearchBox.Text <> strToParse Then
-                        ' _isDeleting is raised only while the box is rewritten in code. The
+                        ' _suppressEditorEvents is raised only while the box is rewritten in code. The
                         ' Finally block lowers it again even if a later step throws.
-                        _isDeleting = True
+                        _suppressEditorEvents = True
                         SearchBox.Text = strToParse
-                        _isDeleting = False
+                        _suppressEditorEvents = False
                     End If
                     ' Clearing this flag means later edits are not parsed or added to the history
                     ' until a paste or clear sets it again.
-                    _isColumnsVisible = False
+                    _isSqlTextEdited = False
 
                     'Add to SQL list;
                     _dataSettings.SQLEditor.SQL = strToParse
                     _dataSettings.SQLEditor.AddSQLToList()
                     ' The history position now points at the statement just added, so Back steps
                     ' to the one before it and Next has nothing further.
-                    _currentIndex = _dataSettings.SQLEditor.SQLStatements.Count - 1
+                    _sqlHistoryIndex = _dataSettings.SQLEditor.SQLStatements.Count - 1
                     UpdateNavigationButtons()
                 End If
             Else
@@ -204,7 +204,7 @@ Partial Public Class ucData
             AppGlobal.LastError = "txtSelectCols_TextChanged failed.." & ex.ToString
             Dim s As DialogResult = MessageBox.Show(AppGlobal.ErrorFormat(FormResources.ErrorResources.GetString("msg_unableToSetSelectedColumns."), ex.Message, ""), Application.ProductName & " " & FormResources.ErrorResources.GetString("msg_ERROR"), MessageBoxButtons.OK, MessageBoxIcon.Asterisk)
         Finally
-            _isDeleting = False
+            _suppressEditorEvents = False
         End Try
     End Sub
 
@@ -213,26 +213,26 @@ Partial Public Class ucData
             'This event allow users to navigate back through the SQL statements used for 
             '   the tables profile search;
             Dim objSQLEditor As TALBETOR.CSQLEditor
-            _isDeleting = True
+            _suppressEditorEvents = True
             objSQLEditor = _dataSettings.SQLEditor
             ' Back stops at index 0. An index of -1 is handled below instead.
-            If objSQLEditor.SQLStatements.Count > 0 And _currentIndex > 0 Then
-                _currentIndex -= 1
-                SearchBox.Text = objSQLEditor.SQLStatements.Item(_currentIndex)
+            If objSQLEditor.SQLStatements.Count > 0 And _sqlHistoryIndex > 0 Then
+                _sqlHistoryIndex -= 1
+                SearchBox.Text = objSQLEditor.SQLStatements.Item(_sqlHistoryIndex)
                 SearchBox.SelectionStart = SearchBox.Text.Length
                 Dim blnFoc As Boolean = SearchBox.Focus
-                objSQLEditor.SQL = objSQLEditor.SQLStatements.Item(_currentIndex)
-                _isColumnsVisible = False
+                objSQLEditor.SQL = objSQLEditor.SQLStatements.Item(_sqlHistoryIndex)
+                _isSqlTextEdited = False
                 UpdateNavigationButtons()
 
 
-            ElseIf objSQLEditor.SQLStatements.Count > 0 And _currentIndex = -1 Then 'User has typed something; show last item;
-                _currentIndex = objSQLEditor.SQLStatements.Count - 1
-                SearchBox.Text = objSQLEditor.SQLStatements.Item(_currentIndex)
+            ElseIf objSQLEditor.SQLStatements.Count > 0 And _sqlHistoryIndex = -1 Then 'User has typed something; show last item;
+                _sqlHistoryIndex = objSQLEditor.SQLStatements.Count - 1
+                SearchBox.Text = objSQLEditor.SQLStatements.Item(_sqlHistoryIndex)
                 SearchBox.SelectionStart = SearchBox.Text.Length
                 SearchBox.Focus()
-                objSQLEditor.SQL = objSQLEditor.SQLStatements.Item(_currentIndex)
-                _isColumnsVisible = False
+                objSQLEditor.SQL = objSQLEditor.SQLStatements.Item(_sqlHistoryIndex)
+                _isSqlTextEdited = False
                 UpdateNavigationButtons()
             End If
             objSQLEditor = Nothing
@@ -241,7 +241,7 @@ Partial Public Class ucData
             AppGlobal.LastError = "btnSqlBack_Click failed.." & ex.ToString
             MessageBox.Show(AppGlobal.ErrorFormat(FormResources.ErrorResources.GetString("msg_unableToSearchSQLHistory."), ex.Message, ""), Application.ProductName & " " & FormResources.ErrorResources.GetString("msg_ERROR"), MessageBoxButtons.OK, MessageBoxIcon.Asterisk)
         Finally
-            _isDeleting = False
+            _suppressEditorEvents = False
         End Try
     End Sub
 
@@ -252,14 +252,14 @@ Partial Public Class ucData
             Dim objSQLEditor As TALBETOR.CSQLEditor
             objSQLEditor = _dataSettings.SQLEditor
             ' Next stops at the last statement. From -1 it moves to index 0, the oldest entry.
-            If (objSQLEditor.SQLStatements.Count > 0) And (_currentIndex < objSQLEditor.SQLStatements.Count - 1) Then
-                _isDeleting = True
-                _currentIndex += 1
-                SearchBox.Text = objSQLEditor.SQLStatements.Item(_currentIndex)
+            If (objSQLEditor.SQLStatements.Count > 0) And (_sqlHistoryIndex < objSQLEditor.SQLStatements.Count - 1) Then
+                _suppressEditorEvents = True
+                _sqlHistoryIndex += 1
+                SearchBox.Text = objSQLEditor.SQLStatements.Item(_sqlHistoryIndex)
                 SearchBox.SelectionStart = SearchBox.Text.Length
                 Dim blnFoc As Boolean = SearchBox.Focus
-                objSQLEditor.SQL = objSQLEditor.SQLStatements.Item(_currentIndex)
-                _isColumnsVisible = False
+                objSQLEditor.SQL = objSQLEditor.SQLStatements.Item(_sqlHistoryIndex)
+                _isSqlTextEdited = False
                 UpdateNavigationButtons()
             End If
             objSQLEditor = Nothing
@@ -268,18 +268,18 @@ Partial Public Class ucData
             AppGlobal.LastError = "btnSqlNext_Click failed.." & ex.ToString
             Dim s As DialogResult = MessageBox.Show(AppGlobal.ErrorFormat(FormResources.ErrorResources.GetString("msg_unableToNavigateSQLHistory."), ex.Message, ""), Application.ProductName & " " & FormResources.ErrorResources.GetString("msg_ERROR"), MessageBoxButtons.OK, MessageBoxIcon.Asterisk)
         Finally
-            _isDeleting = False
+            _suppressEditorEvents = False
         End Try
     End Sub
 
-    Private Sub tlbSearholder_ButtonClick(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub ClearSearchBoxClick(ByVal sender As System.Object, ByVal e As System.EventArgs)
         Try
             If Me.SearchBox.Text <> "" Then
-                _isDeleting = True
+                _suppressEditorEvents = True
                 Me.SearchBox.Text = ""
                 Me.InputBox.Text = FormResources.MainResources.GetString("msg_textHere") 'Write SQL statement here;
                 ' After clearing, the next text entered is parsed and recorded in the history.
-                _isColumnsVisible = True
+                _isSqlTextEdited = True
                 Dim blnFoc As Boolean = Me.SearchBox.Focus
             End If
         Catch ex As Exception
@@ -287,7 +287,7 @@ Partial Public Class ucData
             AppGlobal.LastError = "tlbSearholder_ButtonClick failed.." & ex.ToString
             Dim s As DialogResult = MessageBox.Show(AppGlobal.ErrorFormat(FormResources.ErrorResources.GetString("msg_unabletoClearSearchBox."), ex.Message, ""), Application.ProductName & " " & FormResources.ErrorResources.GetString("msg_ERROR"), MessageBoxButtons.OK, MessageBoxIcon.Asterisk)
         Finally
-            _isDeleting = False
+            _suppressEditorEvents = False
         End Try
     End Sub
 
@@ -306,16 +306,16 @@ Partial Public Class ucData
             ' A paste equal to the current text changes nothing, so the history position and
             ' buttons keep their state.
             If Me.SearchBox.Text <> Clipboard.GetText() Then
-                _isDeleting = True
+                _suppressEditorEvents = True
                 'Paste text;
                 Me.SearchBox.Text = Clipboard.GetText 'Replaces highlighted text with what's on clipboard;
                 Me.SearchBox.SelectionStart = SearchBox.Text.Length 'Put cursor at end of string;
-                _isColumnsVisible = True
+                _isSqlTextEdited = True
                 ' The undo item is looked up by key in the tool strip, and a missing key lands in
                 ' the Catch below.
                 Me.MainToolStrip2.Items.Item(StringLookup.GetString(10195)).Enabled = False 'Disable undo button;
                 ' Pasted text is not in the history, so the position is reset to -1.
-                _currentIndex = -1
+                _sqlHistoryIndex = -1
                 UpdateNavigationButtons()
                 Dim blnFoc As Boolean = Me.SearchBox.Focus
             End If
@@ -323,7 +323,7 @@ Partial Public Class ucData
             AppGlobal.LastError = "Paste failed.." & ex.ToString
             Dim s As DialogResult = MessageBox.Show(AppGlobal.ErrorFormat(FormResources.ErrorResources.GetString("msg_pasteOperationFailed."), ex.Message, ""), Application.ProductName & " " & FormResources.ErrorResources.GetString("msg_ERROR"), MessageBoxButtons.OK, MessageBoxIcon.Asterisk)
         Finally
-            _isDeleting = False
+            _suppressEditorEvents = False
         End Try
     End Sub
 

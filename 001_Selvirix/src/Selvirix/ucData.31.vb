@@ -57,24 +57,24 @@ Partial Public Class ucData
             If dlgResponse = Windows.Forms.DialogResult.Yes Then
 
                 ' Must be set before SearchBox.Text changes below; otherwise
-                ' HandleEditorTextChanged would reset _currentIndex to -1 and treat the recalled
+                ' HandleEditorTextChanged would reset _sqlHistoryIndex to -1 and treat the recalled
                 ' statement as new text.
-                _isDeleting = True
+                _suppressEditorEvents = True
 
                 Dim SQLEd As TALBETOR.CSQLEditor = Me._dataSettings.SQLEditor
-                ' The following statement shifts into _currentIndex, so staying on the same index
+                ' The following statement shifts into _sqlHistoryIndex, so staying on the same index
                 ' shows the next one.
-                SQLEd.SQLStatements.RemoveAt(Me._currentIndex)
-                If SQLEd.SQLStatements.Count > 0 And Me._currentIndex < (SQLEd.SQLStatements.Count - 1) Then
-                    Me.SearchBox.Text = SQLEd.SQLStatements.Item(Me._currentIndex)
-                    SQLEd.SQL = SQLEd.SQLStatements.Item(Me._currentIndex)
+                SQLEd.SQLStatements.RemoveAt(Me._sqlHistoryIndex)
+                If SQLEd.SQLStatements.Count > 0 And Me._sqlHistoryIndex < (SQLEd.SQLStatements.Count - 1) Then
+                    Me.SearchBox.Text = SQLEd.SQLStatements.Item(Me._sqlHistoryIndex)
+                    SQLEd.SQL = SQLEd.SQLStatements.Item(Me._sqlHistoryIndex)
                 ElseIf SQLEd.SQLStatements.Count > 0 Then
-                    Me._currentIndex = SQLEd.SQLStatements.Count - 1
-                    Me.SearchBox.Text = SQLEd.SQLStatements.Item(Me._currentIndex)
-                    SQLEd.SQL = SQLEd.SQLStatements.Item(Me._currentIndex)
+                    Me._sqlHistoryIndex = SQLEd.SQLStatements.Count - 1
+                    Me.SearchBox.Text = SQLEd.SQLStatements.Item(Me._sqlHistoryIndex)
+                    SQLEd.SQL = SQLEd.SQLStatements.Item(Me._sqlHistoryIndex)
                 Else
                     ' UpdateNavigationButtons turns this 0 into -1 because the list is now empty.
-                    Me._currentIndex = 0
+                    Me._sqlHistoryIndex = 0
                     Me.SearchBox.Text = ""
                     SQLEd.SQL = ""
                     Me.InputBox.Text = FormResources.MainResources.GetString(Compare.StringLookup.GetString(52892))
@@ -83,7 +83,7 @@ Partial Public Class ucData
 
 
                 ' ------------------------------------------
-                ' Check the bounds of _currentIndex
+                ' Check the bounds of _sqlHistoryIndex
                 ' ------------------------------------------
                 UpdateNavigationButtons()
 
@@ -96,7 +96,7 @@ Partial Public Class ucData
         Finally
 
             ' Cleared here so it is reset after a failure, and also when the user answers No.
-            _isDeleting = False
+            _suppressEditorEvents = False
 
         End Try
 
@@ -111,12 +111,12 @@ Partial Public Class ucData
             dlgResponse = MessageBox.Show(FormResources.MainResources.GetString(Compare.StringLookup.GetString(66724)), FormResources.MainResources.GetString(Compare.StringLookup.GetString(53658)), MessageBoxButtons.YesNo, MessageBoxIcon.Question, MessageBoxDefaultButton.Button1)
             If dlgResponse = Windows.Forms.DialogResult.Yes Then
 
-                ' _isDeleting is not set here, so the Text change raises the edited-text handling.
-                ' With an empty list, UpdateNavigationButtons forces _currentIndex to -1 either
+                ' _suppressEditorEvents is not set here, so the Text change raises the edited-text handling.
+                ' With an empty list, UpdateNavigationButtons forces _sqlHistoryIndex to -1 either
                 ' way.
                 Me._dataSettings.SQLEditor.SQLStatements.Clear()
                 Me.SearchBox.Text = ""
-                _isColumnsVisible = False
+                _isSqlTextEdited = False
 
                 UpdateNavigationButtons()
 
@@ -223,7 +223,7 @@ Partial Public Class ucData
                         End If
                     Next
 
-                    txtSearchTables_TextChanged(Nothing, Nothing)
+                    RunEditorStatement(Nothing, Nothing)
                     ' Suppressed only after running, so Enter still inserts a newline whenever
                     ' execution is declined.
                     e.SuppressKeyPress = True
@@ -240,11 +240,11 @@ Partial Public Class ucData
 
     Private Sub HandleEditorTextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles SearchBox.TextChanged
 
-        _isColumnsVisible = True
+        _isSqlTextEdited = True
         Me.MainToolStrip2.Items(Compare.StringLookup.GetString(10195)).Enabled = False
-        If Not _isDeleting Then
+        If Not _suppressEditorEvents Then
             ' Editing detaches the text from the saved list, so no entry counts as current.
-            _currentIndex = -1    ' new statement, none selected
+            _sqlHistoryIndex = -1    ' new statement, none selected
             UpdateNavigationButtons()
         End If
 
@@ -261,9 +261,9 @@ Partial Public Class ucData
             Me.MainToolStrip2.Items(Compare.StringLookup.GetString(53392)).Enabled = False
             Me.MainToolStrip2.Items(Compare.StringLookup.GetString(21389)).Enabled = False
             Me.MainToolStrip2.Items(Compare.StringLookup.GetString(10195)).Enabled = False
-            _currentIndex = -1
+            _sqlHistoryIndex = -1
 
-        ElseIf _currentIndex = -1 Then
+        ElseIf _sqlHistoryIndex = -1 Then
             ' We are adding a new statement
             Me.MainToolStrip2.Items(Compare.StringLookup.GetString(53392)).Enabled = True
             Me.MainToolStrip2.Items(Compare.StringLookup.GetString(21389)).Enabled = False
@@ -271,8 +271,8 @@ Partial Public Class ucData
         Else
             ' Index 0 and Count - 1 are the two ends of the list. The matching step button is
             ' disabled at each end.
-            If _currentIndex = 0 Then Me.MainToolStrip2.Items(Compare.StringLookup.GetString(53392)).Enabled = False Else Me.MainToolStrip2.Items(Compare.StringLookup.GetString(53392)).Enabled = True
-            If _currentIndex = SQLEd.SQLStatements.Count - 1 Then Me.MainToolStrip2.Items(Compare.StringLookup.GetString(21389)).Enabled = False Else Me.MainToolStrip2.Items(Compare.StringLookup.GetString(21389)).Enabled = True
+            If _sqlHistoryIndex = 0 Then Me.MainToolStrip2.Items(Compare.StringLookup.GetString(53392)).Enabled = False Else Me.MainToolStrip2.Items(Compare.StringLookup.GetString(53392)).Enabled = True
+            If _sqlHistoryIndex = SQLEd.SQLStatements.Count - 1 Then Me.MainToolStrip2.Items(Compare.StringLookup.GetString(21389)).Enabled = False Else Me.MainToolStrip2.Items(Compare.StringLookup.GetString(21389)).Enabled = True
             Me.MainToolStrip2.Items(Compare.StringLookup.GetString(10195)).Enabled = True
 
         End If
@@ -287,7 +287,7 @@ Partial Public Class ucData
     Private Sub HandleSplitterMoved(ByVal sender As Object, ByVal e As SplitterEventArgs) Handles EditorSplitContainer.SplitterMoved
         Try
             ' The divider position is not saved while a statement is being removed.
-            If _isDeleting Then Exit Sub
+            If _suppressEditorEvents Then Exit Sub
             ' The event can arrive before settings exist, so both levels are checked before
             ' writing.
             If Not Me._dataSettings Is Nothing Then

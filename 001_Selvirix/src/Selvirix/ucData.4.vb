@@ -52,7 +52,7 @@ Partial Public Class ucData
             ' If a key is missing from the image list, the lookup returns Nothing and the button
             ' shows no image.
             nTb = New ToolStripButton(FormResources.MainResources.GetString("AutoSaveButton"), _
-                    FormResources.ImageResources.imgStd16.Images("AutoSave"), AddressOf txtSearchTables_TextChanged)
+                    FormResources.ImageResources.imgStd16.Images("AutoSave"), AddressOf RunEditorStatement)
             nTb.ToolTipText = FormResources.MainResources.GetString("AutoSaveHint")
             ' This is the only button that shows both image and text. The others are image-only
             ' and rely on their tooltips.
@@ -99,7 +99,7 @@ Partial Public Class ucData
             Dim x7 As Integer = .Items.Add(nTb)
 
             nTb = New ToolStripButton(FormResources.MainResources.GetString("Command3"), _
-                FormResources.ImageResources.imgStd16.Images("Command3"), AddressOf tlbSearholder_ButtonClick)
+                FormResources.ImageResources.imgStd16.Images("Command3"), AddressOf ClearSearchBoxClick)
             nTb.ToolTipText = FormResources.MainResources.GetString("Command3Hint")
             nTb.DisplayStyle = ToolStripItemDisplayStyle.Image
             .Items.Add(nTb)

@@ -220,8 +220,8 @@ Partial Public Class ucData
             .HideRowDataNullValues = False
             .RowDataWordWrap = False
         End With
-        _findStatusText = ""
-        _isDataLoading = False
+        _treeConnectString = ""
+        _isSourceValid = False
         ' The data source is detached before Clear, so the grid is unbound when its contents are
         ' cleared.
         Me.DataGrid.DataSource = Nothing
@@ -229,7 +229,7 @@ Partial Public Class ucData
         Me.SearchBox.Text = ""
         ' Unlike the search box, the input box gets the prompt text instead of being left empty.
         Me.InputBox.Text = FormResources.MainResources.GetString("txtInputPrompt")
-        _isColumnsVisible = False
+        _isSqlTextEdited = False
         ' DataControlMode is not assigned above, so this branch depends only on the default that
         ' DataSettings starts with.
         If _dataSettings.DataControlMode = TALBETOR.DataSourceModeEnum.Internal Then

@@ -90,17 +90,17 @@ Partial Public Class ucData
                     If (Me.DataSourcesControl.DataSource(True).Valid = True) Then
                         ' Reading this property overwrites the stored flag whenever a source item
                         ' exists; with no item it returns whatever was last stored or set.
-                        _isDataLoading = True '//is valid when query then try bulk, just need to select file
+                        _isSourceValid = True '//is valid when query then try bulk, just need to select file
                     Else
-                        _isDataLoading = False
+                        _isSourceValid = False
                     End If
                 End If
             End If
 
-            Return _isDataLoading
+            Return _isSourceValid
         End Get
         Set(value As Boolean)
-            _isDataLoading = value
+            _isSourceValid = value
         End Set
     End Property
 
@@ -292,19 +292,19 @@ Partial Public Class ucData
                 Me.DataSourcesControl.DataSource(True) = Me._dataSettings.DataSource
                 Me.MainSplitContainer.Panel1Collapsed = False
                 If (Me._dataSettings.DataControlMode = DataSourceModeEnum.External) Then  '//schema should not callout for connection string change use schemastructure for that, rather when connstring change let user change tables
-                    ' _findStatusText holds the connection string the tree was last built from;
+                    ' _treeConnectString holds the connection string the tree was last built from;
                     ' the tree is rebuilt only when it differs.
-                    If (Me._dataSettings.DataSource.ConnectString <> _findStatusText) Then
+                    If (Me._dataSettings.DataSource.ConnectString <> _treeConnectString) Then
                         BuildSourceTree() '//as connect string changed update schemtreeview, last
-                        _findStatusText = Me._dataSettings.DataSource.ConnectString
+                        _treeConnectString = Me._dataSettings.DataSource.ConnectString
                     End If
                 Else
                     ' In schema mode the placeholder node named msSchema also forces a rebuild, so
                     ' the tree is built once a source arrives even if the connection string
                     ' matches.
-                    If (Me._dataSettings.DataSource.ConnectString <> _findStatusText) OrElse (Me.NavigationTree.Nodes.Count = 0) OrElse (Me.NavigationTree.Nodes(0).Name = msSchema) Then
+                    If (Me._dataSettings.DataSource.ConnectString <> _treeConnectString) OrElse (Me.NavigationTree.Nodes.Count = 0) OrElse (Me.NavigationTree.Nodes(0).Name = msSchema) Then
                         BuildSourceTree() '//as connect string changed update schemtreeview, last
-                        _findStatusText = Me._dataSettings.DataSource.ConnectString
+                        _treeConnectString = Me._dataSettings.DataSource.ConnectString
                     End If
                 End If
                 ' Runs after any tree rebuild so pruning works against the current source.

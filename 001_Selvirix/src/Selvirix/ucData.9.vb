@@ -20,10 +20,10 @@ Partial Public Class ucData
             ' The three editor and designer views leave StatusBar, NavigationBar, TitleLabel and
             ' DescriptionBox as the previous view left them.
             Case "WK_DataEditor", "StatusBar", StringLookup.GetString(11866)
-                ' _isDeleting is True only while the panels and navigation buttons are being
+                ' _suppressEditorEvents is True only while the panels and navigation buttons are being
                 ' rearranged. Anything that reads it during UpdateNavigationButtons sees True, and
                 ' it is already False again before the splitter and settings are restored.
-                _isDeleting = True
+                _suppressEditorEvents = True
                 SourcePanel.Visible = False
                 EditorSplitContainer.Visible = True
                 EditorSplitContainer.Panel1Collapsed = False
@@ -32,7 +32,7 @@ Partial Public Class ucData
                 ContentPanel.Visible = False
                 ResultPanel.Visible = False
                 UpdateNavigationButtons()
-                _isDeleting = False
+                _suppressEditorEvents = False
                 ' This is set after the container is made visible and Panel1 is expanded. A stored
                 ' position outside the container's allowed range makes SplitContainer throw.
                 EditorSplitContainer.SplitterDistance = _dataSettings.SQLEditor.SplitterPosition
@@ -144,7 +144,7 @@ Partial Public Class ucData
                 CType(NavigationBar.Panels(5), Control).Enabled = False
             Case "WK_GetCounts", LBL_LOADALL, StringLookup.GetString(55446), "btnSearchEnabled"
                 DescriptionBox.Top = _staticValue2
-                ' The button loads the selected node: CancelLoad and SetDataLoadManual read this Tag.
+                ' The button loads the selected node: OnActionButtonClick and SetDataLoadManual read this Tag.
                 ActionButton.Text = FormResources.MainResources.GetString(LBL_LOADALL)
                 ActionButton.Tag = LBL_LOADALL
                 ActionButton.Visible = True

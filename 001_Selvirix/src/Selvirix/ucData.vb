@@ -105,14 +105,14 @@ Partial Public Class ucData
     Private _dataTable As System.Data.DataTable = Nothing
     Private _zoomCell As ZoomCell = Nothing
     Private _toolTip As System.Windows.Forms.ToolTip
-    Private _isDataLoading As Boolean
+    Private _isSourceValid As Boolean
     Private _restoreSelectedTable As Boolean = False
     Private _firstColumnWidth As Integer = -1
     Private _selectedColumnName As String = ""
-    Private _dataTableType As TALBETOR.DataTableTypeEnum = -1
-    Private _lastFindText As String = ""
-    Private _lastLookInText As String = ""
-    Private _lastFilterText As String = ""
+    Private _layoutTableType As TALBETOR.DataTableTypeEnum = -1
+    Private _layoutCatalogName As String = ""
+    Private _layoutSchemaName As String = ""
+    Private _layoutTableName As String = ""
     ''' <summary>
     ''' Field initializers run right after MyBase.New and before InitializeComponent, so
     ''' StringLookup must be usable as soon as the control is constructed.
@@ -128,17 +128,17 @@ Partial Public Class ucData
     Private _profile As TALBETOR.Profile
     Private _highlightedNode As System.Windows.Forms.TreeNode
     Private _ignoreSelectionChange As Boolean = False
-    Private _isProfileChanging As Boolean = False
+    Private _isSavingLayout As Boolean = False
     Private _filterActive As Boolean = False
-    Private _findStatusText As String
-    Private _findMatchCount As Integer = 0
-    Private _isFindWrapped As Boolean = False
-    Private _isAutoFindEnabled As Boolean = True
+    Private _treeConnectString As String
+    Private _visibleRowCount As Integer = 0
+    Private _isSyncingColumnCombo As Boolean = False
+    Private _isSpinForward As Boolean = True
     Private _excludeHiddenRows As Boolean = False
     Private _clipboardCopied As Boolean = False
-    Private _isColumnsVisible As Boolean = False
-    Private _isDeleting As Boolean = False
-    Private _currentIndex As Integer = -1
+    Private _isSqlTextEdited As Boolean = False
+    Private _suppressEditorEvents As Boolean = False
+    Private _sqlHistoryIndex As Integer = -1
     Private _focusedControl As DataFocusControlEnum = DataFocusControlEnum.Data
 
     ''' <summary>
