@@ -135,15 +135,15 @@ Partial Public Class ucData
     Private Sub ApplyPanelCollapseLayout(sender As Object, e As System.ComponentModel.CancelEventArgs) Handles NavigationBar.CollapseButtonClick
         ' The static keeps the expanded splitter distance between clicks. It starts as the
         ' distance at the first click.
-        Static _staticValue5 As Integer = MainSplitContainer.SplitterDistance
+        Static expandedSplitterDistance As Integer = MainSplitContainer.SplitterDistance
 
         If NavigationBar.Collapsed = False Then
             NavigationBar.Dock = Windows.Forms.DockStyle.Fill
-            MainSplitContainer.SplitterDistance = _staticValue5
+            MainSplitContainer.SplitterDistance = expandedSplitterDistance
             MainSplitContainer.IsSplitterFixed = False
         Else
             ' Save the width before shrinking to Panel1MinSize, so expanding can restore it.
-            _staticValue5 = MainSplitContainer.SplitterDistance
+            expandedSplitterDistance = MainSplitContainer.SplitterDistance
             NavigationBar.Dock = Windows.Forms.DockStyle.Left
             MainSplitContainer.SplitterDistance = MainSplitContainer.Panel1MinSize
             MainSplitContainer.IsSplitterFixed = True
@@ -154,17 +154,17 @@ Partial Public Class ucData
 
         ' Holds the last row shown, so the row grid is rebuilt only when the row changes. Passing
         ' Refresh = True forces a rebuild.
-        Static _staticValue1 As Integer = -1
+        Static lastShownRow As Integer = -1
 
         If Refresh = True Then
-            _staticValue1 = -1
+            lastShownRow = -1
         End If
 
         With DataGrid
             ' Row 0 is the header row. Nothing is built unless the RowData panel is selected.
-            If .DataSource IsNot Nothing AndAlso .Row > 0 And .Row <> _staticValue1 And CType(Me.NavigationBar.Panels(Me.NavigationBar.SelectedButtonIndex), System.Windows.Forms.Control).Name = "pnlDataPictureView" Then
+            If .DataSource IsNot Nothing AndAlso .Row > 0 And .Row <> lastShownRow And CType(Me.NavigationBar.Panels(Me.NavigationBar.SelectedButtonIndex), System.Windows.Forms.Control).Name = "pnlDataPictureView" Then
                 RowDataGrid.DataSource = CreateRowDataGrid(Me.DataGrid)
-                _staticValue1 = .Row
+                lastShownRow = .Row
                 If _dataSettings.HideRowDataNullValues = True Then
                     ApplyRowVisibility(_dataSettings.HideRowDataNullValues)
                 End If
@@ -177,15 +177,15 @@ Partial Public Class ucData
     Private Sub RefreshColumnDetails(Optional ByVal Refresh As Boolean = False)
         ' Holds the last column shown. Refresh = True clears it, so the same column can be shown
         ' again.
-        Static _staticValue4 As Integer = -1
+        Static lastShownColumn As Integer = -1
 
         If Refresh = True Then
-            _staticValue4 = -1
+            lastShownColumn = -1
         End If
 
         'Only have header selected once per column to avoid moving column headers.
         With DataGrid
-            If .DataSource IsNot Nothing AndAlso .Col > 0 And .Col <> _staticValue4 And CType(Me.NavigationBar.Panels(Me.NavigationBar.SelectedButtonIndex), System.Windows.Forms.Control).Name = cNavPropertyLinks Then
+            If .DataSource IsNot Nothing AndAlso .Col > 0 And .Col <> lastShownColumn And CType(Me.NavigationBar.Panels(Me.NavigationBar.SelectedButtonIndex), System.Windows.Forms.Control).Name = cNavPropertyLinks Then
                 ' Grid data tables get a layout object in the property editor. Other table types
                 ' are passed by name to ShowColumnDetails.
                 If _dataSettings.SelectedTable Is Nothing OrElse _dataSettings.SelectedTable.DataTableType = TALBETOR.DataTableTypeEnum.SQLEditor Then
@@ -203,7 +203,7 @@ Partial Public Class ucData
                     ShowColumnDetails(Me.DataGrid.Cols(Me.DataGrid.Col).Name)
                 End If
 
-                _staticValue4 = .Col
+                lastShownColumn = .Col
             End If
         End With
     End Sub

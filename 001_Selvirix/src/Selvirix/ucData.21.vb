@@ -133,75 +133,75 @@ Partial Public Class ucData
                                 ' part count, an empty search text, or a flag that is not T or F
                                 ' leaves the cell unchanged.
                                 If msgParts.GetUpperBound(0) = 4 Then
-                                    Dim fl As Boolean = True
-                                    Dim De As Boolean = False
-                                    Dim Df As Boolean = False
-                                    Dim Dg As Boolean = False
-                                    Dim Dh As Boolean = False
+                                    Dim argsValid As Boolean = True
+                                    Dim matchCase As Boolean = False
+                                    Dim keepMatch As Boolean = False
+                                    Dim clearIfNotFound As Boolean = False
+                                    Dim trimResult As Boolean = False
                                     '............................................................................................
                                     If msgParts(0).Trim = "" Then
-                                        fl = False
+                                        argsValid = False
                                     Else
                                         msgParts(0) = msgParts(0).Replace("Ct", "TS")
                                     End If
-                                    If fl Then
+                                    If argsValid Then
                                         If msgParts(1).ToUpper.Trim = "T" Then
-                                            De = True
+                                            matchCase = True
                                         ElseIf msgParts(1).ToUpper.Trim = "F" Then
-                                            De = False
+                                            matchCase = False
                                         Else
-                                            fl = False
+                                            argsValid = False
                                         End If
                                     End If
-                                    If fl Then
+                                    If argsValid Then
                                         If msgParts(2).ToUpper.Trim = "T" Then
-                                            Df = True
+                                            keepMatch = True
                                         ElseIf msgParts(2).ToUpper.Trim = "F" Then
-                                            Df = False
+                                            keepMatch = False
                                         Else
-                                            fl = False
+                                            argsValid = False
                                         End If
                                     End If
-                                    If fl Then
+                                    If argsValid Then
                                         If msgParts(3).ToUpper.Trim = "T" Then
-                                            Dg = True
+                                            clearIfNotFound = True
                                         ElseIf msgParts(3).ToUpper.Trim = "F" Then
-                                            Dg = False
+                                            clearIfNotFound = False
                                         Else
-                                            fl = False
+                                            argsValid = False
                                         End If
                                     End If
-                                    If fl Then
+                                    If argsValid Then
                                         If msgParts(4).ToUpper.Trim = "T" Then
-                                            Dh = True
+                                            trimResult = True
                                         ElseIf msgParts(4).ToUpper.Trim = "F" Then
-                                            Dh = False
+                                            trimResult = False
                                         Else
-                                            fl = False
+                                            argsValid = False
                                         End If
                                     End If
 
                                     '............................................................................................
-                                    If fl Then
-                                        Dim DK As Integer
-                                        If De Then
-                                            DK = e.Text.IndexOf(msgParts(0))
+                                    If argsValid Then
+                                        Dim matchIndex As Integer
+                                        If matchCase Then
+                                            matchIndex = e.Text.IndexOf(msgParts(0))
                                         Else
-                                            DK = e.Text.ToUpper.IndexOf(msgParts(0).ToUpper)
+                                            matchIndex = e.Text.ToUpper.IndexOf(msgParts(0).ToUpper)
                                         End If
                                         ' Only a match after the first character cuts the text. A
                                         ' match at index 0 takes the Else branch, the same as no
                                         ' match. With "key=value", search "=" and the keep-match
-                                        ' flag F, DK is 3, moves past the match to 4, and the cell
+                                        ' flag F, matchIndex is 3, moves past the match to 4, and the cell
                                         ' shows "value". With the flag T it shows "=value".
-                                        If DK > 0 Then
-                                            If Df = False Then DK = DK + msgParts(0).Length
-                                            e.Text = e.Text.Substring(DK, e.Text.Length - DK)
-                                            If Dh Then
+                                        If matchIndex > 0 Then
+                                            If keepMatch = False Then matchIndex = matchIndex + msgParts(0).Length
+                                            e.Text = e.Text.Substring(matchIndex, e.Text.Length - matchIndex)
+                                            If trimResult Then
                                                 e.Text = e.Text.Trim
                                             End If
                                         Else
-                                            If Dg Then
+                                            If clearIfNotFound Then
                                                 e.Text = ""
                                             End If
                                         End If
@@ -213,73 +213,73 @@ Partial Public Class ucData
                                 ' Same five parts as the EV rule, but here the text before the
                                 ' match is kept instead of the text after it.
                                 If msgParts.GetUpperBound(0) = 4 Then
-                                    Dim fl As Boolean = True
-                                    Dim De As Boolean = False
-                                    Dim Df As Boolean = False
-                                    Dim Dg As Boolean = False
-                                    Dim Dh As Boolean = False
+                                    Dim argsValid As Boolean = True
+                                    Dim matchCase As Boolean = False
+                                    Dim keepMatch As Boolean = False
+                                    Dim clearIfNotFound As Boolean = False
+                                    Dim trimResult As Boolean = False
                                     '............................................................................................
                                     If msgParts(0).Trim = "" Then
-                                        fl = False
+                                        argsValid = False
                                     Else
                                         msgParts(0) = msgParts(0).Replace("Ct", "TS")
                                     End If
-                                    If fl Then
+                                    If argsValid Then
                                         If msgParts(1).ToUpper.Trim = "T" Then
-                                            De = True
+                                            matchCase = True
                                         ElseIf msgParts(1).ToUpper.Trim = "F" Then
-                                            De = False
+                                            matchCase = False
                                         Else
-                                            fl = False
+                                            argsValid = False
                                         End If
                                     End If
-                                    If fl Then
+                                    If argsValid Then
                                         If msgParts(2).ToUpper.Trim = "T" Then
-                                            Df = True
+                                            keepMatch = True
                                         ElseIf msgParts(2).ToUpper.Trim = "F" Then
-                                            Df = False
+                                            keepMatch = False
                                         Else
-                                            fl = False
+                                            argsValid = False
                                         End If
                                     End If
-                                    If fl Then
+                                    If argsValid Then
                                         If msgParts(3).ToUpper.Trim = "T" Then
-                                            Dg = True
+                                            clearIfNotFound = True
                                         ElseIf msgParts(3).ToUpper.Trim = "F" Then
-                                            Dg = False
+                                            clearIfNotFound = False
                                         Else
-                                            fl = False
+                                            argsValid = False
                                         End If
                                     End If
-                                    If fl Then
+                                    If argsValid Then
                                         If msgParts(4).ToUpper.Trim = "T" Then
-                                            Dh = True
+                                            trimResult = True
                                         ElseIf msgParts(4).ToUpper.Trim = "F" Then
-                                            Dh = False
+                                            trimResult = False
                                         Else
-                                            fl = False
+                                            argsValid = False
                                         End If
                                     End If
 
                                     '............................................................................................
-                                    If fl Then
-                                        Dim DK As Integer
-                                        If De Then
-                                            DK = e.Text.IndexOf(msgParts(0))
+                                    If argsValid Then
+                                        Dim matchIndex As Integer
+                                        If matchCase Then
+                                            matchIndex = e.Text.IndexOf(msgParts(0))
                                         Else
-                                            DK = e.Text.ToUpper.IndexOf(msgParts(0).ToUpper)
+                                            matchIndex = e.Text.ToUpper.IndexOf(msgParts(0).ToUpper)
                                         End If
                                         ' As in the EV branch, a match at index 0 is handled like
                                         ' no match. With "key=value" and search "=", flag F gives
                                         ' Remove(3), so "key". Flag T gives Remove(4), so "key=".
-                                        If DK > 0 Then
-                                            If Df Then DK = DK + msgParts(0).Length
-                                            e.Text = e.Text.Remove(DK)
-                                            If Dh Then
+                                        If matchIndex > 0 Then
+                                            If keepMatch Then matchIndex = matchIndex + msgParts(0).Length
+                                            e.Text = e.Text.Remove(matchIndex)
+                                            If trimResult Then
                                                 e.Text = e.Text.Trim
                                             End If
                                         Else
-                                            If Dg Then
+                                            If clearIfNotFound Then
                                                 e.Text = ""
                                             End If
                                         End If

@@ -14,8 +14,8 @@ Partial Public Class ucData
         ' Static locals are initialised once and kept across calls. The 107 offset is used only by
         ' views that show ActionButton (tables, views, counts), and every view that hides it uses
         ' the 62 offset.
-        Static _staticValue2 As Integer = 107
-        Static _staticValue3 As Integer = 62
+        Static descriptionTopWithButton As Integer = 107
+        Static descriptionTopNoButton As Integer = 62
         Select Case WicketName
             ' The three editor and designer views leave StatusBar, NavigationBar, TitleLabel and
             ' DescriptionBox as the previous view left them.
@@ -71,7 +71,7 @@ Partial Public Class ucData
             ' The chart view clears the description but keeps its current font, unlike the other
             ' content views, which reset it to size 12.
             Case "WK_Chart"
-                DescriptionBox.Top = _staticValue3
+                DescriptionBox.Top = descriptionTopNoButton
                 LogoPicture.Image = My.Resources.database_info
                 TitleLabel.Text = FormResources.MainResources.GetString("Data_Label_NoDTInteract")
                 ActionButton.Visible = False
@@ -93,7 +93,7 @@ Partial Public Class ucData
                 CType(NavigationBar.Panels(4), Control).Enabled = False
                 CType(NavigationBar.Panels(5), Control).Enabled = False
             Case "WK_Tables", StringLookup.GetString(55371), "Preparing code book..."
-                DescriptionBox.Top = _staticValue2
+                DescriptionBox.Top = descriptionTopWithButton
                 ActionButton.Text = FormResources.MainResources.GetString("Generic_Btn_Rename")
                 ' The Tag holds the resource key, which identifies the button's action whatever
                 ' language the caption is in.
@@ -120,7 +120,7 @@ Partial Public Class ucData
                 CType(NavigationBar.Panels(4), Control).Enabled = False
                 CType(NavigationBar.Panels(5), Control).Enabled = False
             Case "WK_Views"
-                DescriptionBox.Top = _staticValue2
+                DescriptionBox.Top = descriptionTopWithButton
                 ActionButton.Text = FormResources.MainResources.GetString("Generic_Btn_GetCounts")
                 ActionButton.Tag = "Generic_Btn_GetCounts"
                 ActionButton.Visible = True
@@ -143,7 +143,7 @@ Partial Public Class ucData
                 CType(NavigationBar.Panels(4), Control).Enabled = False
                 CType(NavigationBar.Panels(5), Control).Enabled = False
             Case "WK_GetCounts", LBL_LOADALL, StringLookup.GetString(55446), "btnSearchEnabled"
-                DescriptionBox.Top = _staticValue2
+                DescriptionBox.Top = descriptionTopWithButton
                 ' The button loads the selected node: OnActionButtonClick and SetDataLoadManual read this Tag.
                 ActionButton.Text = FormResources.MainResources.GetString(LBL_LOADALL)
                 ActionButton.Tag = LBL_LOADALL
@@ -167,7 +167,7 @@ Partial Public Class ucData
                 CType(NavigationBar.Panels(4), Control).Enabled = False
                 CType(NavigationBar.Panels(5), Control).Enabled = False
             Case "WK_DataBases"
-                DescriptionBox.Top = _staticValue3
+                DescriptionBox.Top = descriptionTopNoButton
                 ActionButton.Visible = False
                 LoadProgress.Visible = False
                 HelpLink.Visible = False
@@ -195,7 +195,7 @@ Partial Public Class ucData
                 If _dataSettings.DataControlMode = DataSourceModeEnum.External Then
                     SourcePanel.Visible = False
                     ContentPanel.Visible = True
-                    DescriptionBox.Top = _staticValue3
+                    DescriptionBox.Top = descriptionTopNoButton
                     ActionButton.Visible = False
                     LoadProgress.Visible = False
                     HelpLink.Visible = False
@@ -226,7 +226,7 @@ Partial Public Class ucData
                 CType(NavigationBar.Panels(4), Control).Enabled = False
                 CType(NavigationBar.Panels(5), Control).Enabled = False
             Case "WK_DtBinaryOps"
-                DescriptionBox.Top = _staticValue3
+                DescriptionBox.Top = descriptionTopNoButton
                 ActionButton.Visible = False
                 LoadProgress.Visible = False
                 HelpLink.Visible = False
@@ -247,7 +247,7 @@ Partial Public Class ucData
                 CType(NavigationBar.Panels(4), Control).Enabled = False
                 CType(NavigationBar.Panels(5), Control).Enabled = False
             Case "WK_DtPackOps"
-                DescriptionBox.Top = _staticValue3
+                DescriptionBox.Top = descriptionTopNoButton
                 ActionButton.Visible = False
                 LoadProgress.Visible = False
                 HelpLink.Visible = False
@@ -270,7 +270,7 @@ Partial Public Class ucData
             ' This view shows ResultPanel instead of ContentPanel. DescriptionBox is neither
             ' cleared nor refilled, so it keeps the previous view's text.
             Case "WK_ProfileCtrl", StringLookup.GetString(55950)
-                DescriptionBox.Top = _staticValue3
+                DescriptionBox.Top = descriptionTopNoButton
                 ActionButton.Visible = False
                 LoadProgress.Visible = False
                 HelpLink.Visible = False
@@ -288,7 +288,7 @@ Partial Public Class ucData
                 CType(NavigationBar.Panels(4), Control).Enabled = False
                 CType(NavigationBar.Panels(5), Control).Enabled = False
             Case "WK_DTMetadataView"
-                DescriptionBox.Top = _staticValue3
+                DescriptionBox.Top = descriptionTopNoButton
                 ActionButton.Visible = False
                 LoadProgress.Visible = False
                 HelpLink.Visible = False
