@@ -5,7 +5,7 @@ Imports C1.Win.C1Ribbon
 Imports Selvirix
 
 ' The main window's own jobs (issue 8), each started from the item the user clicks in the window as
-' the program builds it behind the licence check. The settings folder (VersionText, made from the
+' the program builds it behind the licence check. The settings folder (SettingsFolder, made from the
 ' local application data folder, which Mono takes from XDG_DATA_HOME) is a temporary folder of the
 ' test. Web, mail and tool starts run with an empty PATH: Mono then finds no program to open the
 ' address (it looks for xdg-open, gnome-open and kfmclient there), so nothing is started and the
@@ -50,7 +50,7 @@ Public Class MainWindowJobsTests
     End Function
 
     Private Shared Function RecentsFile(main As frmMain) As String
-        Return main.VersionText & StringLookup.GetString(24475) & GetType(frmMain).Assembly.GetCustomAttribute(Of AssemblyTitleAttribute)().Title & StringLookup.GetString(24478)
+        Return main.SettingsFolder & StringLookup.GetString(24475) & GetType(frmMain).Assembly.GetCustomAttribute(Of AssemblyTitleAttribute)().Title & StringLookup.GetString(24478)
     End Function
 
     Private Shared Function Settings(main As frmMain) As AppSettings
@@ -434,7 +434,7 @@ Public Class MainWindowJobsTests
                                   Dim dlg = TryCast(f, frmLastError)
                                   If dlg Is Nothing Then Return
                                   report = dlg.ErrorTextBox.Text
-                                  product = dlg._errorText
+                                  product = dlg._productType
                                   dlg.EmailButton.PerformClick()
                                   dlg.OkButton.PerformClick()
                               End Sub)

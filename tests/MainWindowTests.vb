@@ -53,7 +53,7 @@ Public Class MainWindowTests
             Assert.NotNull(wizard.CompareResults)
 
             Assert.Equal({"dialog: frmOptions"}, Ui.Boxes(Sub() Ui.Call_(main, "OnOptionsClick", Nothing, EventArgs.Empty)))
-            Assert.Equal({"dialog: frmAbout"}, Ui.Boxes(Sub() Ui.Call_(main, "OnResourcesClick", Nothing, EventArgs.Empty)))
+            Assert.Equal({"dialog: frmAbout"}, Ui.Boxes(Sub() Ui.Call_(main, "OnAboutClick", Nothing, EventArgs.Empty)))
             AppGlobal.LastError = "earlier error"
             Assert.Equal({"dialog: frmLastError"}, Ui.Boxes(Sub() Ui.Call_(main, "ShowErrorDetails", Nothing, EventArgs.Empty)))
         Finally

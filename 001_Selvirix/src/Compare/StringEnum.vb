@@ -2,7 +2,7 @@ Namespace Compare
 ''' <summary>
 ''' Positions of the ribbon's table tab, its groups and their controls, as UpdateRibbonState
 ''' looks them up. The tab follows the Home tab; the groups follow the first group of the tab in
-''' the order BuildSupportTab adds them. A control's position counts its group's menus, buttons,
+''' the order BuildDataExplorerTab adds them. A control's position counts its group's menus, buttons,
 ''' toggles and combos in the order the ribbon builders add them, those inside the group's toolbars
 ''' and toggle groups included and separators left out; a menu's items count within the menu.
 ''' </summary>

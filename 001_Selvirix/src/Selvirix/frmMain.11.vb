@@ -29,42 +29,42 @@ Partial Public Class frmMain
 
     Private Sub CheckForUpdates(ByVal sender As Object, ByVal e As System.EventArgs)
 
-        Dim co As New WebClient
-        Dim c As String = "valthepycrete.txt"
-        Dim cd As Version = New Version(Application.ProductVersion)
+        Dim updateClient As New WebClient
+        Dim versionFileName As String = "valthepycrete.txt"
+        Dim currentVersion As Version = New Version(Application.ProductVersion)
         Try
             If WebRequest.DefaultWebProxy.GetProxy(New Uri("http://www.google.com/")).ToString <> "http://www.google.com/" Then
-                co.Proxy = WebRequest.DefaultWebProxy
-                co.Proxy.Credentials = System.Net.CredentialCache.DefaultCredentials
-                co.UseDefaultCredentials = True
+                updateClient.Proxy = WebRequest.DefaultWebProxy
+                updateClient.Proxy.Credentials = System.Net.CredentialCache.DefaultCredentials
+                updateClient.UseDefaultCredentials = True
             End If
-            Dim sVersion() As String
-            Using cn As Stream = co.OpenRead("http://updates.example/" & c)
-                Using sReader As New StreamReader(cn)
-                    sVersion = sReader.ReadToEnd().Split(";"c)
+            Dim versionParts() As String
+            Using versionStream As Stream = updateClient.OpenRead("http://updates.example/" & versionFileName)
+                Using sReader As New StreamReader(versionStream)
+                    versionParts = sReader.ReadToEnd().Split(";"c)
                 End Using
             End Using
-            Dim nv As Version
-            If sVersion.GetUpperBound(0) >= 0 Then
-                nv = New Version(sVersion(0))
+            Dim onlineVersion As Version
+            If versionParts.GetUpperBound(0) >= 0 Then
+                onlineVersion = New Version(versionParts(0))
             Else
                 Throw New Exception("Version string was not read, check online file")
             End If
-            If cd.CompareTo(nv) < 0 Then   'VERSION IS LESS NEEDS UPDATE
+            If currentVersion.CompareTo(onlineVersion) < 0 Then   'VERSION IS LESS NEEDS UPDATE
                 If MessageBox.Show(_mainResources.GetString("UpdateAvailable"), _mainResources.GetString("NewUpdate"), MessageBoxButtons.YesNo, MessageBoxIcon.Information) = Windows.Forms.DialogResult.Yes Then
-                    If sVersion.GetUpperBound(0) >= 1 Then
-                        If IsWebAddress(sVersion(1)) Then
-                            Dim us As Process = Process.Start(sVersion(1))
+                    If versionParts.GetUpperBound(0) >= 1 Then
+                        If IsWebAddress(versionParts(1)) Then
+                            Dim us As Process = Process.Start(versionParts(1))
                         End If
                     Else
                         Dim us As Process = Process.Start("http://www.vendor.example")
                     End If
                 End If
             Else
-                If sVersion.GetUpperBound(0) >= 2 Then
+                If versionParts.GetUpperBound(0) >= 2 Then
                     If MessageBox.Show(_mainResources.GetString("UpdateAvailable"), _mainResources.GetString("NewUpdate"), MessageBoxButtons.YesNo, MessageBoxIcon.Information) = Windows.Forms.DialogResult.Yes Then
-                        If IsWebAddress(sVersion(2)) Then
-                            Dim us As Process = Process.Start(sVersion(2))
+                        If IsWebAddress(versionParts(2)) Then
+                            Dim us As Process = Process.Start(versionParts(2))
                         End If
                     End If
                 Else
@@ -78,7 +78,7 @@ Partial Public Class frmMain
             LastError = "CheckForUpdates error: " & ex.ToString
             Dim res As DialogResult = MessageBox.Show(ErrorFormat(_errorResources.GetString("ConnectionError"), ex.Message, ""), Application.ProductName & " " & _errorResources.GetString("Error"), MessageBoxButtons.OK, MessageBoxIcon.Information)
         Finally
-            co.Dispose()
+            updateClient.Dispose()
         End Try
 
     End Sub
@@ -136,7 +136,7 @@ Partial Public Class frmMain
                     ProductTypeString = "Unregistered"
             End Select
             My.Forms.frmLastError.Icon = Icon
-            My.Forms.frmLastError._errorText = ProductTypeString
+            My.Forms.frmLastError._productType = ProductTypeString
             My.Forms.frmLastError.ErrorTextBox.Text = String.Format("App Version: {0}" & vbCrLf, My.Application.Info.Version.ToString) & ProductTypeString & vbCrLf & String.Format("OS Version: {0}", Environment.OSVersion.VersionString.ToString) & vbCrLf & String.Format("Processor Count: {0}", Environment.ProcessorCount.ToString) & vbCrLf & String.Format("64Bit OS: {0}", Environment.Is64BitOperatingSystem.ToString) & vbCrLf & String.Format("Last Error: {0}", LastError.ToString)
             My.Forms.frmLastError.ShowDialog()
         Catch ex As Exception
@@ -168,9 +168,9 @@ Partial Public Class frmMain
 
     End Sub
 
-    Private Sub OpenDataSource(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub OpenDataSourceListClick(ByVal sender As Object, ByVal e As System.EventArgs)
         Try
-            Static _cachedText As String = ""
+            Static lastFileName As String = ""
             Dim ofd As New OpenFileDialog
             If CType(MainRibbon.Tabs(StringLookup.Decode(28182)).Groups(StringLookup.Decode(28282)).Items(StringLookup.Decode(28499)), C1.Win.C1Ribbon.RibbonToggleButton).Pressed = True Then
                 CType(MainRibbon.Tabs(StringLookup.Decode(28182)).Groups(StringLookup.Decode(28282)).Items(StringLookup.Decode(28499)), C1.Win.C1Ribbon.RibbonToggleButton).Pressed = False
@@ -182,15 +182,15 @@ Partial Public Class frmMain
             End If
             ofd.Filter = "SPN Files (*.SPN)|*.SPN"
             ofd.FilterIndex = 1
-            If _cachedText <> "" Then
-                ofd.FileName = GetFileName(_cachedText)
+            If lastFileName <> "" Then
+                ofd.FileName = GetFileName(lastFileName)
             End If
             ofd.RestoreDirectory = True
             ofd.Title = _mainResources.GetString("NewDataSourceTitle")
             If ofd.ShowDialog = Windows.Forms.DialogResult.OK Then
                 LoadRecentDataSources(ofd.FileName, True)
                 RebuildRecentDataSourceLinks()
-                _cachedText = ofd.FileName
+                lastFileName = ofd.FileName
             End If
         Catch ex As Exception
             LastError = "OpenDataSource error: " & ex.ToString

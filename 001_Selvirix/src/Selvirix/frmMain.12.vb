@@ -105,7 +105,7 @@ Partial Public Class frmMain
 
 #Region " Ribbon Events "
 
-    Private Sub OnSaveAsClicked(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub SaveDataSourceListAsClick(ByVal sender As System.Object, ByVal e As System.EventArgs)
         Try
             ' This Static local lasts as long as the form instance, so later Save As dialogs are
             ' prefilled with the last name that saved.

@@ -65,7 +65,7 @@ Partial Public Class frmMain
     End Sub
 
     Private Sub SaveSettings()
-        If _initialized Then
+        If _skipSaveSettings Then
             Return
         End If
 
@@ -103,8 +103,8 @@ Partial Public Class frmMain
         End With
 
         ' The folder must exist before the writers below open files in it.
-        If Not System.IO.Directory.Exists(VersionText) Then
-            System.IO.Directory.CreateDirectory(VersionText)
+        If Not System.IO.Directory.Exists(SettingsFolder) Then
+            System.IO.Directory.CreateDirectory(SettingsFolder)
         End If
 
         ' Each tab page's first control must be a ucData, or CType throws. The closing handler
@@ -115,10 +115,10 @@ Partial Public Class frmMain
             End With
         Next
 
-        Me.SaveRecentDataSources(VersionText & StringLookup.GetString(24475) & My.Application.Info.Title & StringLookup.GetString(24478))
+        Me.SaveRecentDataSources(SettingsFolder & StringLookup.GetString(24475) & My.Application.Info.Title & StringLookup.GetString(24478))
 
         ' StreamWriter replaces any existing settings file rather than appending to it.
-        Using writer As New System.IO.StreamWriter(VersionText & StringLookup.GetString(24475) & My.Application.Info.Title & StringLookup.GetString(24511))
+        Using writer As New System.IO.StreamWriter(SettingsFolder & StringLookup.GetString(24475) & My.Application.Info.Title & StringLookup.GetString(24511))
             serializer = New XmlSerializer(GetType(AppSettings))
             serializer.Serialize(writer, _appSettings)
         End Using

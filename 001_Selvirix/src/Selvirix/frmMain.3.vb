@@ -59,13 +59,13 @@ Partial Public Class frmMain
             InitializeRibbon()
             BuildRibbon()
             InitializeApplicationMenu()
-            BuildRibbon2()
-            BuildSupportTab()
+            BuildHomeTab()
+            BuildDataExplorerTab()
             BuildCompareTab()
             InitializeTableSelectControls()
             AddStatusBarLabels()
             Try
-                Me._initialized = False
+                Me._skipSaveSettings = False
                 RestoreWindowState()
                 Me._compareView.FormResources.ApplicatonSettings = _appSettings
                 Me._dataExplorer.FormResources.ApplicatonSettings = _appSettings
@@ -89,7 +89,7 @@ Partial Public Class frmMain
             ShowActiveItem(ActiveItemEnum.DataExplorer)
             ShowActiveItem(ActiveItemEnum.Home)
             ' The same file that SaveSettings writes the recent data sources to on close.
-            Me.LoadRecentDataSources(Me.VersionText & StringLookup.GetString(24475) & My.Application.Info.Title & StringLookup.GetString(24478), False)
+            Me.LoadRecentDataSources(Me.SettingsFolder & StringLookup.GetString(24475) & My.Application.Info.Title & StringLookup.GetString(24478), False)
             RebuildRecentDataSourceLinks()
             GettingStartedButton.SizeMode = ucInfoButton.SizeModeEnum.Large
         Finally

@@ -19,7 +19,7 @@ Partial Public Class frmMain
 
 #Region "Init"
     Private Sub InitializeLayout()
-        VersionText = System.Environment.GetFolderPath(System.Environment.SpecialFolder.LocalApplicationData) & " - " & My.Application.Info.Title & " - " & My.Application.Info.Version.Major.ToString & "." & My.Application.Info.Version.MajorRevision.ToString
+        SettingsFolder = System.Environment.GetFolderPath(System.Environment.SpecialFolder.LocalApplicationData) & " - " & My.Application.Info.Title & " - " & My.Application.Info.Version.Major.ToString & "." & My.Application.Info.Version.MajorRevision.ToString
         OverlayPanel.Visible = False
         ' _mainResources and _errorResources are never assigned in this method. They must already
         ' be set before it runs, or this first lookup throws a NullReferenceException.

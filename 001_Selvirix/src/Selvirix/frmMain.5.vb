@@ -227,7 +227,7 @@ Namespace Selvirix
             ' Add to left menu
             myBtn = New RibbonButton(_mainResources.GetString(StringLookup.Decode(28055)) & StringLookup.Decode(1967) & Application.ProductName, My.Resources.DIcon16, My.Resources.DIcon32)
             myBtn.ID = StringLookup.Decode(28070)
-            AddHandler myBtn.Click, AddressOf OnResourcesClick
+            AddHandler myBtn.Click, AddressOf OnAboutClick
             ind = MainRibbon.ApplicationMenu.LeftPaneItems.Add(myBtn)
 
             ' Add to bottom menu

@@ -7,7 +7,7 @@ Partial Class frmMain
     ''' Builds the home tab with File, System, Data and Data Review groups and appends it to
     ''' MainRibbon. Requires _mainResources, both image lists and _licenseState to be set first.
     ''' </summary>
-    Private Sub BuildRibbon2()
+    Private Sub BuildHomeTab()
         Dim rbrTemp As C1.Win.C1Ribbon.RibbonTab
         Dim rbgTemp As C1.Win.C1Ribbon.RibbonGroup
         Dim rbbtnTemp As New C1.Win.C1Ribbon.RibbonButton
@@ -65,7 +65,7 @@ Partial Class frmMain
         rbbtnTemp.ToolTip = _mainResources.GetString(StringLookup.Decode(28364))
         rbbtnTemp.Description = _mainResources.GetString(StringLookup.Decode(28364))
         rbbtnTemp.CanBeAddedToQat = False
-        AddHandler rbbtnTemp.Click, AddressOf OpenDataSource
+        AddHandler rbbtnTemp.Click, AddressOf OpenDataSourceListClick
         i = rbgTemp.Items.Add(rbbtnTemp)
 
         rbbtnTemp = New C1.Win.C1Ribbon.RibbonButton(_mainResources.GetString(StringLookup.Decode(14482)), ImageListPrimary.Images(StringLookup.Decode(16886)), ImageListSecondary.Images(StringLookup.Decode(16886)))
@@ -74,7 +74,7 @@ Partial Class frmMain
         rbbtnTemp.ToolTip = _mainResources.GetString(StringLookup.Decode(28454))
         rbbtnTemp.Description = _mainResources.GetString(StringLookup.Decode(28454))
         rbbtnTemp.CanBeAddedToQat = False
-        AddHandler rbbtnTemp.Click, AddressOf OnSaveAsClicked
+        AddHandler rbbtnTemp.Click, AddressOf SaveDataSourceListAsClick
         i = rbgTemp.Items.Add(rbbtnTemp)
 
         tgbTemp = New C1.Win.C1Ribbon.RibbonToggleButton(ImageListPrimary.Images(StringLookup.Decode(16903)))
@@ -125,10 +125,10 @@ Partial Class frmMain
     End Sub
 
     ''' <summary>
-    ''' Builds the support tab with its own group followed by the shared groups, appended after any
-    ''' tabs already on MainRibbon.
+    ''' Builds the data explorer tab with its own group followed by the shared groups, appended after
+    ''' any tabs already on MainRibbon.
     ''' </summary>
-    Private Sub BuildSupportTab()
+    Private Sub BuildDataExplorerTab()
         Dim rbgTemp As C1.Win.C1Ribbon.RibbonGroup
         Dim rbsplitbtnTemp As C1.Win.C1Ribbon.RibbonSplitButton
         ' The caption uses the same resource key as the home tab's File group, so both always show

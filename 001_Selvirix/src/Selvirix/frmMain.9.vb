@@ -133,7 +133,7 @@ Partial Public Class frmMain
 
         Dim serializer As New Xml.Serialization.XmlSerializer(GetType(AppSettings))
 
-        fileName = VersionText & Compare.StringLookup.GetString(24475) & _
+        fileName = SettingsFolder & Compare.StringLookup.GetString(24475) & _
             My.Application.Info.Title & Compare.StringLookup.GetString(24511)
 
         ' When the file is missing, _appSettings is left as it was and no exception is raised
@@ -148,7 +148,7 @@ Partial Public Class frmMain
 
     End Sub
 
-    Private Sub OnResourcesClick(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub OnAboutClick(ByVal sender As Object, ByVal e As EventArgs)
 
         Try
 
@@ -198,7 +198,7 @@ Partial Public Class frmMain
             ' whether either one was lowered.
             Dim maxCompares As Int32 = _appSettings.MainForm.MaxRecentCompares
             Dim maxSources As Int32 = _appSettings.MainForm.MaxRecentDataSources
-            Dim forceRebuild As Boolean = False
+            Dim saveNeeded As Boolean = False
 
             ' The resources are set up only on the first opening, and later openings reuse them,
             ' including the settings object assigned here.
@@ -294,12 +294,12 @@ Partial Public Class frmMain
                     End If
 
                 End With
-                forceRebuild = True
+                saveNeeded = True
             End If
 
             If My.Forms.frmOptions.CompareApplied = True Then
                 _compareView.RefreshCompareResults()
-                forceRebuild = True
+                saveNeeded = True
             End If
 
             If My.Forms.frmOptions.DataApplied = True Then
@@ -311,12 +311,12 @@ Partial Public Class frmMain
                     _appSettings.Data.ExcelList = New List(Of String)
                     _appSettings.Data.OracleDBList = New List(Of String)
                 End If
-                forceRebuild = True
+                saveNeeded = True
             End If
 
             ' Settings are written only when the dialog reported a save, a reset or a cleared
             ' history; closing it with none of these writes nothing.
-            If forceRebuild Then
+            If saveNeeded Then
                 ' something changed, save the settings
                 SaveSettings()
             End If

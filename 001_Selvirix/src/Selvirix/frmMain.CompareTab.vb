@@ -4,7 +4,7 @@ Partial Class frmMain
 
     ''' <summary>
     ''' Builds the compare tab that the compare view selects, shows and hides step by step
-    ''' (CompareStepsControl.ApplyStepState), appended after the support tab so the tab positions
+    ''' (CompareStepsControl.ApplyStepState), appended after the explorer tab so the tab positions
     ''' UpdateRibbonState reads stay as they are. Its own groups hold the step check, the map
     ''' commands and the result toggles; between them sit the shared groups, which must be built
     ''' before this runs. The captions use the item's own ID as their resource key, as the shared
@@ -34,7 +34,7 @@ Partial Class frmMain
         AddCompareButton(rbgTemp, "RelayEventSeven", AddressOf _compareView.RelayEventSeven)
         AddCompareButton(rbgTemp, "RelayEventEight", AddressOf _compareView.RelayEventEight)
 
-        ' The shared groups, in the order BuildSupportTab adds them; each view sets their state
+        ' The shared groups, in the order BuildDataExplorerTab adds them; each view sets their state
         ' when it is shown.
         rbrTemp.Groups.Add(_firstGroup)
         rbrTemp.Groups.Add(_primaryGroup)

@@ -25,8 +25,8 @@ Partial Public Class frmMain
                       CApp.getResourceName(Constants.ResourceCategoryEnum.Name), _
                       GetType(AppUtils).Assembly)
 
-    Private _initialized As Boolean = True
-    Friend VersionText As String
+    Private _skipSaveSettings As Boolean = True
+    Friend SettingsFolder As String
 
     Private _compareView As Compare.CompareStepsControl
 
