@@ -286,22 +286,22 @@ Partial Public Class ucDataSources
                         customSettings = Nothing
 
                     Case TALBETOR.DataSourceTypeEnum.MySQL  'mysql
-                        Dim mysaql As TALBETOR.CDataSourceMySQL = CType(oDataSource.DataSourceSettings, TALBETOR.CDataSourceMySQL)
+                        Dim mySqlSettings As TALBETOR.CDataSourceMySQL = CType(oDataSource.DataSourceSettings, TALBETOR.CDataSourceMySQL)
                         ' UserTextBox carries the server and DatabaseTextBox carries the username.
                         ' DatabaseTextBox2 carries the database.
-                        UserTextBox.Text = mysaql.Server
-                        DatabaseTextBox2.Text = mysaql.Database
-                        DatabaseTextBox.Text = mysaql.Username
-                        KeyTextBox.Text = mysaql.Password
-                        PortTextBox.Text = mysaql.Port
+                        UserTextBox.Text = mySqlSettings.Server
+                        DatabaseTextBox2.Text = mySqlSettings.Database
+                        DatabaseTextBox.Text = mySqlSettings.Username
+                        KeyTextBox.Text = mySqlSettings.Password
+                        PortTextBox.Text = mySqlSettings.Port
                         ' The port box is ticked exactly when a port is stored, so an empty port
                         ' leaves it cleared.
-                        If mysaql.Port <> "" Then
+                        If mySqlSettings.Port <> "" Then
                             MySqlPortCheckBox.Checked = True
                         Else
                             MySqlPortCheckBox.Checked = False
                         End If
-                        mysaql = Nothing
+                        mySqlSettings = Nothing
                     Case TALBETOR.DataSourceTypeEnum.Oracle  'oracle
                         Dim oracle As TALBETOR.CDataSourceOracle = CType(oDataSource.DataSourceSettings, TALBETOR.CDataSourceOracle)
                         FileModeRadio.Checked = oracle.UseNTLogin

@@ -44,13 +44,13 @@ Public Class frmOptions
         ' General is checked.
         GroupPicture.Image = Resources.ImageResources.img32.Images("Options")
         'set initial text
-        RadioButton2_CheckChanged(Nothing, Nothing)
+        GeneralRadio_CheckedChanged(Nothing, Nothing)
     End Sub
 
     '-----------------------------------------------------------------------------------------------
     'tab1 - general options
     '-----------------------------------------------------------------------------------------------
-    Private Sub RadioButton2_CheckChanged(sender As Object, e As System.EventArgs) Handles GeneralRadio.CheckedChanged
+    Private Sub GeneralRadio_CheckedChanged(sender As Object, e As System.EventArgs) Handles GeneralRadio.CheckedChanged
         ' CheckedChanged fires both on the button being unchecked and on the one being checked.
         ' The Checked test lets only the newly selected group update the header and grid.
         Try
@@ -76,7 +76,7 @@ Public Class frmOptions
     '-----------------------------------------------------------------------------------------------
     'tab2 - data explorer options
     '-----------------------------------------------------------------------------------------------
-    Private Sub RadioButton3_CheckedChanged(sender As System.Object, e As System.EventArgs) Handles DataExplorerRadio.CheckedChanged
+    Private Sub DataExplorerRadio_CheckedChanged(sender As System.Object, e As System.EventArgs) Handles DataExplorerRadio.CheckedChanged
         Try
             'get tab text
             If DataExplorerRadio.Checked Then
@@ -97,7 +97,7 @@ Public Class frmOptions
     '-----------------------------------------------------------------------------------------------
     'tab3 - compare options
     '-----------------------------------------------------------------------------------------------
-    Private Sub RadioButton1_CheckChanged(sender As Object, e As System.EventArgs) Handles CompareRadio.CheckedChanged
+    Private Sub CompareRadio_CheckedChanged(sender As Object, e As System.EventArgs) Handles CompareRadio.CheckedChanged
         Try
             'tab
             If CompareRadio.Checked Then
@@ -245,7 +245,7 @@ Public Class frmOptions
     '------------------------------------------------------------------------------
     'reset all display settings
     '------------------------------------------------------------------------------
-    Private Sub bntOptionsResetAll_Click(sender As System.Object, e As System.EventArgs) Handles ResetAllButton.Click
+    Private Sub ResetAllButton_Click(sender As System.Object, e As System.EventArgs) Handles ResetAllButton.Click
         Try
             'set to default options
             Resources.ApplicatonSettings.MainForm.VisualStyle = CType(3, VisualStyle)

@@ -224,7 +224,7 @@ Partial Public Class ucCompareResults
     ''' <summary>
     ''' Controls are set up when the control loads rather than in the constructor.
     ''' </summary>
-    Private Sub OnRefreshRequested(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub ucCompareResults_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         InitializeControls()
 
     End Sub

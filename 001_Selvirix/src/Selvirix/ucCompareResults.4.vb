@@ -253,7 +253,7 @@ Partial Public Class ucCompareResults
 
     End Sub
 
-    Private Sub HandleLoad2(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnGetDabasetA.Click
+    Private Sub OnCompareButtonClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnGetDabasetA.Click
         Try
             ' A compare starts only when the step is unlocked and the document reports it is
             ' ready. The tree is cleared, its selection first (under Mono a clear selects the

@@ -18,8 +18,8 @@ Partial Public Class ucCompareResults
                 ' Only the last fixed column is numbered, starting at 1 for the first data row.
                 ' With one fixed row, row 1 shows "1" and row 5 shows "5".
                 If e.Row >= ResultGrid.Rows.Fixed And e.Col = ResultGrid.Cols.Fixed - 1 Then
-                    Dim inndex As Integer = e.Row - ResultGrid.Rows.Fixed + 1
-                    e.Text = inndex.ToString 'demonstrate assignment of .Text property
+                    Dim rowNumber As Integer = e.Row - ResultGrid.Rows.Fixed + 1
+                    e.Text = rowNumber.ToString 'demonstrate assignment of .Text property
                 End If
             End If
 

@@ -52,7 +52,7 @@ Partial Public Class ucDataSources
     ''' <summary>
     ''' Only ConnectString has connection types. Any other type unbinds the list.
     ''' </summary>
-    Private Sub LoadServerList(ByVal odsType As DataSourceItem)
+    Private Sub LoadConnectionTypeList(ByVal odsType As DataSourceItem)
 
         Dim bAddItem As Boolean = True
 
@@ -314,7 +314,7 @@ Partial Public Class ucDataSources
     ''' flag is cleared only after LoadSqlDatabases returns, so a failed load is retried on the next
     ''' drop-down.
     ''' </summary>
-    Private Sub OnDeferredRefresh(ByVal sender As Object, ByVal e As EventArgs) Handles SqlDatabaseComboBox.DropDown
+    Private Sub OnSqlDatabaseDropDown(ByVal sender As Object, ByVal e As EventArgs) Handles SqlDatabaseComboBox.DropDown
         Try
             If _hasChanges Then
                 Debug.Print(AppGlobal.sFunctionName())
@@ -333,7 +333,7 @@ Partial Public Class ucDataSources
     ''' <summary>
     ''' Same rule as for the file name: clear both errors, then mark the item changed.
     ''' </summary>
-    Private Sub OnServerChanged(sender As Object, e As EventArgs) Handles SqlDatabaseComboBox.TextChanged
+    Private Sub OnSqlDatabaseTextChanged(sender As Object, e As EventArgs) Handles SqlDatabaseComboBox.TextChanged
 
         ValidationErrorProvider.SetError(SqlDatabaseComboBox, Nothing)
 
@@ -388,7 +388,7 @@ Partial Public Class ucDataSources
                 ConnectStringPanel.Dock = DockStyle.Fill
                 HintLabel.Visible = True
                 ConnectionTypeList.Visible = True
-                LoadServerList(oDSTypeItem)
+                LoadConnectionTypeList(oDSTypeItem)
             Case DataSourceTypeEnum.Excel
                 DetailPanel.Visible = True
                 DetailPanel.Dock = DockStyle.Fill
@@ -448,7 +448,7 @@ Partial Public Class ucDataSources
     ''' Checking the box clears and enables the text box so a new value can be typed. Unchecking it
     ''' disables the text box and shows a placeholder string instead of any saved value.
     ''' </summary>
-    Private Sub OnSavePasswordChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles CustomNameCheckBox.CheckedChanged
+    Private Sub OnCustomNameChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles CustomNameCheckBox.CheckedChanged
         Try
             If CustomNameCheckBox.Checked = True Then
                 ConnectionStringTextBox.Enabled = True

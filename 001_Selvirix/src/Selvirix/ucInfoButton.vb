@@ -324,16 +324,16 @@ Public Class ucInfoButton
     Private Sub ui_GetFocus(ByVal sender As Object, ByVal e As System.EventArgs)
         ui_ActiveEvent(Nothing, Nothing)
     End Sub
-    Private Sub ui_ActiveEvent3(ByVal sender As Object, ByVal e As System.EventArgs) Handles TitleLabel.Click
+    Private Sub ui_TitleLabelClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles TitleLabel.Click
         ui_ActiveEvent(Nothing, Nothing)
     End Sub
-    Private Sub ui_ActiveEvent2(ByVal sender As Object, ByVal e As System.EventArgs) Handles ImageBox.Click
+    Private Sub ui_ImageBoxClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles ImageBox.Click
         ui_ActiveEvent(Nothing, Nothing)
     End Sub
     ''' <summary>
     ''' Highlighting only happens in Small mode, so Large keeps its own back color.
     ''' </summary>
-    Private Sub ucInfoButton_MouseHover_1(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.MouseHover, ImageBox.MouseHover, TitleLabel.MouseHover
+    Private Sub ucInfoButton_MouseHover(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.MouseHover, ImageBox.MouseHover, TitleLabel.MouseHover
         If m_sizemode = SizeModeEnum.Small Then
             Me.BackColor = m_highlightbackcolor
             Me.BackgroundImage = m_highlightbackimage

@@ -133,10 +133,10 @@ Partial Public Class ucDataSources
                     _Options = "HDR=No"
 
                 End If
-                Dim _Csv As CDataSourceFile
-                _Csv = CType(oDataSource.DataSourceSettings, CDataSourceFile)
-                _ConnectionString.Append("provider=Microsoft.ACE.OLEDB.12.0;data source=" & _Csv.Filename & ";Extended Properties=""Excel 12.0 Xml;" & _Options & """;")
-                _Csv = Nothing
+                Dim _Excel97 As CDataSourceFile
+                _Excel97 = CType(oDataSource.DataSourceSettings, CDataSourceFile)
+                _ConnectionString.Append("provider=Microsoft.ACE.OLEDB.12.0;data source=" & _Excel97.Filename & ";Extended Properties=""Excel 12.0 Xml;" & _Options & """;")
+                _Excel97 = Nothing
                 If oDataSource.ConnectString <> _ConnectionString.ToString Then ChangeState(ItemStateEnum.Changed)
                 oDataSource.ConnectString = _ConnectionString.ToString
                 oDataSource.Valid = False
@@ -229,10 +229,10 @@ Partial Public Class ucDataSources
                     _Options = "HDR=No"
 
                 End If
-                Dim _SmallWorld As CDataSourceFile
-                _SmallWorld = CType(oDataSource.DataSourceSettings, CDataSourceFile)
-                _ConnectionString.Append("provider=Microsoft.ACE.OLEDB.12.0;data source=" & _SmallWorld.Filename & ";Extended Properties=""" & _Options & """;")
-                _SmallWorld = Nothing
+                Dim _Text As CDataSourceFile
+                _Text = CType(oDataSource.DataSourceSettings, CDataSourceFile)
+                _ConnectionString.Append("provider=Microsoft.ACE.OLEDB.12.0;data source=" & _Text.Filename & ";Extended Properties=""" & _Options & """;")
+                _Text = Nothing
                 If oDataSource.ConnectString <> _ConnectionString.ToString Then ChangeState(ItemStateEnum.Changed)
                 oDataSource.ConnectString = _ConnectionString.ToString
                 oDataSource.Valid = False
@@ -301,22 +301,22 @@ Partial Public Class ucDataSources
 
 
         ' The match is exact and case-sensitive, so "orcl" and "ORCL" are kept as two entries.
-        Dim _selectedw As Integer = -1
+        Dim _selectedIndex As Integer = -1
         For i As Integer = 0 To Me.OracleDatabaseComboBox.Items.Count - 1
             If Me.OracleDatabaseComboBox.Items(i).ToString = Me.OracleDatabaseComboBox.Text Then
-                _selectedw = i
+                _selectedIndex = i
                 Exit For
             End If
         Next
 
-        If _selectedw = -1 Then
+        If _selectedIndex = -1 Then
             Me.OracleDatabaseComboBox.Items.Insert(0, Me.OracleDatabaseComboBox.Text)
         Else
-            Dim _tempW As String = Me.OracleDatabaseComboBox.Items(_selectedw).ToString
-            Me.OracleDatabaseComboBox.Items.RemoveAt(_selectedw)
-            Me.OracleDatabaseComboBox.Items.Insert(0, _tempW)
+            Dim _selectedName As String = Me.OracleDatabaseComboBox.Items(_selectedIndex).ToString
+            Me.OracleDatabaseComboBox.Items.RemoveAt(_selectedIndex)
+            Me.OracleDatabaseComboBox.Items.Insert(0, _selectedName)
             ' Resets the text so the box shows the entry that was just moved to the top.
-            Me.OracleDatabaseComboBox.Text = _tempW
+            Me.OracleDatabaseComboBox.Text = _selectedName
         End If
 
 
@@ -360,7 +360,7 @@ Partial Public Class ucDataSources
     ''' This runs every time the combo gets focus, so the list is reloaded from settings each time.
     ''' A failure shows a message and is not rethrown.
     ''' </summary>
-    Private Sub OnFormLoad(ByVal sender As Object, ByVal e As System.EventArgs) _
+    Private Sub OnOracleDatabaseGotFocus(ByVal sender As Object, ByVal e As System.EventArgs) _
             Handles OracleDatabaseComboBox.GotFocus
         Try
             LoadOracleDbHistory()
