@@ -38,8 +38,8 @@ Partial Friend Class CompareStepsControl
 
         ' An empty name means the comparison has not been opened from or saved to a file.
         _currentFile = ""
-        ' -1 matches no step, so the navigation below starts with no current step.
-        _currentStep = -1
+        ' Unknown matches no step, so the navigation below starts with no current step.
+        _currentStep = CompareStepsEnum.Unknown
 
         NavigateToStep(CompareStepsEnum.Start, True)
 

@@ -68,9 +68,9 @@ Partial Friend Class CompareStepsControl
                     toggle.Pressed = True
                 End If
 
-                ' A value of 0 means ascending. Any other value, not only 1, presses the
-                ' descending toggle.
-                If data.Settings.DataTreeSortCols = 0 Then
+                ' Any value other than Ascending, not only Descending, presses the descending
+                ' toggle.
+                If data.Settings.DataTreeSortCols = SortDirectionEnum.Ascending Then
                     toggle = treeSortGroup.Items.Item(CInt(StringEnum.TreeSortByCols_SortAsc))
                     toggle.Pressed = True
                 Else
@@ -115,8 +115,8 @@ Partial Friend Class CompareStepsControl
                 End If
 
 
-                ' A value of 0 means ascending. Any other value presses the descending toggle.
-                If data.Settings.DataTreeSortValues = 0 Then
+                ' Any value other than Ascending presses the descending toggle.
+                If data.Settings.DataTreeSortValues = SortDirectionEnum.Ascending Then
                     toggle = pivotGroup.Items.Item(CInt(StringEnum.PivotTable_SortAsc))
                     toggle.Pressed = True
                 Else

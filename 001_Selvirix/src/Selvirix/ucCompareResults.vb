@@ -44,11 +44,7 @@ Partial Public Class ucCompareResults
     Private _multiColumnSort As Boolean = False
     Private _showRowNumber As Boolean = False
     Private _tableWordWrap As Boolean = False
-    ''' <summary>
-    ''' The default mode is set by its numeric value, so reordering or renumbering the members of
-    ''' ClipboardCopyModeEnum changes which mode a new control starts with.
-    ''' </summary>
-    Private _clipboardCopyMode As TALBETOR.ClipboardCopyModeEnum = CType(1, TALBETOR.ClipboardCopyModeEnum)
+    Private _clipboardCopyMode As TALBETOR.ClipboardCopyModeEnum = TALBETOR.ClipboardCopyModeEnum.DataAndColumnHeaders
 
 #End Region
 

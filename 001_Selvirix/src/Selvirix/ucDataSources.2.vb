@@ -38,13 +38,13 @@ Partial Class ucDataSources
             If value Is Nothing Then
                 DataSourceList.Enabled = True
                 oDataSource = New TALBETOR.CDataSource()
-                ' -1 marks "no type chosen yet"; any other value keeps the last type and reloads
+                ' Unknown marks "no type chosen yet"; any other value keeps the last type and reloads
                 ' that type's remembered settings.
-                If _dataSourceType <> -1 Then
+                If _dataSourceType <> TALBETOR.DataSourceTypeEnum.Unknown Then
                     oDataSource.DataSourceType = _dataSourceType
                     RestoreLastSourceSettings(_dataSourceType)
                 Else
-                    oDataSource.DataSourceType = CType(0, TALBETOR.DataSourceTypeEnum)
+                    oDataSource.DataSourceType = TALBETOR.DataSourceTypeEnum.Access
                 End If
                 LoadDataSourceIntoControls(True)
             Else
@@ -112,9 +112,9 @@ Partial Class ucDataSources
         oLastSourceSQL = Nothing
         oLastSourceText = Nothing
         oLastSourceXML = Nothing
-        _dataSourceType = CType(-1, TALBETOR.DataSourceTypeEnum)
-        ' _dataSourceType is reset to -1 before this assignment so the setter falls back to type 0
-        ' instead of restoring the settings cleared just above.
+        _dataSourceType = TALBETOR.DataSourceTypeEnum.Unknown
+        ' _dataSourceType is reset to Unknown before this assignment so the setter falls back to
+        ' Access instead of restoring the settings cleared just above.
         DataSource(True) = Nothing
     End Sub
 
@@ -164,17 +164,17 @@ Partial Class ucDataSources
         ActionButton.Image = FormResources.ImageResources.imgStd16.Images(Compare.StringLookup.GetString(13364))
         CustomNameCheckBox.Checked = False
         resources = Nothing
-        ' Items are added in display order, not enum order, so the list shows types 0, 2, 3, 10,
-        ' 5, 7, 12 in that sequence.
+        ' Items are added in display order, not enum order: Access, ConnectString, Excel, MySQL,
+        ' Oracle, SQLServer and Text.
         list = New ArrayList()
         With list
-            .Add(New DataSourceItem(CType(0, TALBETOR.DataSourceTypeEnum), Compare.StringLookup.GetString(21924)))
-            .Add(New DataSourceItem(CType(2, TALBETOR.DataSourceTypeEnum), Compare.StringLookup.GetString(69564)))
-            .Add(New DataSourceItem(CType(3, TALBETOR.DataSourceTypeEnum), Compare.StringLookup.GetString(6927)))
-            .Add(New DataSourceItem(CType(10, TALBETOR.DataSourceTypeEnum), Compare.StringLookup.GetString(72523)))
-            .Add(New DataSourceItem(CType(5, TALBETOR.DataSourceTypeEnum), Compare.StringLookup.GetString(21973)))
-            .Add(New DataSourceItem(CType(7, TALBETOR.DataSourceTypeEnum), Compare.StringLookup.GetString(18696)))
-            .Add(New DataSourceItem(CType(12, TALBETOR.DataSourceTypeEnum), Compare.StringLookup.GetString(6953)))
+            .Add(New DataSourceItem(TALBETOR.DataSourceTypeEnum.Access, Compare.StringLookup.GetString(21924)))
+            .Add(New DataSourceItem(TALBETOR.DataSourceTypeEnum.ConnectString, Compare.StringLookup.GetString(69564)))
+            .Add(New DataSourceItem(TALBETOR.DataSourceTypeEnum.Excel, Compare.StringLookup.GetString(6927)))
+            .Add(New DataSourceItem(TALBETOR.DataSourceTypeEnum.MySQL, Compare.StringLookup.GetString(72523)))
+            .Add(New DataSourceItem(TALBETOR.DataSourceTypeEnum.Oracle, Compare.StringLookup.GetString(21973)))
+            .Add(New DataSourceItem(TALBETOR.DataSourceTypeEnum.SQLServer, Compare.StringLookup.GetString(18696)))
+            .Add(New DataSourceItem(TALBETOR.DataSourceTypeEnum.Text, Compare.StringLookup.GetString(6953)))
         End With
         With DataSourceList
             .DataSource = list

@@ -401,7 +401,7 @@ Partial Public Class ucDataSources
                 ContentPanel.Visible = True
                 HeaderLabel.Text = FormResources.MainResources.GetString("ID_dataFILECAPs")
                 ConnectionLabel.Text = FormResources.MainResources.GetString("ID_dataFilePattern")
-            Case CType(10, DataSourceTypeEnum)
+            Case DataSourceTypeEnum.MySQL
                 EditPanel.Visible = True
                 EditPanel.Dock = DockStyle.Fill
             Case DataSourceTypeEnum.Oracle

@@ -39,10 +39,10 @@ Partial Public Class ucDataSources
 
 #Region "Private fields"
     ''' <summary>
-    ''' Holds -1 until a source type is assigned, so the starting value matches no choice made on
-    ''' the panel.
+    ''' Holds Unknown until a source type is assigned, so the starting value matches no choice
+    ''' made on the panel.
     ''' </summary>
-    Private _dataSourceType As DataSourceTypeEnum = -1
+    Private _dataSourceType As DataSourceTypeEnum = DataSourceTypeEnum.Unknown
     ''' <summary>
     ''' A new panel counts as invalid until it is validated, so callers must not treat the default
     ''' as passing.
@@ -58,10 +58,7 @@ Partial Public Class ucDataSources
     ''' in this state.
     ''' </summary>
     Private _currentState As ItemStateEnum = ItemStateEnum.Unknown
-    ''' <summary>
-    ''' Starts at the enum's zero value.
-    ''' </summary>
-    Private _dataSourceMode As DataSourceModeEnum = 0
+    Private _dataSourceMode As DataSourceModeEnum = DataSourceModeEnum.Internal
 #End Region
 
 #Region "Constructors"
