@@ -74,11 +74,11 @@ Public Class CompareWizardTests
     Private Shared Function ToMapStep(main As frmMain) As CompareStepsControl
         Dim w = Wizard(main)
         Dialogs(DialogResult.No, Nothing, Sub() Ui.Click(main.MainRibbon, StringLookup.GetString(26614)))
-        Ui.Boxes(Sub() w.ExportButton.PerformClick())
+        Ui.Boxes(Sub() w.NextButton.PerformClick())
         OpenTable(w.LeftData, "customers")
-        Ui.Boxes(Sub() w.ExportButton.PerformClick())
+        Ui.Boxes(Sub() w.NextButton.PerformClick())
         OpenTable(w.RightData, "customers_b")
-        Ui.Boxes(Sub() w.ExportButton.PerformClick())
+        Ui.Boxes(Sub() w.NextButton.PerformClick())
         Return w
     End Function
 
@@ -100,9 +100,9 @@ Public Class CompareWizardTests
     Private Shared Sub RunToResults(main As frmMain, w As CompareStepsControl)
         Ui.AnswerYes(Sub() Ui.Click(main.MainRibbon, "RelayEventOne"))
         ClickRole(w, 0)
-        Ui.Boxes(Sub() w.ExportButton.PerformClick())
+        Ui.Boxes(Sub() w.NextButton.PerformClick())
         Assert.Empty(Ui.Boxes(Sub() w.CompareResults.btnGetDabasetA.PerformClick()))
-        Ui.Boxes(Sub() w.CloseButton.PerformClick())
+        Ui.Boxes(Sub() w.ViewResultsButton.PerformClick())
     End Sub
 
     Private Shared Function ResultNode(w As CompareStepsControl, key As String) As TreeNode
@@ -146,12 +146,12 @@ Public Class CompareWizardTests
             Assert.False(w.BackButton.Enabled)
             Assert.False(Group(main, 24839).Visible)
 
-            Assert.Empty(Ui.Boxes(Sub() w.ExportButton.PerformClick()))
+            Assert.Empty(Ui.Boxes(Sub() w.NextButton.PerformClick()))
             Assert.Equal(CompareStepsEnum.DataSource1, w.ActiveStep)
             Assert.True(w.LeftData.Visible)
             Assert.True(Group(main, 24839).Visible AndAlso Group(main, 28734).Visible AndAlso Not Group(main, 24870).Visible)
 
-            Assert.Empty(Ui.Boxes(Sub() w.FourthStepButton.PerformClick()))
+            Assert.Empty(Ui.Boxes(Sub() w.MapDataButton.PerformClick()))
             Assert.Equal(CompareStepsEnum.MapData, w.ActiveStep)
             Assert.True(w.MatchView.Visible)
             Assert.True(Group(main, 24870).Visible AndAlso Group(main, 24923).Visible AndAlso Not Group(main, 28734).Visible)
@@ -161,16 +161,16 @@ Public Class CompareWizardTests
             Assert.True(w.RightData.Visible)
 
             ' The results step is refused until a comparison has run; the step stays as it was.
-            Assert.Single(Ui.Boxes(Sub() w.CloseButton.PerformClick()))
+            Assert.Single(Ui.Boxes(Sub() w.ViewResultsButton.PerformClick()))
             Assert.Equal(CompareStepsEnum.DataSource2, w.ActiveStep)
-            Assert.Equal(Color.FromArgb(255, 192, 128), w.RefreshButton.BackColor)
+            Assert.Equal(Color.FromArgb(255, 192, 128), w.DataSource2Button.BackColor)
 
             Assert.Empty(Ui.Boxes(Sub() w.CompareDataButton.PerformClick()))
             Assert.Equal(CompareStepsEnum.CompareData, w.ActiveStep)
             Assert.True(w.CompareResults.Visible)
-            Assert.Empty(Ui.Boxes(Sub() w.SaveButton.PerformClick()))
+            Assert.Empty(Ui.Boxes(Sub() w.DataSource1Button.PerformClick()))
             Assert.Equal(CompareStepsEnum.DataSource1, w.ActiveStep)
-            Assert.Empty(Ui.Boxes(Sub() w.FirstStepButton.PerformClick()))
+            Assert.Empty(Ui.Boxes(Sub() w.StartStepButton.PerformClick()))
             Assert.Equal(CompareStepsEnum.Start, w.ActiveStep)
         Finally
             main.Dispose()
@@ -183,15 +183,15 @@ Public Class CompareWizardTests
         Try
             Dim w = Wizard(main)
             Ui.Boxes(Sub() Ui.Click(main.MainRibbon, StringLookup.GetString(26614)))
-            Ui.Boxes(Sub() w.ExportButton.PerformClick())
-            Ui.Boxes(Sub() w.ExportButton.PerformClick())
+            Ui.Boxes(Sub() w.NextButton.PerformClick())
+            Ui.Boxes(Sub() w.NextButton.PerformClick())
             Assert.Equal(CompareStepStatusEnum.StepHasErrors, w.CompareSettings.StepStatus(CompareStepsEnum.DataSource1))
 
             Ui.Boxes(Sub() w.BackButton.PerformClick())
             Assert.Empty(OpenTable(w.LeftData, "customers"))
-            Ui.Boxes(Sub() w.ExportButton.PerformClick())
+            Ui.Boxes(Sub() w.NextButton.PerformClick())
             Assert.Empty(OpenTable(w.RightData, "customers_b"))
-            Ui.Boxes(Sub() w.ExportButton.PerformClick())
+            Ui.Boxes(Sub() w.NextButton.PerformClick())
             With w.CompareSettings
                 Assert.Equal(CompareStepStatusEnum.StepValidated, .StepStatus(CompareStepsEnum.DataSource1))
                 Assert.Equal(CompareStepStatusEnum.StepValidated, .StepStatus(CompareStepsEnum.DataSource2))
@@ -258,14 +258,14 @@ Public Class CompareWizardTests
             grid.Rows(2).Cells(CompareMap.MAP_COLNAME).Value = "nosuch"
             grid.Rows(5).Cells(CompareMap.DD_COLNAME).Value = "amount"
             ' Leaving the map step checks it.
-            Ui.Boxes(Sub() w.ExportButton.PerformClick())
+            Ui.Boxes(Sub() w.NextButton.PerformClick())
             Assert.Equal(CompareStepStatusEnum.StepHasErrors, w.CompareSettings.StepStatus(CompareStepsEnum.MapData))
             Assert.Equal({"MSG_DS1_DUPLICATES", "MSG_CANNOT_FIND_DD2", "MSG_DS2_NULL_VALUES", "MSG_MISSING_MAP_INFO"}, w.CompareSettings.StepStatusMsg(CompareStepsEnum.MapData).Split({"<BR />"}, StringSplitOptions.None))
 
             Ui.Boxes(Sub() w.BackButton.PerformClick())
             Ui.AnswerYes(Sub() Ui.Click(main.MainRibbon, "RelayEventOne"))
             ClickRole(w, 0)
-            Ui.Boxes(Sub() w.ExportButton.PerformClick())
+            Ui.Boxes(Sub() w.NextButton.PerformClick())
             Assert.Equal(CompareStepStatusEnum.StepValidated, w.CompareSettings.StepStatus(CompareStepsEnum.MapData))
             Assert.Equal("", w.CompareSettings.StepStatusMsg(CompareStepsEnum.MapData))
         Finally
@@ -284,7 +284,7 @@ Public Class CompareWizardTests
             Assert.True(w.StatusBox.Visible)
             Assert.Equal("MSG_MISSING_MAP_INFO", w.StatusBox.Text)
 
-            Ui.Boxes(Sub() w.ExportButton.PerformClick())
+            Ui.Boxes(Sub() w.NextButton.PerformClick())
             Assert.Equal(CompareStepsEnum.CompareData, w.ActiveStep)
             Assert.Equal(CompareStepStatusEnum.StepHasErrors, w.CompareSettings.StepStatus(CompareStepsEnum.MapData))
             ' Compare refuses with the not-ready message.
@@ -310,8 +310,8 @@ Public Class CompareWizardTests
             Assert.Contains("UI_Compare_All_Compare_All_Complete", w.CompareResults.LogBox.Text)
             Assert.Equal(100, w.CompareResults.OverallProgress.Value)
             ' From the start page back to the report: the start page's content is hidden again.
-            Assert.Empty(Ui.Boxes(Sub() w.FirstStepButton.PerformClick()))
-            Assert.Empty(Ui.Boxes(Sub() w.CloseButton.PerformClick()))
+            Assert.Empty(Ui.Boxes(Sub() w.StartStepButton.PerformClick()))
+            Assert.Empty(Ui.Boxes(Sub() w.ViewResultsButton.PerformClick()))
             Assert.False(w.ContentPanel.Visible)
 
             Dim counts = Categories(w)
@@ -357,7 +357,7 @@ Public Class CompareWizardTests
             Dim w = ToMapStep(main)
             Ui.AnswerYes(Sub() Ui.Click(main.MainRibbon, "RelayEventOne"))
             ClickRole(w, 0)
-            Ui.Boxes(Sub() w.ExportButton.PerformClick())
+            Ui.Boxes(Sub() w.NextButton.PerformClick())
             Dim res = w.CompareResults
             Dim s = w.CompareSettings
             res.ReportEqualCheck.Checked = False
@@ -376,7 +376,7 @@ Public Class CompareWizardTests
             Assert.True(s.ReportUnequal)
 
             Ui.Boxes(Sub() res.btnGetDabasetA.PerformClick())
-            Ui.Boxes(Sub() w.CloseButton.PerformClick())
+            Ui.Boxes(Sub() w.ViewResultsButton.PerformClick())
             Assert.Equal({-1, -1, 1, 1}, {res.Results.EqualCount, res.Results.Source2OnlyCount, res.Results.Source1OnlyCount, res.Results.UnequalCount})
             Assert.Equal({"strEqual", "strSource1Only (1)", "strUnequal (1)"}, Categories(w))
         Finally
@@ -450,10 +450,10 @@ Public Class CompareWizardTests
 
             ' On a source step the same item exports that source's grid; on the map step there is
             ' nothing to export.
-            Ui.Boxes(Sub() w.SaveButton.PerformClick())
+            Ui.Boxes(Sub() w.DataSource1Button.PerformClick())
             Assert.Equal({"dialog: frmExport"}, Ui.Boxes(Sub() Ui.Click(main.MainRibbon, StringLookup.GetString(27258))))
             Assert.Same(w.LeftData.DataGrid, My.Forms.frmExport.Grid)
-            Ui.Boxes(Sub() w.FourthStepButton.PerformClick())
+            Ui.Boxes(Sub() w.MapDataButton.PerformClick())
             Assert.StartsWith("msgNotImplemented ", Assert.Single(Ui.Boxes(Sub() Ui.Click(main.MainRibbon, StringLookup.GetString(27258)))))
         Finally
             main.Dispose()
@@ -495,7 +495,7 @@ Public Class CompareWizardTests
                 Assert.Equal(ItemStateEnum.Opened, w.ItemState)
                 Assert.Equal(map, MapRows(w))
                 Assert.Empty(Ui.Boxes(Sub() w.CompareResults.btnGetDabasetA.PerformClick()))
-                Ui.Boxes(Sub() w.CloseButton.PerformClick())
+                Ui.Boxes(Sub() w.ViewResultsButton.PerformClick())
                 Assert.Equal(bars, ChartBars(w))
                 Assert.Equal({"2/Source1/Bob", "2/Source2/Bobby"}, GridRows(w, UnequalNode))
             Next

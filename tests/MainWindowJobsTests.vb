@@ -202,7 +202,7 @@ Public Class MainWindowJobsTests
         Dim main = Start()
         Dim wizard = CType(Ui.Field(main, "_compareView"), Compare.CompareStepsControl)
         Click(main, 26614)
-        Ui.Boxes(Sub() wizard.ExportButton.PerformClick())
+        Ui.Boxes(Sub() wizard.NextButton.PerformClick())
         Assert.Equal(StringLookup.GetString(24818), main.MainRibbon.SelectedTab.ID)
         Dim s = wizard.LeftData.Settings
         Click(main, 30370)

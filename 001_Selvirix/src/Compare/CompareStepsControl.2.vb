@@ -18,13 +18,13 @@ Partial Friend Class CompareStepsControl
     Friend WithEvents MainSplit As System.Windows.Forms.SplitContainer
     Friend WithEvents ContentPanel As System.Windows.Forms.Panel
     Friend WithEvents BackButton As System.Windows.Forms.Button
-    Friend WithEvents ExportButton As System.Windows.Forms.Button
-    Friend WithEvents SaveButton As System.Windows.Forms.Button
-    Friend WithEvents FirstStepButton As System.Windows.Forms.Button
-    Friend WithEvents CloseButton As System.Windows.Forms.Button
+    Friend WithEvents NextButton As System.Windows.Forms.Button
+    Friend WithEvents DataSource1Button As System.Windows.Forms.Button
+    Friend WithEvents StartStepButton As System.Windows.Forms.Button
+    Friend WithEvents ViewResultsButton As System.Windows.Forms.Button
     Friend WithEvents CompareDataButton As System.Windows.Forms.Button
-    Friend WithEvents FourthStepButton As System.Windows.Forms.Button
-    Friend WithEvents RefreshButton As System.Windows.Forms.Button
+    Friend WithEvents MapDataButton As System.Windows.Forms.Button
+    Friend WithEvents DataSource2Button As System.Windows.Forms.Button
     Friend WithEvents GutterPanel As System.Windows.Forms.Panel
     Friend WithEvents HeaderLabel As System.Windows.Forms.Label
     Friend WithEvents HeaderPictureBox As System.Windows.Forms.PictureBox

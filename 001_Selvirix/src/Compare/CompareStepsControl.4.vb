@@ -29,17 +29,17 @@ Partial Friend Class CompareStepsControl
 
         ' All six step buttons lose their highlight here, so each branch below only has to
         ' highlight its own button.
-        FirstStepButton.BackColor = Color.Transparent
-        SaveButton.BackColor = Color.Transparent
-        RefreshButton.BackColor = Color.Transparent
-        FourthStepButton.BackColor = Color.Transparent
+        StartStepButton.BackColor = Color.Transparent
+        DataSource1Button.BackColor = Color.Transparent
+        DataSource2Button.BackColor = Color.Transparent
+        MapDataButton.BackColor = Color.Transparent
         CompareDataButton.BackColor = Color.Transparent
-        CloseButton.BackColor = Color.Transparent
+        ViewResultsButton.BackColor = Color.Transparent
 
         Try
             Select Case newStep
                 Case CompareStepsEnum.Start
-                    FirstStepButton.BackColor = Color.FromArgb(255, 192, 128)
+                    StartStepButton.BackColor = Color.FromArgb(255, 192, 128)
 
                     HeaderPictureBox.Image = FormResources.ImageResources.img32.Images.Item("imgSummary")
                     HeaderLabel.Text = FormResources.MainResources.GetString("Cr_CompareStepSummary")
@@ -47,10 +47,10 @@ Partial Friend Class CompareStepsControl
                     ' This puts the caption's centre 16 px right of the button's left edge. For
                     ' example, a button at Left 100 with an 80 px caption gives 100 + 16 - 40 =
                     ' 76. The \ operator divides as integers, so an odd width rounds down.
-                    CaptionLabel.Left = FirstStepButton.Left + 16 - CaptionLabel.Width \ 2
+                    CaptionLabel.Left = StartStepButton.Left + 16 - CaptionLabel.Width \ 2
 
                     BackButton.Enabled = False
-                    ExportButton.Enabled = True
+                    NextButton.Enabled = True
 
                     ContentPanel.Visible = True
                     DataPanel.Visible = False
@@ -67,15 +67,15 @@ Partial Friend Class CompareStepsControl
                     _currentStep = newStep
 
                 Case CompareStepsEnum.DataSource1
-                    SaveButton.BackColor = Color.FromArgb(255, 192, 128)
+                    DataSource1Button.BackColor = Color.FromArgb(255, 192, 128)
 
                     HeaderPictureBox.Image = FormResources.ImageResources.imgStd32.Images.Item("imgStepData")
                     HeaderLabel.Text = FormResources.MainResources.GetString("Cr_CompareBefData")
                     CaptionLabel.Text = FormResources.MainResources.GetString("Cr_CompareBefData")
-                    CaptionLabel.Left = SaveButton.Left + 16 - CaptionLabel.Width \ 2
+                    CaptionLabel.Left = DataSource1Button.Left + 16 - CaptionLabel.Width \ 2
 
                     BackButton.Enabled = True
-                    ExportButton.Enabled = True
+                    NextButton.Enabled = True
 
                     ContentPanel.Visible = False
                     DataPanel.Visible = True
@@ -105,15 +105,15 @@ Partial Friend Class CompareStepsControl
                     _currentStep = newStep
 
                 Case CompareStepsEnum.DataSource2
-                    RefreshButton.BackColor = Color.FromArgb(255, 192, 128)
+                    DataSource2Button.BackColor = Color.FromArgb(255, 192, 128)
 
                     HeaderPictureBox.Image = FormResources.ImageResources.imgStd32.Images.Item("imgStepAllocate")
                     HeaderLabel.Text = FormResources.MainResources.GetString("Cr_CompareAftData")
                     CaptionLabel.Text = FormResources.MainResources.GetString("Cr_CompareAftData")
-                    CaptionLabel.Left = RefreshButton.Left + 16 - CaptionLabel.Width \ 2
+                    CaptionLabel.Left = DataSource2Button.Left + 16 - CaptionLabel.Width \ 2
 
                     BackButton.Enabled = True
-                    ExportButton.Enabled = True
+                    NextButton.Enabled = True
 
                     ContentPanel.Visible = False
                     DataPanel.Visible = True
@@ -139,15 +139,15 @@ Partial Friend Class CompareStepsControl
                     _currentStep = newStep
 
                 Case CompareStepsEnum.MapData
-                    FourthStepButton.BackColor = Color.FromArgb(255, 192, 128)
+                    MapDataButton.BackColor = Color.FromArgb(255, 192, 128)
 
                     HeaderPictureBox.Image = FormResources.ImageResources.img32.Images.Item("imgSyncMode")
                     HeaderLabel.Text = FormResources.MainResources.GetString("Cr_CompareSyncMode")
                     CaptionLabel.Text = FormResources.MainResources.GetString("Cr_CompareSyncMode")
-                    CaptionLabel.Left = FourthStepButton.Left + 16 - CaptionLabel.Width \ 2
+                    CaptionLabel.Left = MapDataButton.Left + 16 - CaptionLabel.Width \ 2
 
                     BackButton.Enabled = True
-                    ExportButton.Enabled = True
+                    NextButton.Enabled = True
 
                     ContentPanel.Visible = False
                     DataPanel.Visible = False
@@ -203,7 +203,7 @@ Partial Friend Class CompareStepsControl
                     CaptionLabel.Left = CompareDataButton.Left + 16 - CaptionLabel.Width \ 2
 
                     BackButton.Enabled = True
-                    ExportButton.Enabled = True
+                    NextButton.Enabled = True
 
                     ContentPanel.Visible = False
                     DataPanel.Visible = False
@@ -247,30 +247,30 @@ Partial Friend Class CompareStepsControl
                         End If
                         Select Case _currentStep
                             Case CompareStepsEnum.Start
-                                FirstStepButton.BackColor = Color.FromArgb(255, 192, 128)
+                                StartStepButton.BackColor = Color.FromArgb(255, 192, 128)
                             Case CompareStepsEnum.DataSource1
-                                SaveButton.BackColor = Color.FromArgb(255, 192, 128)
+                                DataSource1Button.BackColor = Color.FromArgb(255, 192, 128)
                             Case CompareStepsEnum.DataSource2
-                                RefreshButton.BackColor = Color.FromArgb(255, 192, 128)
+                                DataSource2Button.BackColor = Color.FromArgb(255, 192, 128)
                             Case CompareStepsEnum.MapData
-                                FourthStepButton.BackColor = Color.FromArgb(255, 192, 128)
+                                MapDataButton.BackColor = Color.FromArgb(255, 192, 128)
                             Case CompareStepsEnum.CompareData
                                 CompareDataButton.BackColor = Color.FromArgb(255, 192, 128)
                         End Select
                         Exit Sub
                     End If
 
-                    CloseButton.BackColor = Color.FromArgb(255, 192, 128)
+                    ViewResultsButton.BackColor = Color.FromArgb(255, 192, 128)
 
                     HeaderPictureBox.Image = FormResources.ImageResources.img32.Images.Item("imgStepEnd")
                     HeaderLabel.Text = FormResources.MainResources.GetString("Cr_CompareReport")
                     CaptionLabel.Text = FormResources.MainResources.GetString("Cr_CompareReport")
-                    CaptionLabel.Left = CloseButton.Left + 16 - CaptionLabel.Width \ 2
+                    CaptionLabel.Left = ViewResultsButton.Left + 16 - CaptionLabel.Width \ 2
 
                     BackButton.Enabled = True
                     ' Report is the last step, so the button wired to NextButtonClick is disabled.
                     ' Summary likewise disables Back.
-                    ExportButton.Enabled = False
+                    NextButton.Enabled = False
 
                     ContentPanel.Visible = False
                     DataPanel.Visible = False
@@ -316,7 +316,7 @@ Partial Friend Class CompareStepsControl
     End Sub
 
     '#########################################################################################################
-    Private Sub NextButtonClick(sender As Object, e As EventArgs) Handles ExportButton.Click
+    Private Sub NextButtonClick(sender As Object, e As EventArgs) Handles NextButton.Click
         Try
             NavigateToStep(_currentStep + 1)
         Catch ex As Exception

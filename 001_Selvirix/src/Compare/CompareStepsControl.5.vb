@@ -77,7 +77,7 @@ Partial Friend Class CompareStepsControl
     ''' Every step button follows the same pattern: the full exception text goes to LastError, and
     ''' the user sees only the message.
     ''' </summary>
-    Private Sub RunFirstStep(ByVal sender As Object, ByVal e As System.EventArgs) Handles FirstStepButton.Click
+    Private Sub RunFirstStep(ByVal sender As Object, ByVal e As System.EventArgs) Handles StartStepButton.Click
         Try
             NavigateToStep(CompareStepsEnum.Start, True)
         Catch ex As Exception
@@ -86,7 +86,7 @@ Partial Friend Class CompareStepsControl
         End Try
     End Sub
 
-    Private Sub RunSecondStep(ByVal sender As Object, ByVal e As System.EventArgs) Handles SaveButton.Click
+    Private Sub RunSecondStep(ByVal sender As Object, ByVal e As System.EventArgs) Handles DataSource1Button.Click
         Try
             NavigateToStep(CompareStepsEnum.DataSource1, True)
         Catch ex As Exception
@@ -95,7 +95,7 @@ Partial Friend Class CompareStepsControl
         End Try
     End Sub
 
-    Private Sub RunThirdStep(ByVal sender As Object, ByVal e As System.EventArgs) Handles RefreshButton.Click
+    Private Sub RunThirdStep(ByVal sender As Object, ByVal e As System.EventArgs) Handles DataSource2Button.Click
         Try
             NavigateToStep(CompareStepsEnum.DataSource2, True)
         Catch ex As Exception
@@ -104,7 +104,7 @@ Partial Friend Class CompareStepsControl
         End Try
     End Sub
 
-    Private Sub RunFourthStep(ByVal sender As Object, ByVal e As System.EventArgs) Handles FourthStepButton.Click
+    Private Sub RunFourthStep(ByVal sender As Object, ByVal e As System.EventArgs) Handles MapDataButton.Click
         Try
             NavigateToStep(CompareStepsEnum.MapData, True)
         Catch ex As Exception
@@ -122,7 +122,7 @@ Partial Friend Class CompareStepsControl
         End Try
     End Sub
 
-    Private Sub RunSixthStep(ByVal sender As Object, ByVal e As System.EventArgs) Handles CloseButton.Click
+    Private Sub RunSixthStep(ByVal sender As Object, ByVal e As System.EventArgs) Handles ViewResultsButton.Click
         Try
             NavigateToStep(CompareStepsEnum.ViewResults, True)
         Catch ex As Exception

@@ -45,39 +45,39 @@ Partial Friend Class CompareStepsControl
     Friend Sub UpdateStepIcon(compareStep As TALBETOR.CompareStepsEnum, stepStatus As TALBETOR.CompareStepStatusEnum)
 
         With FormResources.ImageResources
-            ' Source1 drives SaveButton, Source2 drives RefreshButton and Output drives
-            ' FourthStepButton. Any other step leaves every icon unchanged.
+            ' Source1 drives DataSource1Button, Source2 drives DataSource2Button and Output drives
+            ' MapDataButton. Any other step leaves every icon unchanged.
             Select Case compareStep
                 Case TALBETOR.CompareStepsEnum.DataSource1
                     Select Case stepStatus
                         Case TALBETOR.CompareStepStatusEnum.StepValidated
-                            SaveButton.Image = .imgStd32.Images(ResourceLookup.GetString(19002))
+                            DataSource1Button.Image = .imgStd32.Images(ResourceLookup.GetString(19002))
                         Case TALBETOR.CompareStepStatusEnum.StepHasErrors
-                            SaveButton.Image = .imgStd32.Images(ResourceLookup.GetString(18971))
+                            DataSource1Button.Image = .imgStd32.Images(ResourceLookup.GetString(18971))
                         ' Every status other than Valid or Invalid shows this neutral image,
                         ' including Missing, NotChecked and Failed.
                         Case Else
-                            SaveButton.Image = .imgStd32.Images(ResourceLookup.GetString(16948))
+                            DataSource1Button.Image = .imgStd32.Images(ResourceLookup.GetString(16948))
                     End Select
                 Case TALBETOR.CompareStepsEnum.DataSource2
                     Select Case stepStatus
                         Case TALBETOR.CompareStepStatusEnum.StepValidated
-                            RefreshButton.Image = .imgStd32.Images(ResourceLookup.GetString(19064))
+                            DataSource2Button.Image = .imgStd32.Images(ResourceLookup.GetString(19064))
                         Case TALBETOR.CompareStepStatusEnum.StepHasErrors
-                            RefreshButton.Image = .imgStd32.Images(ResourceLookup.GetString(19033))
+                            DataSource2Button.Image = .imgStd32.Images(ResourceLookup.GetString(19033))
                         Case Else
-                            RefreshButton.Image = .imgStd32.Images(ResourceLookup.GetString(16992))
+                            DataSource2Button.Image = .imgStd32.Images(ResourceLookup.GetString(16992))
                     End Select
                 Case TALBETOR.CompareStepsEnum.MapData
                     Select Case stepStatus
                         Case TALBETOR.CompareStepStatusEnum.StepValidated
                             ' The Output step takes its images from img32, not imgStd32 like
                             ' the two sources.
-                            FourthStepButton.Image = .img32.Images(ResourceLookup.GetString(22133))
+                            MapDataButton.Image = .img32.Images(ResourceLookup.GetString(22133))
                         Case TALBETOR.CompareStepStatusEnum.StepHasErrors
-                            FourthStepButton.Image = .img32.Images(ResourceLookup.GetString(22108))
+                            MapDataButton.Image = .img32.Images(ResourceLookup.GetString(22108))
                         Case Else
-                            FourthStepButton.Image = .img32.Images(ResourceLookup.GetString(20884))
+                            MapDataButton.Image = .img32.Images(ResourceLookup.GetString(20884))
                     End Select
             End Select
         End With

@@ -26,13 +26,13 @@ Partial Friend Class CompareStepsControl
         Me.HeaderLabel = New System.Windows.Forms.Label
         Me.CaptionLabel = New System.Windows.Forms.Label
         Me.BackButton = New System.Windows.Forms.Button
-        Me.FirstStepButton = New System.Windows.Forms.Button
-        Me.SaveButton = New System.Windows.Forms.Button
-        Me.RefreshButton = New System.Windows.Forms.Button
-        Me.FourthStepButton = New System.Windows.Forms.Button
+        Me.StartStepButton = New System.Windows.Forms.Button
+        Me.DataSource1Button = New System.Windows.Forms.Button
+        Me.DataSource2Button = New System.Windows.Forms.Button
+        Me.MapDataButton = New System.Windows.Forms.Button
         Me.CompareDataButton = New System.Windows.Forms.Button
-        Me.CloseButton = New System.Windows.Forms.Button
-        Me.ExportButton = New System.Windows.Forms.Button
+        Me.ViewResultsButton = New System.Windows.Forms.Button
+        Me.NextButton = New System.Windows.Forms.Button
         Me.StatusBox = New System.Windows.Forms.TextBox
         Me.CompareDataErrorProvider = New System.Windows.Forms.ErrorProvider(Me._components)
         Me.StepToolTip = New System.Windows.Forms.ToolTip(Me._components)
@@ -69,13 +69,13 @@ Partial Friend Class CompareStepsControl
         '
         Me.MainSplit.Panel2.Controls.Add(Me.CaptionLabel)
         Me.MainSplit.Panel2.Controls.Add(Me.BackButton)
-        Me.MainSplit.Panel2.Controls.Add(Me.FirstStepButton)
-        Me.MainSplit.Panel2.Controls.Add(Me.SaveButton)
-        Me.MainSplit.Panel2.Controls.Add(Me.RefreshButton)
-        Me.MainSplit.Panel2.Controls.Add(Me.FourthStepButton)
+        Me.MainSplit.Panel2.Controls.Add(Me.StartStepButton)
+        Me.MainSplit.Panel2.Controls.Add(Me.DataSource1Button)
+        Me.MainSplit.Panel2.Controls.Add(Me.DataSource2Button)
+        Me.MainSplit.Panel2.Controls.Add(Me.MapDataButton)
         Me.MainSplit.Panel2.Controls.Add(Me.CompareDataButton)
-        Me.MainSplit.Panel2.Controls.Add(Me.CloseButton)
-        Me.MainSplit.Panel2.Controls.Add(Me.ExportButton)
+        Me.MainSplit.Panel2.Controls.Add(Me.ViewResultsButton)
+        Me.MainSplit.Panel2.Controls.Add(Me.NextButton)
         Me.MainSplit.Panel2.Controls.Add(Me.StatusBox)
         Me.MainSplit.Panel2MinSize = 50
         Me.MainSplit.Size = New System.Drawing.Size(803, 403)
@@ -242,65 +242,65 @@ Partial Friend Class CompareStepsControl
         Me.BackButton.TabIndex = 5
         Me.BackButton.UseVisualStyleBackColor = False
         '
-        'FirstStepButton
+        'StartStepButton
         '
-        Me.FirstStepButton.BackColor = System.Drawing.Color.Transparent
-        Me.FirstStepButton.FlatAppearance.BorderSize = 0
-        Me.FirstStepButton.FlatAppearance.MouseDownBackColor = System.Drawing.Color.FromArgb(CType(CType(255, Byte), Integer), CType(CType(192, Byte), Integer), CType(CType(128, Byte), Integer))
-        Me.FirstStepButton.FlatAppearance.MouseOverBackColor = System.Drawing.Color.FromArgb(CType(CType(255, Byte), Integer), CType(CType(128, Byte), Integer), CType(CType(0, Byte), Integer))
-        Me.FirstStepButton.FlatStyle = System.Windows.Forms.FlatStyle.Flat
-        Me.FirstStepButton.Image = Global.My.Resources.Resources.application_32
-        Me.FirstStepButton.Location = New System.Drawing.Point(60, 11)
-        Me.FirstStepButton.Name = "FirstStepButton"
-        Me.FirstStepButton.Size = New System.Drawing.Size(32, 32)
-        Me.FirstStepButton.TabIndex = 6
-        Me.FirstStepButton.TabStop = False
-        Me.FirstStepButton.UseVisualStyleBackColor = False
+        Me.StartStepButton.BackColor = System.Drawing.Color.Transparent
+        Me.StartStepButton.FlatAppearance.BorderSize = 0
+        Me.StartStepButton.FlatAppearance.MouseDownBackColor = System.Drawing.Color.FromArgb(CType(CType(255, Byte), Integer), CType(CType(192, Byte), Integer), CType(CType(128, Byte), Integer))
+        Me.StartStepButton.FlatAppearance.MouseOverBackColor = System.Drawing.Color.FromArgb(CType(CType(255, Byte), Integer), CType(CType(128, Byte), Integer), CType(CType(0, Byte), Integer))
+        Me.StartStepButton.FlatStyle = System.Windows.Forms.FlatStyle.Flat
+        Me.StartStepButton.Image = Global.My.Resources.Resources.application_32
+        Me.StartStepButton.Location = New System.Drawing.Point(60, 11)
+        Me.StartStepButton.Name = "StartStepButton"
+        Me.StartStepButton.Size = New System.Drawing.Size(32, 32)
+        Me.StartStepButton.TabIndex = 6
+        Me.StartStepButton.TabStop = False
+        Me.StartStepButton.UseVisualStyleBackColor = False
         '
-        'SaveButton
+        'DataSource1Button
         '
-        Me.SaveButton.BackColor = System.Drawing.Color.Transparent
-        Me.SaveButton.FlatAppearance.BorderSize = 0
-        Me.SaveButton.FlatAppearance.MouseDownBackColor = System.Drawing.Color.FromArgb(CType(CType(255, Byte), Integer), CType(CType(192, Byte), Integer), CType(CType(128, Byte), Integer))
-        Me.SaveButton.FlatAppearance.MouseOverBackColor = System.Drawing.Color.FromArgb(CType(CType(192, Byte), Integer), CType(CType(64, Byte), Integer), CType(CType(0, Byte), Integer))
-        Me.SaveButton.FlatStyle = System.Windows.Forms.FlatStyle.Flat
-        Me.SaveButton.Image = Global.My.Resources.Resources.application_32
-        Me.SaveButton.Location = New System.Drawing.Point(110, 11)
-        Me.SaveButton.Name = "SaveButton"
-        Me.SaveButton.Size = New System.Drawing.Size(32, 32)
-        Me.SaveButton.TabIndex = 7
-        Me.SaveButton.TabStop = False
-        Me.SaveButton.UseVisualStyleBackColor = False
+        Me.DataSource1Button.BackColor = System.Drawing.Color.Transparent
+        Me.DataSource1Button.FlatAppearance.BorderSize = 0
+        Me.DataSource1Button.FlatAppearance.MouseDownBackColor = System.Drawing.Color.FromArgb(CType(CType(255, Byte), Integer), CType(CType(192, Byte), Integer), CType(CType(128, Byte), Integer))
+        Me.DataSource1Button.FlatAppearance.MouseOverBackColor = System.Drawing.Color.FromArgb(CType(CType(192, Byte), Integer), CType(CType(64, Byte), Integer), CType(CType(0, Byte), Integer))
+        Me.DataSource1Button.FlatStyle = System.Windows.Forms.FlatStyle.Flat
+        Me.DataSource1Button.Image = Global.My.Resources.Resources.application_32
+        Me.DataSource1Button.Location = New System.Drawing.Point(110, 11)
+        Me.DataSource1Button.Name = "DataSource1Button"
+        Me.DataSource1Button.Size = New System.Drawing.Size(32, 32)
+        Me.DataSource1Button.TabIndex = 7
+        Me.DataSource1Button.TabStop = False
+        Me.DataSource1Button.UseVisualStyleBackColor = False
         '
-        'RefreshButton
+        'DataSource2Button
         '
-        Me.RefreshButton.BackColor = System.Drawing.Color.Transparent
-        Me.RefreshButton.FlatAppearance.BorderSize = 0
-        Me.RefreshButton.FlatAppearance.MouseDownBackColor = System.Drawing.Color.FromArgb(CType(CType(255, Byte), Integer), CType(CType(192, Byte), Integer), CType(CType(128, Byte), Integer))
-        Me.RefreshButton.FlatAppearance.MouseOverBackColor = System.Drawing.Color.FromArgb(CType(CType(192, Byte), Integer), CType(CType(64, Byte), Integer), CType(CType(0, Byte), Integer))
-        Me.RefreshButton.FlatStyle = System.Windows.Forms.FlatStyle.Flat
-        Me.RefreshButton.Image = Global.My.Resources.Resources.application_32
-        Me.RefreshButton.Location = New System.Drawing.Point(160, 11)
-        Me.RefreshButton.Name = "RefreshButton"
-        Me.RefreshButton.Size = New System.Drawing.Size(32, 32)
-        Me.RefreshButton.TabIndex = 8
-        Me.RefreshButton.TabStop = False
-        Me.RefreshButton.UseVisualStyleBackColor = False
+        Me.DataSource2Button.BackColor = System.Drawing.Color.Transparent
+        Me.DataSource2Button.FlatAppearance.BorderSize = 0
+        Me.DataSource2Button.FlatAppearance.MouseDownBackColor = System.Drawing.Color.FromArgb(CType(CType(255, Byte), Integer), CType(CType(192, Byte), Integer), CType(CType(128, Byte), Integer))
+        Me.DataSource2Button.FlatAppearance.MouseOverBackColor = System.Drawing.Color.FromArgb(CType(CType(192, Byte), Integer), CType(CType(64, Byte), Integer), CType(CType(0, Byte), Integer))
+        Me.DataSource2Button.FlatStyle = System.Windows.Forms.FlatStyle.Flat
+        Me.DataSource2Button.Image = Global.My.Resources.Resources.application_32
+        Me.DataSource2Button.Location = New System.Drawing.Point(160, 11)
+        Me.DataSource2Button.Name = "DataSource2Button"
+        Me.DataSource2Button.Size = New System.Drawing.Size(32, 32)
+        Me.DataSource2Button.TabIndex = 8
+        Me.DataSource2Button.TabStop = False
+        Me.DataSource2Button.UseVisualStyleBackColor = False
         '
-        'FourthStepButton
+        'MapDataButton
         '
-        Me.FourthStepButton.BackColor = System.Drawing.Color.Transparent
-        Me.FourthStepButton.FlatAppearance.BorderSize = 0
-        Me.FourthStepButton.FlatAppearance.MouseDownBackColor = System.Drawing.Color.FromArgb(CType(CType(255, Byte), Integer), CType(CType(192, Byte), Integer), CType(CType(128, Byte), Integer))
-        Me.FourthStepButton.FlatAppearance.MouseOverBackColor = System.Drawing.Color.FromArgb(CType(CType(192, Byte), Integer), CType(CType(64, Byte), Integer), CType(CType(0, Byte), Integer))
-        Me.FourthStepButton.FlatStyle = System.Windows.Forms.FlatStyle.Flat
-        Me.FourthStepButton.Image = Global.My.Resources.Resources.application_32
-        Me.FourthStepButton.Location = New System.Drawing.Point(210, 11)
-        Me.FourthStepButton.Name = "FourthStepButton"
-        Me.FourthStepButton.Size = New System.Drawing.Size(32, 32)
-        Me.FourthStepButton.TabIndex = 9
-        Me.FourthStepButton.TabStop = False
-        Me.FourthStepButton.UseVisualStyleBackColor = False
+        Me.MapDataButton.BackColor = System.Drawing.Color.Transparent
+        Me.MapDataButton.FlatAppearance.BorderSize = 0
+        Me.MapDataButton.FlatAppearance.MouseDownBackColor = System.Drawing.Color.FromArgb(CType(CType(255, Byte), Integer), CType(CType(192, Byte), Integer), CType(CType(128, Byte), Integer))
+        Me.MapDataButton.FlatAppearance.MouseOverBackColor = System.Drawing.Color.FromArgb(CType(CType(192, Byte), Integer), CType(CType(64, Byte), Integer), CType(CType(0, Byte), Integer))
+        Me.MapDataButton.FlatStyle = System.Windows.Forms.FlatStyle.Flat
+        Me.MapDataButton.Image = Global.My.Resources.Resources.application_32
+        Me.MapDataButton.Location = New System.Drawing.Point(210, 11)
+        Me.MapDataButton.Name = "MapDataButton"
+        Me.MapDataButton.Size = New System.Drawing.Size(32, 32)
+        Me.MapDataButton.TabIndex = 9
+        Me.MapDataButton.TabStop = False
+        Me.MapDataButton.UseVisualStyleBackColor = False
         '
         'CompareDataButton
         '
@@ -317,32 +317,32 @@ Partial Friend Class CompareStepsControl
         Me.CompareDataButton.TabStop = False
         Me.CompareDataButton.UseVisualStyleBackColor = False
         '
-        'CloseButton
+        'ViewResultsButton
         '
-        Me.CloseButton.BackColor = System.Drawing.Color.Transparent
-        Me.CloseButton.FlatAppearance.BorderSize = 0
-        Me.CloseButton.FlatAppearance.MouseDownBackColor = System.Drawing.Color.FromArgb(CType(CType(255, Byte), Integer), CType(CType(192, Byte), Integer), CType(CType(128, Byte), Integer))
-        Me.CloseButton.FlatAppearance.MouseOverBackColor = System.Drawing.Color.FromArgb(CType(CType(192, Byte), Integer), CType(CType(64, Byte), Integer), CType(CType(0, Byte), Integer))
-        Me.CloseButton.FlatStyle = System.Windows.Forms.FlatStyle.Flat
-        Me.CloseButton.Image = Global.My.Resources.Resources.application_32
-        Me.CloseButton.Location = New System.Drawing.Point(310, 11)
-        Me.CloseButton.Name = "CloseButton"
-        Me.CloseButton.Size = New System.Drawing.Size(32, 32)
-        Me.CloseButton.TabIndex = 11
-        Me.CloseButton.TabStop = False
-        Me.CloseButton.UseVisualStyleBackColor = False
+        Me.ViewResultsButton.BackColor = System.Drawing.Color.Transparent
+        Me.ViewResultsButton.FlatAppearance.BorderSize = 0
+        Me.ViewResultsButton.FlatAppearance.MouseDownBackColor = System.Drawing.Color.FromArgb(CType(CType(255, Byte), Integer), CType(CType(192, Byte), Integer), CType(CType(128, Byte), Integer))
+        Me.ViewResultsButton.FlatAppearance.MouseOverBackColor = System.Drawing.Color.FromArgb(CType(CType(192, Byte), Integer), CType(CType(64, Byte), Integer), CType(CType(0, Byte), Integer))
+        Me.ViewResultsButton.FlatStyle = System.Windows.Forms.FlatStyle.Flat
+        Me.ViewResultsButton.Image = Global.My.Resources.Resources.application_32
+        Me.ViewResultsButton.Location = New System.Drawing.Point(310, 11)
+        Me.ViewResultsButton.Name = "ViewResultsButton"
+        Me.ViewResultsButton.Size = New System.Drawing.Size(32, 32)
+        Me.ViewResultsButton.TabIndex = 11
+        Me.ViewResultsButton.TabStop = False
+        Me.ViewResultsButton.UseVisualStyleBackColor = False
         '
-        'ExportButton
+        'NextButton
         '
-        Me.ExportButton.BackColor = System.Drawing.Color.Transparent
-        Me.ExportButton.FlatAppearance.BorderSize = 0
-        Me.ExportButton.FlatStyle = System.Windows.Forms.FlatStyle.Flat
-        Me.ExportButton.Image = CType(resources.GetObject("ExportButton.Image"), System.Drawing.Image)
-        Me.ExportButton.Location = New System.Drawing.Point(360, 11)
-        Me.ExportButton.Name = "ExportButton"
-        Me.ExportButton.Size = New System.Drawing.Size(32, 32)
-        Me.ExportButton.TabIndex = 12
-        Me.ExportButton.UseVisualStyleBackColor = False
+        Me.NextButton.BackColor = System.Drawing.Color.Transparent
+        Me.NextButton.FlatAppearance.BorderSize = 0
+        Me.NextButton.FlatStyle = System.Windows.Forms.FlatStyle.Flat
+        Me.NextButton.Image = CType(resources.GetObject("ExportButton.Image"), System.Drawing.Image)
+        Me.NextButton.Location = New System.Drawing.Point(360, 11)
+        Me.NextButton.Name = "NextButton"
+        Me.NextButton.Size = New System.Drawing.Size(32, 32)
+        Me.NextButton.TabIndex = 12
+        Me.NextButton.UseVisualStyleBackColor = False
         '
         'StatusBox
         '
