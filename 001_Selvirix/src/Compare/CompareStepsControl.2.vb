@@ -54,10 +54,10 @@ Partial Friend Class CompareStepsControl
 
     Friend Property IsStepLocked() As Boolean
         Get
-            Return _hasUnsavedChanges
+            Return _isStepLocked
         End Get
         Set(ByVal value As Boolean)
-            _hasUnsavedChanges = value
+            _isStepLocked = value
         End Set
     End Property
 
@@ -281,7 +281,7 @@ Partial Friend Class CompareStepsControl
     ''' Resources are applied when the control loads, so the texts are in place before it is first
     ''' shown.
     ''' </summary>
-    Private Sub HandleStepEvent(ByVal sender As Object, ByVal e As EventArgs) Handles MyBase.Load
+    Private Sub CompareStepsControl_Load(ByVal sender As Object, ByVal e As EventArgs) Handles MyBase.Load
 
         ApplyResources()
 

@@ -67,8 +67,8 @@ Partial Friend Class CompareStepsControl
         DataPanel.Controls.Add(RightData)
 
         'Link up the events
-        AddHandler LeftData.DataSourceChanged, AddressOf HandleLoadSafely
-        AddHandler RightData.DataSourceChanged, AddressOf HandleLoadSafely
+        AddHandler LeftData.DataSourceChanged, AddressOf OnDataSourceChanged
+        AddHandler RightData.DataSourceChanged, AddressOf OnDataSourceChanged
 
         AddHandler LeftData.StateChanged, AddressOf UpdateItemState
         AddHandler RightData.StateChanged, AddressOf UpdateItemState

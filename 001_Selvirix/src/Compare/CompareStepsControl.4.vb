@@ -13,7 +13,7 @@ Partial Friend Class CompareStepsControl
 
         ' Unsaved changes block every move, including Back. The warning only decides whether a
         ' message box is shown, and the exit happens either way.
-        If _hasUnsavedChanges Then
+        If _isStepLocked Then
             If warnOnChange Then
                 Dim res As DialogResult
                 res = MessageBox.Show(FormResources.MainResources.GetString("Msg_SessionInProgress"),

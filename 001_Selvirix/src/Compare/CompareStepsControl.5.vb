@@ -137,7 +137,7 @@ Partial Friend Class CompareStepsControl
     ''' False, and ViewResults returns the default False.
     ''' </summary>
     Private Function TryRunStep(ByVal compareStep As CompareStepsEnum, Optional ByVal fromFile As Boolean = False, Optional ByVal showMsg As Boolean = True) As Boolean
-        Dim context As Integer
+        Dim waitCount As Integer
         Dim res As Boolean = True
         Dim msg As String = ""
 
@@ -166,11 +166,11 @@ Partial Friend Class CompareStepsControl
                                 ' events can run inside this loop.
                                 Application.DoEvents()
                                 System.Threading.Thread.Sleep(100)
-                                If context >= 40 Then
+                                If waitCount >= 40 Then
                                     res = False
                                     Exit Do
                                 End If
-                                context += 1
+                                waitCount += 1
                             Loop
                             If res = True Then
                                 _compareSettings.DataTable1 = LeftData.FilteredTable
@@ -213,11 +213,11 @@ Partial Friend Class CompareStepsControl
                             Do While RightData.IsLoading = True
                                 Application.DoEvents()
                                 System.Threading.Thread.Sleep(100)
-                                If context >= 40 Then
+                                If waitCount >= 40 Then
                                     res = False
                                     Exit Do
                                 Else
-                                    context += 1
+                                    waitCount += 1
                                 End If
                             Loop
                             If res = True Then

@@ -244,7 +244,7 @@ Partial Friend Class CompareStepsControl
             CompareResults.ExportView = ucCompareResults.CompareState.Moved
             ' The step stays locked while the engine runs; the results view's action button then
             ' cancels the run through UpdateProgress.
-            _hasUnsavedChanges = True
+            _isStepLocked = True
             CompareResults.ResetView()
             CompareResults.Results = compare.CompareData(AddressOf CompareResults.UpdateProgress)
             If CompareResults.Results IsNot Nothing Then status = TALBETOR.CompareStepStatusEnum.StepValidated
@@ -254,13 +254,13 @@ Partial Friend Class CompareStepsControl
             ' ex.Message.
             AppGlobal.LastError = ResourceLookup.GetString(44392) & ex.ToString
             Dim result As DialogResult = MessageBox.Show(AppGlobal.ErrorFormat(FormResources.ErrorResources.GetString(ResourceLookup.GetString(44441)), ex.Message, ""), Application.ProductName & ResourceLookup.GetString(1967) & FormResources.ErrorResources.GetString(ResourceLookup.GetString(4793)), MessageBoxButtons.OK, MessageBoxIcon.Information)
-            _hasUnsavedChanges = False
+            _isStepLocked = False
             ' Puts the results view back to Unchanged after the switch to Moved throws.
             CompareResults.ExportView = ucCompareResults.CompareState.Unchanged
         Finally
             ' Runs on both the success and the failure path, so the unsaved flag is always cleared
             ' when this method returns.
-            _hasUnsavedChanges = False
+            _isStepLocked = False
         End Try
 
     End Sub

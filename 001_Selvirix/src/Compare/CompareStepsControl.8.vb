@@ -34,71 +34,71 @@ Partial Friend Class CompareStepsControl
         End Select
 
         If data IsNot Nothing Then
-            ' Ribbon tabs, groups and items are looked up by position, with StringEnum values cast
+            ' Ribbon tabs, groups and items are looked up by position, with TableRibbonIndex values cast
             ' to Integer. The ribbon's item order must match those enum values, or inserting a
             ' control shifts every lookup after it.
             With MainForm.MainRibbon
                 '--- Table Ribbon Section ---
-                Dim copyGroup As RibbonGroup = .Tabs.Item(CInt(StringEnum.Table)).Groups.Item(CInt(StringEnum.Copy))
+                Dim copyGroup As RibbonGroup = .Tabs.Item(CInt(TableRibbonIndex.Table)).Groups.Item(CInt(TableRibbonIndex.Copy))
                 ' Goes from the Table tab to the Copy group, then the copy menu, then the combo
                 ' inside it. Each level is looked up by index.
-                Dim copyMenu As RibbonMenu = copyGroup.Items.Item(CInt(StringEnum.CopyToClipboard_Menu))
-                Dim copyModeCombo As RibbonComboBox = copyMenu.Items.Item(CInt(StringEnum.CopyToClipboard_Tables))
+                Dim copyMenu As RibbonMenu = copyGroup.Items.Item(CInt(TableRibbonIndex.CopyToClipboard_Menu))
+                Dim copyModeCombo As RibbonComboBox = copyMenu.Items.Item(CInt(TableRibbonIndex.CopyToClipboard_Tables))
                 ' The copy mode flows from the ribbon into the view's settings, opposite to the
                 ' toggles below. The cast needs the combo's item order to match
                 ' ClipboardCopyModeEnum's values.
                 data.Settings.DataClipboardCopyMode = CType(copyModeCombo.SelectedIndex, TALBETOR.ClipboardCopyModeEnum)
 
-                Dim treeSortGroup As RibbonGroup = .Tabs.Item(CInt(StringEnum.Table)).Groups.Item(CInt(StringEnum.TreeSort))
+                Dim treeSortGroup As RibbonGroup = .Tabs.Item(CInt(TableRibbonIndex.Table)).Groups.Item(CInt(TableRibbonIndex.TreeSort))
                 Dim toggle As RibbonToggleButton
                 If data.Settings.DataTreeAutoExpandCols = True Then
-                    toggle = treeSortGroup.Items.Item(CInt(StringEnum.TreeSortByCols_AutoExpand))
+                    toggle = treeSortGroup.Items.Item(CInt(TableRibbonIndex.TreeSortByCols_AutoExpand))
                     toggle.Pressed = True
                 Else
-                    toggle = treeSortGroup.Items.Item(CInt(StringEnum.TreeSortByCols_AutoExpand))
+                    toggle = treeSortGroup.Items.Item(CInt(TableRibbonIndex.TreeSortByCols_AutoExpand))
                     toggle.Pressed = False
                 End If
 
                 ' Any column sort parameter other than cdtColSort maps to the column-order toggle.
                 If data.Settings.DataTreeColSortParam = DataTreeColSortParamEnum.Name Then
-                    toggle = treeSortGroup.Items.Item(CInt(StringEnum.TreeSortByCols_SortColNames))
+                    toggle = treeSortGroup.Items.Item(CInt(TableRibbonIndex.TreeSortByCols_SortColNames))
                     toggle.Pressed = True
                 Else
-                    toggle = treeSortGroup.Items.Item(CInt(StringEnum.TreeSortByCols_SortColOrder))
+                    toggle = treeSortGroup.Items.Item(CInt(TableRibbonIndex.TreeSortByCols_SortColOrder))
                     toggle.Pressed = True
                 End If
 
                 ' Any value other than Ascending, not only Descending, presses the descending
                 ' toggle.
                 If data.Settings.DataTreeSortCols = SortDirectionEnum.Ascending Then
-                    toggle = treeSortGroup.Items.Item(CInt(StringEnum.TreeSortByCols_SortAsc))
+                    toggle = treeSortGroup.Items.Item(CInt(TableRibbonIndex.TreeSortByCols_SortAsc))
                     toggle.Pressed = True
                 Else
-                    toggle = treeSortGroup.Items.Item(CInt(StringEnum.TreeSortByCols_SortDesc))
+                    toggle = treeSortGroup.Items.Item(CInt(TableRibbonIndex.TreeSortByCols_SortDesc))
                     toggle.Pressed = True
                 End If
 
 
-                Dim pivotGroup As RibbonGroup = .Tabs.Item(CInt(StringEnum.Table)).Groups.Item(CInt(StringEnum.PivotTable))
+                Dim pivotGroup As RibbonGroup = .Tabs.Item(CInt(TableRibbonIndex.Table)).Groups.Item(CInt(TableRibbonIndex.PivotTable))
                 ' Each known display option presses its own toggle.
                 Select Case data.Settings.TreeValueDisplayOption
                     Case TreeValueDisplayEnum.ValueWithCount
-                        toggle = pivotGroup.Items.Item(CInt(StringEnum.PivotTable_ShowMaxValue))
+                        toggle = pivotGroup.Items.Item(CInt(TableRibbonIndex.PivotTable_ShowMaxValue))
                         toggle.Pressed = True
                     Case TreeValueDisplayEnum.ValueWithCountAndTotal
-                        toggle = pivotGroup.Items.Item(CInt(StringEnum.PivotTable_ShowMinValue))
+                        toggle = pivotGroup.Items.Item(CInt(TableRibbonIndex.PivotTable_ShowMinValue))
                         toggle.Pressed = True
                     Case TreeValueDisplayEnum.ValueWithPercentage
-                        toggle = pivotGroup.Items.Item(CInt(StringEnum.PivotTable_ShowMinMaxValue))
+                        toggle = pivotGroup.Items.Item(CInt(TableRibbonIndex.PivotTable_ShowMinMaxValue))
                         toggle.Pressed = True
 
                     ' An unrecognised display option releases all three value toggles.
                     Case Else
-                        toggle = pivotGroup.Items.Item(CInt(StringEnum.PivotTable_ShowMaxValue))
+                        toggle = pivotGroup.Items.Item(CInt(TableRibbonIndex.PivotTable_ShowMaxValue))
                         toggle.Pressed = False
-                        toggle = pivotGroup.Items.Item(CInt(StringEnum.PivotTable_ShowMinValue))
+                        toggle = pivotGroup.Items.Item(CInt(TableRibbonIndex.PivotTable_ShowMinValue))
                         toggle.Pressed = False
-                        toggle = pivotGroup.Items.Item(CInt(StringEnum.PivotTable_ShowMinMaxValue))
+                        toggle = pivotGroup.Items.Item(CInt(TableRibbonIndex.PivotTable_ShowMinMaxValue))
                         toggle.Pressed = False
 
                 End Select
@@ -107,20 +107,20 @@ Partial Friend Class CompareStepsControl
                 ' Any value sort parameter other than cdtValSortDates maps to the value-convention
                 ' toggle.
                 If data.Settings.DataTreeValSortParam = DataTreeValSortParamEnum.Name Then
-                    toggle = pivotGroup.Items.Item(CInt(StringEnum.PivotTable_SortByDates))
+                    toggle = pivotGroup.Items.Item(CInt(TableRibbonIndex.PivotTable_SortByDates))
                     toggle.Pressed = True
                 Else
-                    toggle = pivotGroup.Items.Item(CInt(StringEnum.PivotTable_SortByValConvention))
+                    toggle = pivotGroup.Items.Item(CInt(TableRibbonIndex.PivotTable_SortByValConvention))
                     toggle.Pressed = True
                 End If
 
 
                 ' Any value other than Ascending presses the descending toggle.
                 If data.Settings.DataTreeSortValues = SortDirectionEnum.Ascending Then
-                    toggle = pivotGroup.Items.Item(CInt(StringEnum.PivotTable_SortAsc))
+                    toggle = pivotGroup.Items.Item(CInt(TableRibbonIndex.PivotTable_SortAsc))
                     toggle.Pressed = True
                 Else
-                    toggle = pivotGroup.Items.Item(CInt(StringEnum.PivotTable_SortDesc))
+                    toggle = pivotGroup.Items.Item(CInt(TableRibbonIndex.PivotTable_SortDesc))
                     toggle.Pressed = True
                 End If
 
@@ -128,61 +128,61 @@ Partial Friend Class CompareStepsControl
                 ' Here the ribbon control is ConstantValue_DisplayDate, yet it is looked up in the
                 ' pivot group.
                 If data.Settings.DataTreeDateOnly Then
-                    toggle = pivotGroup.Items.Item(CInt(StringEnum.ConstantValue_DisplayDate))
+                    toggle = pivotGroup.Items.Item(CInt(TableRibbonIndex.ConstantValue_DisplayDate))
                     toggle.Pressed = True
                 Else
-                    toggle = pivotGroup.Items.Item(CInt(StringEnum.ConstantValue_DisplayDate))
+                    toggle = pivotGroup.Items.Item(CInt(TableRibbonIndex.ConstantValue_DisplayDate))
                     toggle.Pressed = False
                 End If
 
-                Dim refreshGroup As RibbonGroup = .Tabs.Item(CInt(StringEnum.Table)).Groups.Item(CInt(StringEnum.Refresh))
+                Dim refreshGroup As RibbonGroup = .Tabs.Item(CInt(TableRibbonIndex.Table)).Groups.Item(CInt(TableRibbonIndex.Refresh))
                 If data.Settings.DataLoadManual = True Then
-                    toggle = refreshGroup.Items.Item(CInt(StringEnum.NewData_ManualRefresh))
+                    toggle = refreshGroup.Items.Item(CInt(TableRibbonIndex.NewData_ManualRefresh))
                     toggle.Pressed = True
                 Else
-                    toggle = refreshGroup.Items.Item(CInt(StringEnum.NewData_ManualRefresh))
+                    toggle = refreshGroup.Items.Item(CInt(TableRibbonIndex.NewData_ManualRefresh))
                     toggle.Pressed = False
                 End If
 
 
-                Dim layoutGroup As RibbonGroup = .Tabs.Item(CInt(StringEnum.Table)).Groups.Item(CInt(StringEnum.Layout))
+                Dim layoutGroup As RibbonGroup = .Tabs.Item(CInt(TableRibbonIndex.Table)).Groups.Item(CInt(TableRibbonIndex.Layout))
                 If data.Settings.TableCellZoom = True Then
-                    toggle = layoutGroup.Items.Item(CInt(StringEnum.Layout_CellZoom))
+                    toggle = layoutGroup.Items.Item(CInt(TableRibbonIndex.Layout_CellZoom))
                     toggle.Pressed = True
                 Else
-                    toggle = layoutGroup.Items.Item(CInt(StringEnum.Layout_CellZoom))
+                    toggle = layoutGroup.Items.Item(CInt(TableRibbonIndex.Layout_CellZoom))
                     toggle.Pressed = False
                 End If
 
                 If data.Settings.AutoSizeColumnsOnLoad Then
-                    toggle = layoutGroup.Items.Item(CInt(StringEnum.Layout_AutoSizeTrue))
+                    toggle = layoutGroup.Items.Item(CInt(TableRibbonIndex.Layout_AutoSizeTrue))
                     toggle.Pressed = True
                 Else
-                    toggle = layoutGroup.Items.Item(CInt(StringEnum.Layout_AutoSizeTrue))
+                    toggle = layoutGroup.Items.Item(CInt(TableRibbonIndex.Layout_AutoSizeTrue))
                     toggle.Pressed = False
                 End If
 
                 If data.Settings.ShowRowNumber Then
-                    toggle = layoutGroup.Items.Item(CInt(StringEnum.Layout_RowNumbers))
+                    toggle = layoutGroup.Items.Item(CInt(TableRibbonIndex.Layout_RowNumbers))
                     toggle.Pressed = True
                 Else
-                    toggle = layoutGroup.Items.Item(CInt(StringEnum.Layout_RowNumbers))
+                    toggle = layoutGroup.Items.Item(CInt(TableRibbonIndex.Layout_RowNumbers))
                     toggle.Pressed = False
                 End If
 
                 If data.Settings.TableWordWrap = True Then
-                    toggle = layoutGroup.Items.Item(CInt(StringEnum.Layout_WordwrapTrue))
+                    toggle = layoutGroup.Items.Item(CInt(TableRibbonIndex.Layout_WordwrapTrue))
                     toggle.Pressed = True
                 Else
-                    toggle = layoutGroup.Items.Item(CInt(StringEnum.Layout_WordwrapTrue))
+                    toggle = layoutGroup.Items.Item(CInt(TableRibbonIndex.Layout_WordwrapTrue))
                     toggle.Pressed = False
                 End If
 
                 If data.Settings.MultiColumnSort = True Then
-                    toggle = layoutGroup.Items.Item(CInt(StringEnum.Layout_MultiColSort))
+                    toggle = layoutGroup.Items.Item(CInt(TableRibbonIndex.Layout_MultiColSort))
                     toggle.Pressed = True
                 Else
-                    toggle = layoutGroup.Items.Item(CInt(StringEnum.Layout_MultiColSort))
+                    toggle = layoutGroup.Items.Item(CInt(TableRibbonIndex.Layout_MultiColSort))
                     toggle.Pressed = False
                 End If
             End With
@@ -191,52 +191,52 @@ Partial Friend Class CompareStepsControl
             ' pivot and refresh controls keep whatever state the last data step left them in.
             With MainForm.MainRibbon
                 '--- Table Ribbon Section ---
-                Dim copyGroup As RibbonGroup = .Tabs.Item(CInt(StringEnum.Table)).Groups.Item(CInt(StringEnum.Copy))
-                Dim copyMenu As RibbonMenu = copyGroup.Items.Item(CInt(StringEnum.CopyToClipboard_Menu))
-                Dim copyModeCombo As RibbonComboBox = copyMenu.Items.Item(CInt(StringEnum.CopyToClipboard_Tables))
+                Dim copyGroup As RibbonGroup = .Tabs.Item(CInt(TableRibbonIndex.Table)).Groups.Item(CInt(TableRibbonIndex.Copy))
+                Dim copyMenu As RibbonMenu = copyGroup.Items.Item(CInt(TableRibbonIndex.CopyToClipboard_Menu))
+                Dim copyModeCombo As RibbonComboBox = copyMenu.Items.Item(CInt(TableRibbonIndex.CopyToClipboard_Tables))
                 ' The copy mode is written to a property on CompareResults itself, not to a
                 ' Settings object.
                 Me.CompareResults.DataClipboardCopyMode = CType(copyModeCombo.SelectedIndex, TALBETOR.ClipboardCopyModeEnum)
 
-                Dim layoutGroup As RibbonGroup = .Tabs.Item(CInt(StringEnum.Table)).Groups.Item(CInt(StringEnum.Layout))
+                Dim layoutGroup As RibbonGroup = .Tabs.Item(CInt(TableRibbonIndex.Table)).Groups.Item(CInt(TableRibbonIndex.Layout))
                 Dim toggle As RibbonToggleButton
                 If Me.CompareResults.TableCellZoom = True Then
-                    toggle = layoutGroup.Items.Item(CInt(StringEnum.Layout_CellZoom))
+                    toggle = layoutGroup.Items.Item(CInt(TableRibbonIndex.Layout_CellZoom))
                     toggle.Pressed = True
                 Else
-                    toggle = layoutGroup.Items.Item(CInt(StringEnum.Layout_CellZoom))
+                    toggle = layoutGroup.Items.Item(CInt(TableRibbonIndex.Layout_CellZoom))
                     toggle.Pressed = False
                 End If
 
                 If Me.CompareResults.AutoSizeColumnsOnLoad Then
-                    toggle = layoutGroup.Items.Item(CInt(StringEnum.Layout_AutoSizeTrue))
+                    toggle = layoutGroup.Items.Item(CInt(TableRibbonIndex.Layout_AutoSizeTrue))
                     toggle.Pressed = True
                 Else
-                    toggle = layoutGroup.Items.Item(CInt(StringEnum.Layout_AutoSizeTrue))
+                    toggle = layoutGroup.Items.Item(CInt(TableRibbonIndex.Layout_AutoSizeTrue))
                     toggle.Pressed = False
                 End If
 
                 If Me.CompareResults.ShowRowNumber Then
-                    toggle = layoutGroup.Items.Item(CInt(StringEnum.Layout_RowNumbers))
+                    toggle = layoutGroup.Items.Item(CInt(TableRibbonIndex.Layout_RowNumbers))
                     toggle.Pressed = True
                 Else
-                    toggle = layoutGroup.Items.Item(CInt(StringEnum.Layout_RowNumbers))
+                    toggle = layoutGroup.Items.Item(CInt(TableRibbonIndex.Layout_RowNumbers))
                     toggle.Pressed = False
                 End If
 
                 If Me.CompareResults.TableWordWrap = True Then
-                    toggle = layoutGroup.Items.Item(CInt(StringEnum.Layout_WordwrapTrue))
+                    toggle = layoutGroup.Items.Item(CInt(TableRibbonIndex.Layout_WordwrapTrue))
                     toggle.Pressed = True
                 Else
-                    toggle = layoutGroup.Items.Item(CInt(StringEnum.Layout_WordwrapTrue))
+                    toggle = layoutGroup.Items.Item(CInt(TableRibbonIndex.Layout_WordwrapTrue))
                     toggle.Pressed = False
                 End If
 
                 If Me.CompareResults.MultiColumnSort = True Then
-                    toggle = layoutGroup.Items.Item(CInt(StringEnum.Layout_MultiColSort))
+                    toggle = layoutGroup.Items.Item(CInt(TableRibbonIndex.Layout_MultiColSort))
                     toggle.Pressed = True
                 Else
-                    toggle = layoutGroup.Items.Item(CInt(StringEnum.Layout_MultiColSort))
+                    toggle = layoutGroup.Items.Item(CInt(TableRibbonIndex.Layout_MultiColSort))
                     toggle.Pressed = False
                 End If
             End With

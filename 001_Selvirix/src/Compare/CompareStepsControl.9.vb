@@ -267,7 +267,7 @@ Partial Class CompareStepsControl
     ''' Reapplies the current step's state. Any failure is stored in AppGlobal.LastError and shown
     ''' as an information message instead of propagating to the caller.
     ''' </summary>
-    Public Sub HandleLoadSafely(ByVal sender As Object, ByVal e As System.EventArgs)
+    Public Sub OnDataSourceChanged(ByVal sender As Object, ByVal e As System.EventArgs)
 
         Try
             ApplyStepState(_currentStep)
@@ -336,7 +336,7 @@ Partial Class CompareStepsControl
         MatchView.OnDeleteAllRowsClicked(sender, e)
     End Sub
 
-    Private Sub LayoutNoteBox(ByVal sender As Object, ByVal e As System.EventArgs) Handles ContentTextBox.SizeChanged
+    Private Sub ContentTextBox_SizeChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles ContentTextBox.SizeChanged
 
         ' Setting Height inside this SizeChanged handler raises the event again. It settles once
         ' the computed height equals the current one.

@@ -16,7 +16,7 @@ Partial Friend Class CompareStepsControl
     Public FormResources As CFormResources
 
 
-    Private _hasUnsavedChanges As Boolean = False
+    Private _isStepLocked As Boolean = False
 
     ''' <summary>
     ''' A new control always opens on the start step.

@@ -126,7 +126,7 @@ Partial Friend Class CompareStepsControl2
     ''' Returns False when the table is Nothing, so a missing dropdown makes every name count as not
     ''' found.
     ''' </summary>
-    Private Function DSCol1Contains(ByVal pValue As String, ByRef pDataTable As DataTable) As Boolean
+    Private Function DropdownContains(ByVal pValue As String, ByRef pDataTable As DataTable) As Boolean
 
         If pDataTable Is Nothing Then Return False
 
@@ -144,7 +144,7 @@ Partial Friend Class CompareStepsControl2
     ''' "CustID" if that is the stored name. Returns "" for no match or a Nothing table, and callers
     ''' treat "" as no match.
     ''' </summary>
-    Private Function GetDSCol1DataColName(ByVal pValue As String, ByRef pDataTable As DataTable) As String
+    Private Function GetDropdownColumnName(ByVal pValue As String, ByRef pDataTable As DataTable) As String
 
         If pDataTable Is Nothing Then Return ""
 
@@ -192,7 +192,7 @@ Partial Friend Class CompareStepsControl2
                             ' ignoring case, and the dataset 2 spelling goes into MAP_COLNAME. If
                             ' dropdown 2 has no data source, nothing matches and the grid ends up
                             ' empty.
-                            NewName = Me.GetDSCol1DataColName(ddrow.Item(CompareMap.DD_DATACOLNAME).ToString, CType(Me.DropdownCols2Control.DataSource, DataTable))
+                            NewName = Me.GetDropdownColumnName(ddrow.Item(CompareMap.DD_DATACOLNAME).ToString, CType(Me.DropdownCols2Control.DataSource, DataTable))
                             If NewName <> "" Then
                                 Dim iRow As DataRowView = dv.AddNew()
                                 ' New rows start flagged "1", so they take part in the checks but
@@ -247,7 +247,7 @@ Partial Friend Class CompareStepsControl2
                             iRow.Item(CompareMap.DATACOL_KEY) = "1"
                             iRow.Item(CompareMap.DD_COLNAME) = ddrow.Item(CompareMap.DD_DATACOLNAME).ToString
                             If Me.DropdownCols2Control.RowCount > 0 Then
-                                NewName = Me.GetDSCol1DataColName(ddrow.Item(CompareMap.DD_DATACOLNAME).ToString, CType(Me.DropdownCols2Control.DataSource, DataTable))
+                                NewName = Me.GetDropdownColumnName(ddrow.Item(CompareMap.DD_DATACOLNAME).ToString, CType(Me.DropdownCols2Control.DataSource, DataTable))
                                 If NewName <> "" Then
                                     iRow.Item(CompareMap.MAP_COLNAME) = NewName
                                 End If
@@ -297,7 +297,7 @@ Partial Friend Class CompareStepsControl2
                             Dim iRow As DataRowView = dv.AddNew()
                             iRow.Item(CompareMap.DATACOL_KEY) = "1"
                             If Me.DropdownCols1Control.RowCount > 0 Then
-                                NewName = Me.GetDSCol1DataColName(ddrow.Item(CompareMap.DD_DATACOLNAME).ToString, CType(Me.DropdownCols1Control.DataSource, DataTable))
+                                NewName = Me.GetDropdownColumnName(ddrow.Item(CompareMap.DD_DATACOLNAME).ToString, CType(Me.DropdownCols1Control.DataSource, DataTable))
                                 If NewName <> "" Then
                                     iRow.Item(CompareMap.DD_COLNAME) = NewName
                                 End If
@@ -761,7 +761,7 @@ Partial Friend Class CompareStepsControl2
                             e.CellStyle.BackColor = System.Drawing.Color.Yellow
                         ElseIf Me.DropdownCols1Control.DataSource Is Nothing Then
                             e.CellStyle.BackColor = System.Drawing.Color.Yellow
-                        ElseIf Not Me.DSCol1Contains(Me.MapGrid(e.Row, CompareMap.DD_COLNAME).ToString, CType(Me.DropdownCols1Control.DataSource, DataTable)) Then
+                        ElseIf Not Me.DropdownContains(Me.MapGrid(e.Row, CompareMap.DD_COLNAME).ToString, CType(Me.DropdownCols1Control.DataSource, DataTable)) Then
                             e.CellStyle.BackColor = System.Drawing.Color.Yellow
                         Else
                             ' The count includes this row itself, so a value above one means
@@ -784,7 +784,7 @@ Partial Friend Class CompareStepsControl2
                             e.CellStyle.BackColor = System.Drawing.Color.Yellow
                         ElseIf Me.DropdownCols2Control.DataSource Is Nothing Then
                             e.CellStyle.BackColor = System.Drawing.Color.Yellow
-                        ElseIf Not Me.DSCol1Contains(Me.MapGrid(e.Row, CompareMap.MAP_COLNAME).ToString, CType(Me.DropdownCols2Control.DataSource, DataTable)) Then
+                        ElseIf Not Me.DropdownContains(Me.MapGrid(e.Row, CompareMap.MAP_COLNAME).ToString, CType(Me.DropdownCols2Control.DataSource, DataTable)) Then
                             e.CellStyle.BackColor = System.Drawing.Color.Yellow
                         Else
                             For Each row As DataRowView In CType(Me.MapGrid.DataSource, DataView)
@@ -877,7 +877,7 @@ Partial Friend Class CompareStepsControl2
                         bDS1NotBlank = True
                         bHasError = True
                     Else
-                        If Not Me.DSCol1Contains(dr.Item(CompareMap.DD_COLNAME).ToString, CType(Me.DropdownCols1Control.DataSource, DataTable)) Then
+                        If Not Me.DropdownContains(dr.Item(CompareMap.DD_COLNAME).ToString, CType(Me.DropdownCols1Control.DataSource, DataTable)) Then
                             If Not bDS1NoMisspellings Then
                                 If pHTML <> "" Then pHTML = pHTML + "<BR />"
                                 pHTML = pHTML + Resources.MainResources.GetString("MSG_CANNOT_FIND_DD1")
@@ -909,7 +909,7 @@ Partial Friend Class CompareStepsControl2
                         bDS2NotBlank = True
                         bHasError = True
                     Else
-                        If Not Me.DSCol1Contains(dr.Item(CompareMap.MAP_COLNAME).ToString, CType(Me.DropdownCols2Control.DataSource, DataTable)) Then
+                        If Not Me.DropdownContains(dr.Item(CompareMap.MAP_COLNAME).ToString, CType(Me.DropdownCols2Control.DataSource, DataTable)) Then
                             If Not bDS2NoMisspellings Then
                                 If pHTML <> "" Then pHTML = pHTML + "<BR />"
                                 pHTML = pHTML + Resources.MainResources.GetString("MSG_CANNOT_FIND_DD2")
@@ -996,7 +996,7 @@ Partial Friend Class CompareStepsControl2
         Next srcCol
 
         ' The sort applies to DefaultView only. Rows keep the source column order, which
-        ' GetDSCol1DataColName walks.
+        ' GetDropdownColumnName walks.
         tbl.DefaultView.Sort = CompareMap.DD_DATACOLNAME
         Return tbl
 

@@ -6,7 +6,7 @@ Namespace Compare
 ''' toggles and combos in the order the ribbon builders add them, those inside the group's toolbars
 ''' and toggle groups included and separators left out; a menu's items count within the menu.
 ''' </summary>
-Friend Enum StringEnum
+Friend Enum TableRibbonIndex
     Table = 1
 
     Copy = 1
