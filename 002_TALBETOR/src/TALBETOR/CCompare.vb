@@ -8,7 +8,7 @@ Namespace TALBETOR
 Public Class CCompare
 
     Private intCompareBase As Integer
-    Private CompareResultsCol As CCompareResults
+    Private _compareResults As CCompareResults
 
     Private _CompareSettings As New CCompareSettings
     ''' <summary>
@@ -64,10 +64,10 @@ Public Class CCompare
 
     Public Property CompareResults() As CCompareResults
         Get
-            Return CompareResultsCol
+            Return _compareResults
         End Get
         Set(ByVal Value As CCompareResults)
-            CompareResultsCol = Value
+            _compareResults = Value
         End Set
     End Property
 
@@ -1216,26 +1216,26 @@ Public Class CCompare
         Dim intIntermediateRangeTotal As Integer
         Dim intPercentIncrement As Integer
 
-        Dim dsItems1 As IEnumerable(Of DataRow)
-        Dim dsItems2 As IEnumerable(Of DataRow)
+        Dim source1OnlyRows As IEnumerable(Of DataRow)
+        Dim source2OnlyRows As IEnumerable(Of DataRow)
         Dim EqualData As IEnumerable(Of DataRow)
         Dim dsWorkingRows As IEnumerable(Of DataRow)
         Dim dsDetailObjects1 As IEnumerable(Of DataRow)
         Dim strIntermediatePercentMessage As String
 
-        Dim dtSourceTable_2 As DataTable
-        Dim CompDataGrid As DataTable
-        Dim dtSourceTable_3 As DataTable = Nothing
-        Dim dtSourceTable_4 As DataTable = Nothing
-        dtSourceTable_2 = Nothing
-        CompDataGrid = Nothing
-        dsItems1 = Nothing
-        dsItems2 = Nothing
+        Dim dtEqualRows As DataTable
+        Dim dtResults As DataTable
+        Dim dtSource1OnlyRows As DataTable = Nothing
+        Dim dtSource2OnlyRows As DataTable = Nothing
+        dtEqualRows = Nothing
+        dtResults = Nothing
+        source1OnlyRows = Nothing
+        source2OnlyRows = Nothing
         dsDetailObjects1 = Nothing
         EqualData = Nothing
         dsWorkingRows = Nothing
 
-        Dim dicKeysToUse As New List(Of String)
+        Dim reportedResults As New List(Of String)
         strIntermediatePercentMessage = ""
 
         Dim dtTempDataTable As DataTable
@@ -1276,11 +1276,11 @@ Public Class CCompare
             '///////////////////////////////////////////////////
             '// Set the comparison flags based on user input //
             ' /////////////////////////////////////////////////
-            If CompareSettings.ReportSource1Only Then dicKeysToUse.Add(ResourceManager.GetString("UI_Compare_Result_Source1Only"))
-            If CompareSettings.ReportSource2Only Then dicKeysToUse.Add(ResourceManager.GetString("UI_Compare_Result_Source2Only"))
-            If CompareSettings.ReportUnequal Then dicKeysToUse.Add(ResourceManager.GetString("UI_Compare_Result_Unequal"))
-            If CompareSettings.ReportEqual Then dicKeysToUse.Add(ResourceManager.GetString("UI_Compare_Result_Equal"))
-            If CompareSettings.ReportErrors Then dicKeysToUse.Add(ResourceManager.GetString("UI_Compare_Result_Error"))
+            If CompareSettings.ReportSource1Only Then reportedResults.Add(ResourceManager.GetString("UI_Compare_Result_Source1Only"))
+            If CompareSettings.ReportSource2Only Then reportedResults.Add(ResourceManager.GetString("UI_Compare_Result_Source2Only"))
+            If CompareSettings.ReportUnequal Then reportedResults.Add(ResourceManager.GetString("UI_Compare_Result_Unequal"))
+            If CompareSettings.ReportEqual Then reportedResults.Add(ResourceManager.GetString("UI_Compare_Result_Equal"))
+            If CompareSettings.ReportErrors Then reportedResults.Add(ResourceManager.GetString("UI_Compare_Result_Error"))
 
             CompareResults.NameSource1 = _CompareSettings.DataTable1.TableName
             CompareResults.NameSource2 = _CompareSettings.DataTable2.TableName
@@ -1319,17 +1319,17 @@ Public Class CCompare
                 ' both are derived from them.
                 blnHasSource1Only = False
                 If HasCallbackLocal Then If Callback.Invoke(intIntermediatePercent, 30, -1, -1, ResourceManager.GetString("UI_Compare_Getting_Unequals_Data_At_Source") & Chr(32) & CompareResults.CompareLabel, "") Then Return False
-                dsItems1 = CompareResults.DataTable1.AsEnumerable.Except(CompareResults.DataTable2.AsEnumerable, DataRowComparer.Default)
+                source1OnlyRows = CompareResults.DataTable1.AsEnumerable.Except(CompareResults.DataTable2.AsEnumerable, DataRowComparer.Default)
 
-                If dsItems1.Count > 0 Then
+                If source1OnlyRows.Count > 0 Then
                     blnHasSource1Only = True
                 End If
 
                 blnHasSource2Only = False
                 If HasCallbackLocal Then If Callback.Invoke(intIntermediatePercent, 40, -1, -1, ResourceManager.GetString("UI_Compare_Getting_Missing_At_Source") & Chr(32) & CompareResults.CompareLabel, "") Then Return False
-                dsItems2 = CompareResults.DataTable2.AsEnumerable.Except(CompareResults.DataTable1.AsEnumerable, DataRowComparer.Default)
+                source2OnlyRows = CompareResults.DataTable2.AsEnumerable.Except(CompareResults.DataTable1.AsEnumerable, DataRowComparer.Default)
 
-                If dsItems2.Count > 0 Then
+                If source2OnlyRows.Count > 0 Then
                     blnHasSource2Only = True
                 End If
             End If
@@ -1342,9 +1342,9 @@ Public Class CCompare
 
                 ' Guarded by blnHasEquals because CopyToDataTable throws on an empty sequence; the
                 ' source-only tables below are guarded the same way.
-                dtSourceTable_2 = (From c2 In EqualData Order By c2.Field(Of String)(c_DataKeysCol)).CopyToDataTable
+                dtEqualRows = (From c2 In EqualData Order By c2.Field(Of String)(c_DataKeysCol)).CopyToDataTable
 
-                dtSourceTable_2.TableName = c_EqualResults
+                dtEqualRows.TableName = c_EqualResults
 
                 'Add the Source Column Key
                 dcStatusColumnLocal = New DataColumn(c_CompareResultsCol, GetType(String))
@@ -1352,19 +1352,19 @@ Public Class CCompare
                 ' Adding a column with a DefaultValue fills every row already present, so all rows
                 ' start as Equal from Both before the error pass relabels some.
                 dcStatusColumnLocal.DefaultValue = ResourceManager.GetString("UI_Compare_Result_Equal")
-                dtSourceTable_2.Columns.Add(dcStatusColumnLocal)
-                dtSourceTable_2.Columns(c_CompareResultsCol).SetOrdinal(1)
+                dtEqualRows.Columns.Add(dcStatusColumnLocal)
+                dtEqualRows.Columns(c_CompareResultsCol).SetOrdinal(1)
 
                 dcStatusColumnLocal = New DataColumn(c_SourceCol, GetType(String))
                 dcStatusColumnLocal.Caption = "UI_Source"
                 dcStatusColumnLocal.DefaultValue = ResourceManager.GetString("UI_Compare_Results_Both")
-                dtSourceTable_2.Columns.Add(dcStatusColumnLocal)
+                dtEqualRows.Columns.Add(dcStatusColumnLocal)
                 ' Both new columns go to ordinal 1, so the order becomes key, source, result, then
                 ' the three flags. All three result tables are built alike, which keeps their
                 ' layout identical for the Concat and CopyToDataTable calls below.
-                dtSourceTable_2.Columns(c_SourceCol).SetOrdinal(1)
+                dtEqualRows.Columns(c_SourceCol).SetOrdinal(1)
 
-                dsWorkingRows = From dr In dtSourceTable_2.AsEnumerable
+                dsWorkingRows = From dr In dtEqualRows.AsEnumerable
                                 Where dr.Field(Of Boolean)(c_DuplicateKeysCol) Or dr.Field(Of Boolean)(c_MissingKeysCol)
                                 Select dr
 
@@ -1378,24 +1378,24 @@ Public Class CCompare
             If blnHasSource1Only Then
                 If HasCallbackLocal Then If Callback.Invoke(intIntermediatePercent, 70, -1, -1, ResourceManager.GetString("UI_Compare_Getting_Items_At_Source") & Chr(32) & CompareResults.CompareLabel, "") Then Return False
 
-                dtSourceTable_3 = (From c3 In dsItems1 Order By c3.Field(Of String)(c_DataKeysCol)).CopyToDataTable
+                dtSource1OnlyRows = (From c3 In source1OnlyRows Order By c3.Field(Of String)(c_DataKeysCol)).CopyToDataTable
 
-                dtSourceTable_3.TableName = c_Source1OnlyResults
+                dtSource1OnlyRows.TableName = c_Source1OnlyResults
 
                 ' Add the Source Column Key
                 dcStatusColumnLocal = New DataColumn(c_CompareResultsCol, GetType(String))
                 dcStatusColumnLocal.Caption = "UI_Compare_Result"
                 dcStatusColumnLocal.DefaultValue = ResourceManager.GetString("UI_Compare_Result_Source1Only")
-                dtSourceTable_3.Columns.Add(dcStatusColumnLocal)
-                dtSourceTable_3.Columns(c_CompareResultsCol).SetOrdinal(1)
+                dtSource1OnlyRows.Columns.Add(dcStatusColumnLocal)
+                dtSource1OnlyRows.Columns(c_CompareResultsCol).SetOrdinal(1)
 
                 dcStatusColumnLocal = New DataColumn(c_SourceCol, GetType(String))
                 dcStatusColumnLocal.Caption = "UI_Source"
                 dcStatusColumnLocal.DefaultValue = ResourceManager.GetString("UI_Compare_Results_Source1")
-                dtSourceTable_3.Columns.Add(dcStatusColumnLocal)
-                dtSourceTable_3.Columns(c_SourceCol).SetOrdinal(1)
+                dtSource1OnlyRows.Columns.Add(dcStatusColumnLocal)
+                dtSource1OnlyRows.Columns(c_SourceCol).SetOrdinal(1)
 
-                dsWorkingRows = From dr In dtSourceTable_3.AsEnumerable
+                dsWorkingRows = From dr In dtSource1OnlyRows.AsEnumerable
                                 Where dr.Field(Of Boolean)(c_DuplicateKeysCol) Or dr.Field(Of Boolean)(c_MissingKeysCol)
                                 Select dr
 
@@ -1407,24 +1407,24 @@ Public Class CCompare
             If blnHasSource2Only Then
                 If HasCallbackLocal Then If Callback.Invoke(intIntermediatePercent, 75, -1, -1, ResourceManager.GetString("UI_Compare_Getting_Items_At_Source") & Chr(32) & CompareResults.CompareLabel, "") Then Return False
 
-                dtSourceTable_4 = (From c4 In dsItems2 Order By c4.Field(Of String)(c_DataKeysCol)).CopyToDataTable
+                dtSource2OnlyRows = (From c4 In source2OnlyRows Order By c4.Field(Of String)(c_DataKeysCol)).CopyToDataTable
 
-                dtSourceTable_4.TableName = c_Source2OnlyResults
+                dtSource2OnlyRows.TableName = c_Source2OnlyResults
 
                 ' Add the Source Column Key
                 dcStatusColumnLocal = New DataColumn(c_CompareResultsCol, GetType(String))
                 dcStatusColumnLocal.Caption = "UI_Compare_Result"
                 dcStatusColumnLocal.DefaultValue = ResourceManager.GetString("UI_Compare_Result_Source2Only")
-                dtSourceTable_4.Columns.Add(dcStatusColumnLocal)
-                dtSourceTable_4.Columns(c_CompareResultsCol).SetOrdinal(1)
+                dtSource2OnlyRows.Columns.Add(dcStatusColumnLocal)
+                dtSource2OnlyRows.Columns(c_CompareResultsCol).SetOrdinal(1)
 
                 dcStatusColumnLocal = New DataColumn(c_SourceCol, GetType(String))
                 dcStatusColumnLocal.Caption = "UI_Source"
                 dcStatusColumnLocal.DefaultValue = ResourceManager.GetString("UI_Compare_Results_Source2")
-                dtSourceTable_4.Columns.Add(dcStatusColumnLocal)
-                dtSourceTable_4.Columns(c_SourceCol).SetOrdinal(1)
+                dtSource2OnlyRows.Columns.Add(dcStatusColumnLocal)
+                dtSource2OnlyRows.Columns(c_SourceCol).SetOrdinal(1)
 
-                dsWorkingRows = From dr In dtSourceTable_4.AsEnumerable
+                dsWorkingRows = From dr In dtSource2OnlyRows.AsEnumerable
                                 Where dr.Field(Of Boolean)(c_DuplicateKeysCol) Or dr.Field(Of Boolean)(c_MissingKeysCol)
                                 Select dr
 
@@ -1434,16 +1434,16 @@ Public Class CCompare
             End If
 
             'Join these data sets into the data grid
-            CompDataGrid = Nothing
+            dtResults = Nothing
 
             If blnHasSource1Only And blnHasSource2Only Then
                 If CompareSettings.CompareDirection1To2 Then
                     ' Concat keeps the original rows, so the labels written below land in
-                    ' dtSourceTable_3 and dtSourceTable_4 themselves. The direction only decides
+                    ' dtSource1OnlyRows and dtSource2OnlyRows themselves. The direction only decides
                     ' which source's rows come first.
-                    dsDetailObjects1 = dtSourceTable_4.AsEnumerable.Concat(dtSourceTable_3.AsEnumerable)
+                    dsDetailObjects1 = dtSource2OnlyRows.AsEnumerable.Concat(dtSource1OnlyRows.AsEnumerable)
                 Else
-                    dsDetailObjects1 = dtSourceTable_3.AsEnumerable.Concat(dtSourceTable_4.AsEnumerable)
+                    dsDetailObjects1 = dtSource1OnlyRows.AsEnumerable.Concat(dtSource2OnlyRows.AsEnumerable)
                 End If
 
                 '///////////////////////////////////////////////////////////
@@ -1454,10 +1454,10 @@ Public Class CCompare
                 ' A key found among the non-matching rows of both sources means the record exists
                 ' on both sides with different values. Rows with a missing key are kept out of
                 ' this match.
-                KeysInBothSources = (From d1 In dsItems1
+                KeysInBothSources = (From d1 In source1OnlyRows
                                      Where Not d1.Field(Of Boolean)(c_MissingKeysCol)
                                      Select d1.Field(Of String)(c_DataKeysCol)).Intersect(
-                                     From d2 In dsItems2
+                                     From d2 In source2OnlyRows
                                      Where Not d2.Field(Of Boolean)(c_MissingKeysCol)
                                      Select d2.Field(Of String)(c_DataKeysCol)).Distinct
 
@@ -1498,117 +1498,117 @@ Public Class CCompare
                 ' Both source-only flags are set here, so the sequence is not empty. Rows are
                 ' copied by position into the schema of the first row's table, which both tables
                 ' share.
-                CompDataGrid = dsDetailObjects1.CopyToDataTable
-                dsWorkingRows = From dr In CompDataGrid.AsEnumerable
-                                Where dicKeysToUse.Contains(dr.Field(Of String)(c_CompareResultsCol))
+                dtResults = dsDetailObjects1.CopyToDataTable
+                dsWorkingRows = From dr In dtResults.AsEnumerable
+                                Where reportedResults.Contains(dr.Field(Of String)(c_CompareResultsCol))
                                 Select dr
 
                 If blnHasEquals Then
                     ' Equal rows are added without filtering here; the common filter below drops
                     ' any kind that was not asked for.
-                    CompDataGrid = dtSourceTable_2.AsEnumerable.Concat(dsWorkingRows).CopyToDataTable
+                    dtResults = dtEqualRows.AsEnumerable.Concat(dsWorkingRows).CopyToDataTable
                 ElseIf dsWorkingRows.Count > 0 Then
-                    CompDataGrid = dsWorkingRows.CopyToDataTable
+                    dtResults = dsWorkingRows.CopyToDataTable
                 Else
-                    CompDataGrid = Nothing
+                    dtResults = Nothing
                 End If
 
             ElseIf blnHasSource1Only Then
                 If HasCallbackLocal Then If Callback.Invoke(intIntermediatePercent, 90, -1, -1, ResourceManager.GetString("UI_Compare_Getting_Items_At_Source") & Chr(32) & CompareResults.CompareLabel, "") Then Return False
 
                 If blnHasEquals Then
-                    CompDataGrid = dtSourceTable_2.AsEnumerable.Concat(dtSourceTable_3.AsEnumerable).CopyToDataTable
+                    dtResults = dtEqualRows.AsEnumerable.Concat(dtSource1OnlyRows.AsEnumerable).CopyToDataTable
                 ElseIf CompareSettings.CompareDirection1To2 Then
-                    CompDataGrid = CompareResults.DataTable2.Clone
+                    dtResults = CompareResults.DataTable2.Clone
                     dcStatusColumnLocal = New DataColumn(c_CompareResultsCol, GetType(String))
                     dcStatusColumnLocal.Caption = "Compare Result"
-                    CompDataGrid.Columns.Add(dcStatusColumnLocal)
-                    CompDataGrid.Columns(c_CompareResultsCol).SetOrdinal(0)
-                    drInitialRowLocal = CompDataGrid.NewRow
+                    dtResults.Columns.Add(dcStatusColumnLocal)
+                    dtResults.Columns(c_CompareResultsCol).SetOrdinal(0)
+                    drInitialRowLocal = dtResults.NewRow
                     drInitialRowLocal(c_CompareResultsCol) = "Init"
-                    CompDataGrid.Rows.Add(drInitialRowLocal)
-                    CompDataGrid.AcceptChanges()
-                    CompDataGrid = CompDataGrid.AsEnumerable.Concat(dtSourceTable_3.AsEnumerable).CopyToDataTable
-                    CompDataGrid.Rows(0).Delete()
-                    CompDataGrid.AcceptChanges()
+                    dtResults.Rows.Add(drInitialRowLocal)
+                    dtResults.AcceptChanges()
+                    dtResults = dtResults.AsEnumerable.Concat(dtSource1OnlyRows.AsEnumerable).CopyToDataTable
+                    dtResults.Rows(0).Delete()
+                    dtResults.AcceptChanges()
                 Else
-                    CompDataGrid = dtSourceTable_3
+                    dtResults = dtSource1OnlyRows
                 End If
 
             ElseIf blnHasSource2Only Then
                 If HasCallbackLocal Then If Callback.Invoke(intIntermediatePercent, 90, -1, -1, ResourceManager.GetString("UI_Compare_Getting_Items_At_Source") & Chr(32) & CompareResults.CompareLabel, "") Then Return False
 
                 If blnHasEquals Then
-                    CompDataGrid = dtSourceTable_2.AsEnumerable.Concat(dtSourceTable_4.AsEnumerable).CopyToDataTable
+                    dtResults = dtEqualRows.AsEnumerable.Concat(dtSource2OnlyRows.AsEnumerable).CopyToDataTable
                 ElseIf CompareSettings.CompareDirection1To2 Then
-                    CompDataGrid = dtSourceTable_4
+                    dtResults = dtSource2OnlyRows
                 Else
-                    CompDataGrid = CompareResults.DataTable1.Clone
+                    dtResults = CompareResults.DataTable1.Clone
                     dcStatusColumnLocal = New DataColumn(c_CompareResultsCol, GetType(String))
                     dcStatusColumnLocal.Caption = "Compare Result"
-                    CompDataGrid.Columns.Add(dcStatusColumnLocal)
-                    CompDataGrid.Columns(c_CompareResultsCol).SetOrdinal(0)
-                    drInitialRowLocal = CompDataGrid.NewRow
+                    dtResults.Columns.Add(dcStatusColumnLocal)
+                    dtResults.Columns(c_CompareResultsCol).SetOrdinal(0)
+                    drInitialRowLocal = dtResults.NewRow
                     drInitialRowLocal(c_CompareResultsCol) = "Init"
-                    CompDataGrid.Rows.Add(drInitialRowLocal)
-                    CompDataGrid.AcceptChanges()
-                    CompDataGrid = CompDataGrid.AsEnumerable.Concat(dtSourceTable_4.AsEnumerable).CopyToDataTable
-                    CompDataGrid.Rows(0).Delete()
-                    CompDataGrid.AcceptChanges()
+                    dtResults.Rows.Add(drInitialRowLocal)
+                    dtResults.AcceptChanges()
+                    dtResults = dtResults.AsEnumerable.Concat(dtSource2OnlyRows.AsEnumerable).CopyToDataTable
+                    dtResults.Rows(0).Delete()
+                    dtResults.AcceptChanges()
                 End If
 
             ElseIf blnHasEquals Then
                 If HasCallbackLocal Then If Callback.Invoke(intIntermediatePercent, 90, -1, -1, ResourceManager.GetString("UI_Compare_Getting_Items_At_Source") & Chr(32) & CompareResults.CompareLabel, "") Then Return False
-                CompDataGrid = dtSourceTable_2
+                dtResults = dtEqualRows
             End If
 
             '/////////////////////////////////////////////////////////
             '// Keep only the compare results the user asked for.   //
             '/////////////////////////////////////////////////////////
-            If CompDataGrid IsNot Nothing Then
-                dsWorkingRows = From dr In CompDataGrid.AsEnumerable
-                                Where dicKeysToUse.Contains(dr.Field(Of String)(c_CompareResultsCol))
+            If dtResults IsNot Nothing Then
+                dsWorkingRows = From dr In dtResults.AsEnumerable
+                                Where reportedResults.Contains(dr.Field(Of String)(c_CompareResultsCol))
                                 Select dr
 
                 ' CopyToDataTable throws on an empty sequence, so an empty selection clears the
                 ' table instead, and the next step turns it into Nothing. An empty result is
                 ' therefore reported as no data rather than as an empty table.
                 If dsWorkingRows.Count > 0 Then
-                    CompDataGrid = dsWorkingRows.CopyToDataTable
+                    dtResults = dsWorkingRows.CopyToDataTable
                 Else
-                    CompDataGrid.Rows.Clear()
-                    CompDataGrid.AcceptChanges()
+                    dtResults.Rows.Clear()
+                    dtResults.AcceptChanges()
                 End If
 
-                If CompDataGrid.Rows.Count > 0 Then
-                    CompDataGrid.TableName = "Results"
+                If dtResults.Rows.Count > 0 Then
+                    dtResults.TableName = "Results"
                 Else
-                    CompDataGrid = Nothing
+                    dtResults = Nothing
                 End If
             End If
 
             '/////////////////////////////
             '// Count the result types  //
             '/////////////////////////////
-            If CompDataGrid IsNot Nothing Then
+            If dtResults IsNot Nothing Then
                 CompareResults.HasDataResults = True
 
                 If _CompareSettings.ReportEqual Then
                     ' Counts are taken after filtering, so they cover only requested kinds; -1
                     ' marks a kind that was not requested, and CompareSummary leaves it out.
-                    CompareResults.EqualCount = (From dr In CompDataGrid.AsEnumerable Where dr.Field(Of String)(c_CompareResultsCol) = ResourceManager.GetString("UI_Compare_Result_Equal")).Count
+                    CompareResults.EqualCount = (From dr In dtResults.AsEnumerable Where dr.Field(Of String)(c_CompareResultsCol) = ResourceManager.GetString("UI_Compare_Result_Equal")).Count
                 Else
                     CompareResults.EqualCount = -1
                 End If
 
                 If _CompareSettings.ReportSource1Only Then
-                    CompareResults.Source1OnlyCount = (From dr In CompDataGrid.AsEnumerable Where dr.Field(Of String)(c_CompareResultsCol) = ResourceManager.GetString("UI_Compare_Result_Source1Only")).Count
+                    CompareResults.Source1OnlyCount = (From dr In dtResults.AsEnumerable Where dr.Field(Of String)(c_CompareResultsCol) = ResourceManager.GetString("UI_Compare_Result_Source1Only")).Count
                 Else
                     CompareResults.Source1OnlyCount = -1
                 End If
 
                 If _CompareSettings.ReportSource2Only Then
-                    CompareResults.Source2OnlyCount = (From dr In CompDataGrid.AsEnumerable Where dr.Field(Of String)(c_CompareResultsCol) = ResourceManager.GetString("UI_Compare_Result_Source2Only")).Count
+                    CompareResults.Source2OnlyCount = (From dr In dtResults.AsEnumerable Where dr.Field(Of String)(c_CompareResultsCol) = ResourceManager.GetString("UI_Compare_Result_Source2Only")).Count
                 Else
                     CompareResults.Source2OnlyCount = -1
                 End If
@@ -1617,22 +1617,22 @@ Public Class CCompare
                     ' Each Unequal key contributes one row from each source, so pairs are counted:
                     ' 6 Unequal rows give 3. Integer division drops a leftover row, so 7 rows also
                     ' give 3.
-                    CompareResults.UnequalCount = (From dr In CompDataGrid.AsEnumerable Where dr.Field(Of String)(c_CompareResultsCol) = ResourceManager.GetString("UI_Compare_Result_Unequal")).Count \ 2
+                    CompareResults.UnequalCount = (From dr In dtResults.AsEnumerable Where dr.Field(Of String)(c_CompareResultsCol) = ResourceManager.GetString("UI_Compare_Result_Unequal")).Count \ 2
                 Else
                     CompareResults.UnequalCount = -1
                 End If
 
                 If _CompareSettings.ReportErrors Then
-                    CompareResults.ErrorCount = (From dr In CompDataGrid.AsEnumerable Where dr.Field(Of String)(c_CompareResultsCol) = ResourceManager.GetString("UI_Compare_Result_Error")).Count
+                    CompareResults.ErrorCount = (From dr In dtResults.AsEnumerable Where dr.Field(Of String)(c_CompareResultsCol) = ResourceManager.GetString("UI_Compare_Result_Error")).Count
                     ' These breakdowns select by source label and flag, not by result label.
-                    CompareResults.Source1MissingKeyCount = (From dr In CompDataGrid.AsEnumerable Where dr.Field(Of String)(c_SourceCol) = ResourceManager.GetString("UI_Compare_Results_Source1") And dr.Field(Of Boolean)(c_MissingKeysCol)).Count
-                    CompareResults.Source1DuplicateKeyCount = (From dr In CompDataGrid.AsEnumerable Where dr.Field(Of String)(c_SourceCol) = ResourceManager.GetString("UI_Compare_Results_Source1") And dr.Field(Of Boolean)(c_DuplicateKeysCol)).Count
-                    CompareResults.Source1OneToManyCount = (From dr In CompDataGrid.AsEnumerable Where dr.Field(Of String)(c_SourceCol) = ResourceManager.GetString("UI_Compare_Results_Source1") And dr.Field(Of Boolean)(c_OneToManyKeysCol)).Count
-                    CompareResults.Source2MissingKeyCount = (From dr In CompDataGrid.AsEnumerable Where dr.Field(Of String)(c_SourceCol) = ResourceManager.GetString("UI_Compare_Results_Source2") And dr.Field(Of Boolean)(c_MissingKeysCol)).Count
-                    CompareResults.Source2DuplicateKeyCount = (From dr In CompDataGrid.AsEnumerable Where dr.Field(Of String)(c_SourceCol) = ResourceManager.GetString("UI_Compare_Results_Source2") And dr.Field(Of Boolean)(c_DuplicateKeysCol)).Count
-                    CompareResults.Source2OneToManyCount = (From dr In CompDataGrid.AsEnumerable Where dr.Field(Of String)(c_SourceCol) = ResourceManager.GetString("UI_Compare_Results_Source2") And dr.Field(Of Boolean)(c_OneToManyKeysCol)).Count
-                    CompareResults.BothMissingKeyCount = (From dr In CompDataGrid.AsEnumerable Where dr.Field(Of String)(c_SourceCol) = ResourceManager.GetString("UI_Compare_Results_Both") And dr.Field(Of Boolean)(c_MissingKeysCol)).Count
-                    CompareResults.BothDuplicateKeyCount = (From dr In CompDataGrid.AsEnumerable Where dr.Field(Of String)(c_SourceCol) = ResourceManager.GetString("UI_Compare_Results_Both") And dr.Field(Of Boolean)(c_DuplicateKeysCol)).Count
+                    CompareResults.Source1MissingKeyCount = (From dr In dtResults.AsEnumerable Where dr.Field(Of String)(c_SourceCol) = ResourceManager.GetString("UI_Compare_Results_Source1") And dr.Field(Of Boolean)(c_MissingKeysCol)).Count
+                    CompareResults.Source1DuplicateKeyCount = (From dr In dtResults.AsEnumerable Where dr.Field(Of String)(c_SourceCol) = ResourceManager.GetString("UI_Compare_Results_Source1") And dr.Field(Of Boolean)(c_DuplicateKeysCol)).Count
+                    CompareResults.Source1OneToManyCount = (From dr In dtResults.AsEnumerable Where dr.Field(Of String)(c_SourceCol) = ResourceManager.GetString("UI_Compare_Results_Source1") And dr.Field(Of Boolean)(c_OneToManyKeysCol)).Count
+                    CompareResults.Source2MissingKeyCount = (From dr In dtResults.AsEnumerable Where dr.Field(Of String)(c_SourceCol) = ResourceManager.GetString("UI_Compare_Results_Source2") And dr.Field(Of Boolean)(c_MissingKeysCol)).Count
+                    CompareResults.Source2DuplicateKeyCount = (From dr In dtResults.AsEnumerable Where dr.Field(Of String)(c_SourceCol) = ResourceManager.GetString("UI_Compare_Results_Source2") And dr.Field(Of Boolean)(c_DuplicateKeysCol)).Count
+                    CompareResults.Source2OneToManyCount = (From dr In dtResults.AsEnumerable Where dr.Field(Of String)(c_SourceCol) = ResourceManager.GetString("UI_Compare_Results_Source2") And dr.Field(Of Boolean)(c_OneToManyKeysCol)).Count
+                    CompareResults.BothMissingKeyCount = (From dr In dtResults.AsEnumerable Where dr.Field(Of String)(c_SourceCol) = ResourceManager.GetString("UI_Compare_Results_Both") And dr.Field(Of Boolean)(c_MissingKeysCol)).Count
+                    CompareResults.BothDuplicateKeyCount = (From dr In dtResults.AsEnumerable Where dr.Field(Of String)(c_SourceCol) = ResourceManager.GetString("UI_Compare_Results_Both") And dr.Field(Of Boolean)(c_DuplicateKeysCol)).Count
                 Else
                     CompareResults.ErrorCount = -1
                     CompareResults.Source1MissingKeyCount = -1
@@ -1645,7 +1645,7 @@ Public Class CCompare
                     CompareResults.BothDuplicateKeyCount = -1
                 End If
 
-                CompareResults.Results = CompDataGrid
+                CompareResults.Results = dtResults
             Else
                 CompareResults.HasDataResults = False
             End If
@@ -1674,7 +1674,7 @@ Public Class CCompare
         '// Local Declaration //
         '///////////////////////
         Dim hasDetailRecords As Boolean
-        Dim drSqlBuildingBlockLocal As DataRow
+        Dim drSummaryRow As DataRow
         Dim dtSummaryDataTableLocal As DataTable = Nothing
         hasDetailRecords = False
 
@@ -1705,10 +1705,10 @@ Public Class CCompare
                 If CompareResults.EqualCount > -1 Then
                     ' A count of zero still adds a row and sets hasDetailRecords; only kinds left
                     ' at -1 are skipped.
-                    drSqlBuildingBlockLocal = .NewRow
-                    drSqlBuildingBlockLocal(0) = ResourceManager.GetString("UI_Compare_Result_Equal")
-                    drSqlBuildingBlockLocal(1) = CompareResults.EqualCount
-                    .Rows.Add(drSqlBuildingBlockLocal)
+                    drSummaryRow = .NewRow
+                    drSummaryRow(0) = ResourceManager.GetString("UI_Compare_Result_Equal")
+                    drSummaryRow(1) = CompareResults.EqualCount
+                    .Rows.Add(drSummaryRow)
                     hasDetailRecords = True
                 End If
 
@@ -1716,10 +1716,10 @@ Public Class CCompare
                 '// Count # of Records only Soc #1  //
                 '/////////////////////////////////////
                 If CompareResults.Source1OnlyCount > -1 Then
-                    drSqlBuildingBlockLocal = .NewRow
-                    drSqlBuildingBlockLocal(0) = ResourceManager.GetString("UI_Compare_Result_Source1Only")
-                    drSqlBuildingBlockLocal(1) = CompareResults.Source1OnlyCount
-                    .Rows.Add(drSqlBuildingBlockLocal)
+                    drSummaryRow = .NewRow
+                    drSummaryRow(0) = ResourceManager.GetString("UI_Compare_Result_Source1Only")
+                    drSummaryRow(1) = CompareResults.Source1OnlyCount
+                    .Rows.Add(drSummaryRow)
                     hasDetailRecords = True
                 End If
 
@@ -1727,10 +1727,10 @@ Public Class CCompare
                 '// Count # of Records only Soc #2    //
                 '///////////////////////////////////////
                 If CompareResults.Source2OnlyCount > -1 Then
-                    drSqlBuildingBlockLocal = .NewRow
-                    drSqlBuildingBlockLocal(0) = ResourceManager.GetString("UI_Compare_Result_Source2Only")
-                    drSqlBuildingBlockLocal(1) = CompareResults.Source2OnlyCount
-                    .Rows.Add(drSqlBuildingBlockLocal)
+                    drSummaryRow = .NewRow
+                    drSummaryRow(0) = ResourceManager.GetString("UI_Compare_Result_Source2Only")
+                    drSummaryRow(1) = CompareResults.Source2OnlyCount
+                    .Rows.Add(drSummaryRow)
                     hasDetailRecords = True
                 End If
 
@@ -1738,10 +1738,10 @@ Public Class CCompare
                 '// Count # of records unequal        //
                 '///////////////////////////////////////
                 If CompareResults.UnequalCount > -1 Then
-                    drSqlBuildingBlockLocal = .NewRow
-                    drSqlBuildingBlockLocal(0) = ResourceManager.GetString("UI_Compare_Result_Unequal")
-                    drSqlBuildingBlockLocal(1) = CompareResults.UnequalCount
-                    .Rows.Add(drSqlBuildingBlockLocal)
+                    drSummaryRow = .NewRow
+                    drSummaryRow(0) = ResourceManager.GetString("UI_Compare_Result_Unequal")
+                    drSummaryRow(1) = CompareResults.UnequalCount
+                    .Rows.Add(drSummaryRow)
                     hasDetailRecords = True
                 End If
 
@@ -1749,10 +1749,10 @@ Public Class CCompare
                 '// Count # of records with errors    //
                 '///////////////////////////////////////
                 If CompareResults.ErrorCount > -1 Then
-                    drSqlBuildingBlockLocal = .NewRow
-                    drSqlBuildingBlockLocal(0) = ResourceManager.GetString("UI_Compare_Results_Records_With_Errors")
-                    drSqlBuildingBlockLocal(1) = CompareResults.ErrorCount
-                    .Rows.Add(drSqlBuildingBlockLocal)
+                    drSummaryRow = .NewRow
+                    drSummaryRow(0) = ResourceManager.GetString("UI_Compare_Results_Records_With_Errors")
+                    drSummaryRow(1) = CompareResults.ErrorCount
+                    .Rows.Add(drSummaryRow)
                     hasDetailRecords = True
                 End If
 
@@ -1763,9 +1763,9 @@ Public Class CCompare
                 If Not hasDetailRecords Then
                     ' The match row gets no value, so its Value column stays DBNull.
                     CompareResults.DataSourcesMatch = True
-                    drSqlBuildingBlockLocal = .NewRow
-                    drSqlBuildingBlockLocal(0) = ResourceManager.GetString("UI_Compare_Results_Equal")
-                    .Rows.Add(drSqlBuildingBlockLocal)
+                    drSummaryRow = .NewRow
+                    drSummaryRow(0) = ResourceManager.GetString("UI_Compare_Results_Equal")
+                    .Rows.Add(drSummaryRow)
                 Else
                     CompareResults.DataSourcesMatch = False
                 End If
@@ -1774,20 +1774,20 @@ Public Class CCompare
                 '// Get total # of rows at 1//
                 '/////////////////////////////
                 If CompareResults.Source1RowCount > -1 Then
-                    drSqlBuildingBlockLocal = .NewRow
-                    drSqlBuildingBlockLocal(0) = ResourceManager.GetString("UI_Compare_Results_Source1")
-                    drSqlBuildingBlockLocal(1) = CompareResults.Source1RowCount
-                    .Rows.Add(drSqlBuildingBlockLocal)
+                    drSummaryRow = .NewRow
+                    drSummaryRow(0) = ResourceManager.GetString("UI_Compare_Results_Source1")
+                    drSummaryRow(1) = CompareResults.Source1RowCount
+                    .Rows.Add(drSummaryRow)
                 End If
 
                 '/////////////////////////////
                 '// Get total # of rows at 2//
                 '/////////////////////////////
                 If CompareResults.Source2RowCount > -1 Then
-                    drSqlBuildingBlockLocal = .NewRow
-                    drSqlBuildingBlockLocal(0) = ResourceManager.GetString("UI_Compare_Results_Source2")
-                    drSqlBuildingBlockLocal(1) = CompareResults.Source2RowCount
-                    .Rows.Add(drSqlBuildingBlockLocal)
+                    drSummaryRow = .NewRow
+                    drSummaryRow(0) = ResourceManager.GetString("UI_Compare_Results_Source2")
+                    drSummaryRow(1) = CompareResults.Source2RowCount
+                    .Rows.Add(drSummaryRow)
                 End If
 
                 .AcceptChanges()
