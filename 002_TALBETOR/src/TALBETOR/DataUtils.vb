@@ -75,8 +75,8 @@ Public Class DataUtils
                     ' registered in the machine configuration. The version and public key token in
                     ' that name must match the MySql.Data assembly shipped with the application,
                     ' or the load fails.
-                    Dim MySqlUtils As New DataTable
-                    With MySqlUtils
+                    Dim mySqlFactoryTable As New DataTable
+                    With mySqlFactoryTable
                         .Columns.Add("InvariantName")
                         With .Columns.Add("Description")
                         End With
@@ -85,7 +85,7 @@ Public Class DataUtils
                         .Columns.Add("AssemblyQualifiedName")
                         .Rows.Add("MySql.Data.MySqlClient", "MySql.Data.MySqlClient.MySqlClientFactory", "MySql Data Provider", "MySql.Data.MySqlClient.MySqlClientFactory, MySql.Data, Version=26.10.0.0, Culture=neutral, PublicKeyToken=c5687fc88969c44d")
                     End With
-                    dbProviderFactory = DbProviderFactories.GetFactory(MySqlUtils.Rows(0))
+                    dbProviderFactory = DbProviderFactories.GetFactory(mySqlFactoryTable.Rows(0))
                 Case ConnectionTypeEnum.OLE
                     dbProviderFactory = DbProviderFactories.GetFactory("System.Data.OleDb")
                 Case ConnectionTypeEnum.ODBC
@@ -148,8 +148,8 @@ Public Class DataUtils
                 Case ConnectionTypeEnum.MySQL
                     ' Same MySQL factory row as in GetSchemaTableList, with the same
                     ' assembly-version rule.
-                    Dim MySqlUtils As New DataTable
-                    With MySqlUtils
+                    Dim mySqlFactoryTable As New DataTable
+                    With mySqlFactoryTable
                         .Columns.Add("InvariantName")
                         With .Columns.Add("Description")
                         End With
@@ -158,7 +158,7 @@ Public Class DataUtils
                         .Columns.Add("AssemblyQualifiedName")
                         .Rows.Add("MySql.Data.MySqlClient", "MySql.Data.MySqlClient.MySqlClientFactory", "MySql Data Provider", "MySql.Data.MySqlClient.MySqlClientFactory, MySql.Data, Version=26.10.0.0, Culture=neutral, PublicKeyToken=c5687fc88969c44d")
                     End With
-                    dbProviderFactory = DbProviderFactories.GetFactory(MySqlUtils.Rows(0))
+                    dbProviderFactory = DbProviderFactories.GetFactory(mySqlFactoryTable.Rows(0))
                 Case ConnectionTypeEnum.OLE
                     dbProviderFactory = DbProviderFactories.GetFactory("System.Data.OleDb")
                 Case ConnectionTypeEnum.ODBC
@@ -212,8 +212,8 @@ Public Class DataUtils
                 Case ConnectionTypeEnum.MySQL
                     ' Same MySQL factory row as in GetSchemaTableList, with the same
                     ' assembly-version rule.
-                    Dim MySqlUtils As New DataTable
-                    With MySqlUtils
+                    Dim mySqlFactoryTable As New DataTable
+                    With mySqlFactoryTable
                         .Columns.Add("InvariantName")
                         With .Columns.Add("Description")
                         End With
@@ -222,7 +222,7 @@ Public Class DataUtils
                         .Columns.Add("AssemblyQualifiedName")
                         .Rows.Add("MySql.Data.MySqlClient", "MySql.Data.MySqlClient.MySqlClientFactory", "MySql Data Provider", "MySql.Data.MySqlClient.MySqlClientFactory, MySql.Data, Version=26.10.0.0, Culture=neutral, PublicKeyToken=c5687fc88969c44d")
                     End With
-                    dbProviderFactory = DbProviderFactories.GetFactory(MySqlUtils.Rows(0))
+                    dbProviderFactory = DbProviderFactories.GetFactory(mySqlFactoryTable.Rows(0))
                 Case ConnectionTypeEnum.OLE
                     dbProviderFactory = DbProviderFactories.GetFactory("System.Data.OleDb")
                 Case ConnectionTypeEnum.ODBC
@@ -273,8 +273,8 @@ Public Class DataUtils
                 Case ConnectionTypeEnum.MySQL
                     ' Same MySQL factory row as in GetSchemaTableList, with the same
                     ' assembly-version rule.
-                    Dim MySqlUtils As New DataTable
-                    With MySqlUtils
+                    Dim mySqlFactoryTable As New DataTable
+                    With mySqlFactoryTable
                         .Columns.Add("InvariantName")
                         With .Columns.Add("Description")
                         End With
@@ -283,7 +283,7 @@ Public Class DataUtils
                         .Columns.Add("AssemblyQualifiedName")
                         .Rows.Add("MySql.Data.MySqlClient", "MySql.Data.MySqlClient.MySqlClientFactory", "MySql Data Provider", "MySql.Data.MySqlClient.MySqlClientFactory, MySql.Data, Version=26.10.0.0, Culture=neutral, PublicKeyToken=c5687fc88969c44d")
                     End With
-                    dbProviderFactory = DbProviderFactories.GetFactory(MySqlUtils.Rows(0))
+                    dbProviderFactory = DbProviderFactories.GetFactory(mySqlFactoryTable.Rows(0))
                 Case ConnectionTypeEnum.OLE
                     dbProviderFactory = DbProviderFactories.GetFactory("System.Data.OleDb")
                 Case ConnectionTypeEnum.ODBC
@@ -319,8 +319,8 @@ Public Class DataUtils
                 Case ConnectionTypeEnum.MySQL
                     ' Same MySQL factory row as in GetSchemaTableList, with the same
                     ' assembly-version rule.
-                    Dim MySqlUtils As New DataTable
-                    With MySqlUtils
+                    Dim mySqlFactoryTable As New DataTable
+                    With mySqlFactoryTable
                         .Columns.Add("InvariantName")
                         With .Columns.Add("Description")
                         End With
@@ -329,7 +329,7 @@ Public Class DataUtils
                         .Columns.Add("AssemblyQualifiedName")
                         .Rows.Add("MySql.Data.MySqlClient", "MySql.Data.MySqlClient.MySqlClientFactory", "MySql Data Provider", "MySql.Data.MySqlClient.MySqlClientFactory, MySql.Data, Version=26.10.0.0, Culture=neutral, PublicKeyToken=c5687fc88969c44d")
                     End With
-                    dbProviderFactory = DbProviderFactories.GetFactory(MySqlUtils.Rows(0))
+                    dbProviderFactory = DbProviderFactories.GetFactory(mySqlFactoryTable.Rows(0))
                 Case ConnectionTypeEnum.OLE
                     dbProviderFactory = DbProviderFactories.GetFactory("System.Data.OleDb")
                 Case ConnectionTypeEnum.ODBC
@@ -1205,7 +1205,7 @@ Public Class DataUtils
                             Optional ByVal bDateOnly As Boolean = False)
         Dim command As New OleDbCommand()
         Dim dataAdapter As New OleDbDataAdapter()
-        Dim leftQuote As String = ""
+        Dim columnExpr As String = ""
         Try
             Dim CallBackData As Integer = 0
             Using connection As New OleDbConnection(DataTable.DataSource.ConnectString)
@@ -1223,7 +1223,7 @@ Public Class DataUtils
                 ' set. The same expression feeds the distinct count, the value list and the GROUP
                 ' BY, so all three always agree on what one value is.
                 If Not ColData.IsDate Or Not bDateOnly Then
-                    leftQuote = DataTable.LeftDelimiter + ColData.ColumnName + DataTable.RightDelimiter
+                    columnExpr = DataTable.LeftDelimiter + ColData.ColumnName + DataTable.RightDelimiter
                 Else
                     Select Case ColData.DataTable.DataSource.DataSourceType
                         Case DataSourceTypeEnum.Access, _
@@ -1231,29 +1231,29 @@ Public Class DataUtils
                              DataSourceTypeEnum.Excel, _
                              DataSourceTypeEnum.Excel97_2003, _
                              DataSourceTypeEnum.Text
-                            leftQuote = "DateValue(" + DataTable.LeftDelimiter + ColData.ColumnName + DataTable.RightDelimiter + " , """ _
+                            columnExpr = "DateValue(" + DataTable.LeftDelimiter + ColData.ColumnName + DataTable.RightDelimiter + " , """ _
                                      + CultureInfo.CurrentCulture.DateTimeFormat.ShortDatePattern + """)"
 
                         Case DataSourceTypeEnum.Oracle
-                            leftQuote = "Trunc(" + DataTable.LeftDelimiter + ColData.ColumnName + DataTable.RightDelimiter + ")"
+                            columnExpr = "Trunc(" + DataTable.LeftDelimiter + ColData.ColumnName + DataTable.RightDelimiter + ")"
 
                         Case DataSourceTypeEnum.SQLServer
-                            leftQuote = "Convert(datetime," + DataTable.LeftDelimiter + ColData.ColumnName + DataTable.RightDelimiter + ",110)"
+                            columnExpr = "Convert(datetime," + DataTable.LeftDelimiter + ColData.ColumnName + DataTable.RightDelimiter + ",110)"
 
                         Case DataSourceTypeEnum.ConnectString
                             Select Case ColData.DataTable.DataSource.DatabaseType
                                 Case DatabaseTypeEnum.MSJet
-                                    leftQuote = "DateValue(" + DataTable.LeftDelimiter + ColData.ColumnName + DataTable.RightDelimiter + " , """ _
+                                    columnExpr = "DateValue(" + DataTable.LeftDelimiter + ColData.ColumnName + DataTable.RightDelimiter + " , """ _
                                              + CultureInfo.CurrentCulture.DateTimeFormat.ShortDatePattern + """)"
                                 Case DatabaseTypeEnum.Oracle
-                                    leftQuote = "Trunc(" + DataTable.LeftDelimiter + ColData.ColumnName + DataTable.RightDelimiter + ")"
+                                    columnExpr = "Trunc(" + DataTable.LeftDelimiter + ColData.ColumnName + DataTable.RightDelimiter + ")"
                                 Case DatabaseTypeEnum.SQLServer
-                                    leftQuote = "Convert(datetime," + DataTable.LeftDelimiter + ColData.ColumnName + DataTable.RightDelimiter + ",110)"
+                                    columnExpr = "Convert(datetime," + DataTable.LeftDelimiter + ColData.ColumnName + DataTable.RightDelimiter + ",110)"
                                 Case Else
-                                    leftQuote = DataTable.LeftDelimiter + ColData.ColumnName + DataTable.RightDelimiter
+                                    columnExpr = DataTable.LeftDelimiter + ColData.ColumnName + DataTable.RightDelimiter
                             End Select
                         Case Else
-                            leftQuote = DataTable.LeftDelimiter + ColData.ColumnName + DataTable.RightDelimiter
+                            columnExpr = DataTable.LeftDelimiter + ColData.ColumnName + DataTable.RightDelimiter
                     End Select
                 End If
                 Select Case DataTable.DataSource.DataSourceType
@@ -1267,19 +1267,19 @@ Public Class DataUtils
                         ' distinct value, while COUNT(DISTINCT) on the other paths skips NULL.
                         ' DistinctCount can therefore differ by one between dialects for the same
                         ' data.
-                        command.CommandText = "Select count(*) from (Select distinct " + leftQuote + " FROM " + _
+                        command.CommandText = "Select count(*) from (Select distinct " + columnExpr + " FROM " + _
                             ColData.ValueQuery + ")"
 
                     Case DataSourceTypeEnum.ConnectString
                         Select Case ColData.DataTable.DataSource.DatabaseType
                             Case DatabaseTypeEnum.MSJet
-                                command.CommandText = "Select count(*) from (Select distinct " + leftQuote + " FROM " + _
+                                command.CommandText = "Select count(*) from (Select distinct " + columnExpr + " FROM " + _
                                     ColData.ValueQuery + ")"
                             Case Else
-                                command.CommandText = "Select count(distinct " + leftQuote + ") from " + ColData.ValueQuery
+                                command.CommandText = "Select count(distinct " + columnExpr + ") from " + ColData.ValueQuery
                         End Select
                     Case Else
-                        command.CommandText = "Select count(distinct " + leftQuote + ") from " + ColData.ValueQuery
+                        command.CommandText = "Select count(distinct " + columnExpr + ") from " + ColData.ValueQuery
                 End Select
 
                 ' Convert.ToInt32 accepts whatever numeric type the provider returns for COUNT. A
@@ -1293,8 +1293,8 @@ Public Class DataUtils
 
                 ' count(expr) ignores NULL, so a NULL group, if there is one, comes back with a
                 ' count of 0. Example: values A, A, NULL give the rows (A, 2) and (NULL, 0).
-                command.CommandText = "SELECT " + leftQuote + ", count(" + leftQuote _
-                    + ") from " + ColData.ValueQuery + " group by " + leftQuote
+                command.CommandText = "SELECT " + columnExpr + ", count(" + columnExpr _
+                    + ") from " + ColData.ValueQuery + " group by " + columnExpr
 
                 dataAdapter = New OleDbDataAdapter(command)
                 ' Fill adds to the rows already in ColValues and nothing here clears that table.
@@ -1323,7 +1323,7 @@ Public Class DataUtils
                             Optional ByVal bDateOnly As Boolean = False)
         Dim command As New OdbcCommand()
         Dim dataAdapter As New OdbcDataAdapter()
-        Dim leftQuote As String = ""
+        Dim columnExpr As String = ""
         Try
             Dim CallBackData As Integer = 0
             Using connection As New OdbcConnection(DataTable.DataSource.ConnectString)
@@ -1334,7 +1334,7 @@ Public Class DataUtils
                 If Callback IsNot Nothing Then CallBackData = 35 : If Callback(CallBackData, "Opening table:" + DataTable.DisplayName) Then Return
 
                 If Not ColData.IsDate Or Not bDateOnly Then
-                    leftQuote = DataTable.LeftDelimiter + ColData.ColumnName + DataTable.RightDelimiter
+                    columnExpr = DataTable.LeftDelimiter + ColData.ColumnName + DataTable.RightDelimiter
                 Else
                     Select Case ColData.DataTable.DataSource.DataSourceType
                         Case DataSourceTypeEnum.Access, _
@@ -1342,28 +1342,28 @@ Public Class DataUtils
                              DataSourceTypeEnum.Excel, _
                              DataSourceTypeEnum.Excel97_2003, _
                              DataSourceTypeEnum.Text
-                            leftQuote = DataTable.LeftDelimiter + ColData.ColumnName + DataTable.RightDelimiter
+                            columnExpr = DataTable.LeftDelimiter + ColData.ColumnName + DataTable.RightDelimiter
                         Case DataSourceTypeEnum.MySQL
-                            leftQuote = "DATE(" + DataTable.LeftDelimiter + ColData.ColumnName + DataTable.RightDelimiter + ")"
+                            columnExpr = "DATE(" + DataTable.LeftDelimiter + ColData.ColumnName + DataTable.RightDelimiter + ")"
                         Case DataSourceTypeEnum.Oracle
-                            leftQuote = "Trunc(" + DataTable.LeftDelimiter + ColData.ColumnName + DataTable.RightDelimiter + ")"
+                            columnExpr = "Trunc(" + DataTable.LeftDelimiter + ColData.ColumnName + DataTable.RightDelimiter + ")"
                         Case DataSourceTypeEnum.SQLServer
-                            leftQuote = "Convert(datetime," + DataTable.LeftDelimiter + ColData.ColumnName + DataTable.RightDelimiter + ",110)"
+                            columnExpr = "Convert(datetime," + DataTable.LeftDelimiter + ColData.ColumnName + DataTable.RightDelimiter + ",110)"
                         Case DataSourceTypeEnum.ConnectString
                             Select Case ColData.DataTable.DataSource.DatabaseType
                                 Case DatabaseTypeEnum.MSJet
-                                    leftQuote = DataTable.LeftDelimiter + ColData.ColumnName + DataTable.RightDelimiter
+                                    columnExpr = DataTable.LeftDelimiter + ColData.ColumnName + DataTable.RightDelimiter
                                 Case DatabaseTypeEnum.MySQL
-                                    leftQuote = "DATE(" + DataTable.LeftDelimiter + ColData.ColumnName + DataTable.RightDelimiter + ")"
+                                    columnExpr = "DATE(" + DataTable.LeftDelimiter + ColData.ColumnName + DataTable.RightDelimiter + ")"
                                 Case DatabaseTypeEnum.Oracle
-                                    leftQuote = "Trunc(" + DataTable.LeftDelimiter + ColData.ColumnName + DataTable.RightDelimiter + ")"
+                                    columnExpr = "Trunc(" + DataTable.LeftDelimiter + ColData.ColumnName + DataTable.RightDelimiter + ")"
                                 Case DatabaseTypeEnum.SQLServer
-                                    leftQuote = "Convert(datetime," + DataTable.LeftDelimiter + ColData.ColumnName + DataTable.RightDelimiter + ",110)"
+                                    columnExpr = "Convert(datetime," + DataTable.LeftDelimiter + ColData.ColumnName + DataTable.RightDelimiter + ",110)"
                                 Case Else
-                                    leftQuote = DataTable.LeftDelimiter + ColData.ColumnName + DataTable.RightDelimiter
+                                    columnExpr = DataTable.LeftDelimiter + ColData.ColumnName + DataTable.RightDelimiter
                             End Select
                         Case Else
-                            leftQuote = DataTable.LeftDelimiter + ColData.ColumnName + DataTable.RightDelimiter
+                            columnExpr = DataTable.LeftDelimiter + ColData.ColumnName + DataTable.RightDelimiter
                     End Select
                 End If
                 Select Case DataTable.DataSource.DataSourceType
@@ -1372,18 +1372,18 @@ Public Class DataUtils
                          DataSourceTypeEnum.Excel, _
                          DataSourceTypeEnum.Excel97_2003, _
                          DataSourceTypeEnum.Text
-                        command.CommandText = "Select count(*) from (Select distinct " + leftQuote + " FROM " + _
+                        command.CommandText = "Select count(*) from (Select distinct " + columnExpr + " FROM " + _
                             ColData.ValueQuery + ")"
                     Case DataSourceTypeEnum.ConnectString
                         Select Case ColData.DataTable.DataSource.DatabaseType
                             Case DatabaseTypeEnum.MSJet
-                                command.CommandText = "Select count(*) from (Select distinct " + leftQuote + " FROM " + _
+                                command.CommandText = "Select count(*) from (Select distinct " + columnExpr + " FROM " + _
                                     ColData.ValueQuery + ")"
                             Case Else
-                                command.CommandText = "Select count(distinct " + leftQuote + ") from " + ColData.ValueQuery
+                                command.CommandText = "Select count(distinct " + columnExpr + ") from " + ColData.ValueQuery
                         End Select
                     Case Else
-                        command.CommandText = "Select count(distinct " + leftQuote + ") from " + ColData.ValueQuery
+                        command.CommandText = "Select count(distinct " + columnExpr + ") from " + ColData.ValueQuery
                 End Select
 
                 ColData.DistinctCount = Convert.ToInt32(command.ExecuteScalar())
@@ -1391,8 +1391,8 @@ Public Class DataUtils
                 command.CommandText = "SELECT count(*) from " + ColData.ValueQuery
                 ColData.TotalCount = Convert.ToInt32(command.ExecuteScalar())
 
-                command.CommandText = "SELECT " + leftQuote + ", count(" + leftQuote _
-                    + ") from " + ColData.ValueQuery + " group by " + leftQuote
+                command.CommandText = "SELECT " + columnExpr + ", count(" + columnExpr _
+                    + ") from " + ColData.ValueQuery + " group by " + columnExpr
 
                 dataAdapter = New OdbcDataAdapter(command)
                 Dim recordsAffected As Integer = dataAdapter.Fill(ColData.ColValues)
@@ -1417,7 +1417,7 @@ Public Class DataUtils
                         Optional ByVal bDateOnly As Boolean = False)
         Dim command As New SqlCommand()
         Dim dataAdapter As New SqlDataAdapter()
-        Dim leftQuote As String = ""
+        Dim columnExpr As String = ""
         Try
             ' The inner Try wraps errors with a method name. The outer Finally disposes the
             ' adapter and command even when that wrapped exception is thrown.
@@ -1430,18 +1430,18 @@ Public Class DataUtils
                     command.Connection = connection
                     If Callback IsNot Nothing Then CallBackData = 35 : If Callback(CallBackData, "Opening table:" + DataTable.DisplayName) Then Return
                     If ColData.IsDate And bDateOnly Then
-                        leftQuote = "Convert(datetime," + DataTable.LeftDelimiter + ColData.ColumnName + DataTable.RightDelimiter + ",110)"
+                        columnExpr = "Convert(datetime," + DataTable.LeftDelimiter + ColData.ColumnName + DataTable.RightDelimiter + ",110)"
                     Else
-                        leftQuote = DataTable.LeftDelimiter + ColData.ColumnName + DataTable.RightDelimiter
+                        columnExpr = DataTable.LeftDelimiter + ColData.ColumnName + DataTable.RightDelimiter
                     End If
-                    command.CommandText = "Select count(distinct " + leftQuote + ") from " + ColData.ValueQuery
+                    command.CommandText = "Select count(distinct " + columnExpr + ") from " + ColData.ValueQuery
                     ColData.DistinctCount = Convert.ToInt32(command.ExecuteScalar())
 
                     command.CommandText = "SELECT count(*) from " + ColData.ValueQuery
                     ColData.TotalCount = Convert.ToInt32(command.ExecuteScalar())
 
-                    command.CommandText = "SELECT " + leftQuote + ", count(" + leftQuote _
-                        + ") from " + ColData.ValueQuery + " group by " + leftQuote
+                    command.CommandText = "SELECT " + columnExpr + ", count(" + columnExpr _
+                        + ") from " + ColData.ValueQuery + " group by " + columnExpr
 
                     dataAdapter = New SqlDataAdapter(command)
                     Dim recordsAffected As Integer = dataAdapter.Fill(ColData.ColValues)
@@ -1467,7 +1467,7 @@ Public Class DataUtils
                         Optional ByVal bDateOnly As Boolean = False)
         Dim command As New OracleCommand()
         Dim dataAdapter As New OracleDataAdapter()
-        Dim leftQuote As String = ""
+        Dim columnExpr As String = ""
         Try
             Try
                 Dim CallBackData As Integer = 0
@@ -1478,18 +1478,18 @@ Public Class DataUtils
                     command.Connection = connection
                     If Callback IsNot Nothing Then CallBackData = 35 : If Callback(CallBackData, "Opening table:" + DataTable.DisplayName) Then Return
                     If ColData.IsDate And bDateOnly Then
-                        leftQuote = "Trunc(" + DataTable.LeftDelimiter + ColData.ColumnName + DataTable.RightDelimiter + ")"
+                        columnExpr = "Trunc(" + DataTable.LeftDelimiter + ColData.ColumnName + DataTable.RightDelimiter + ")"
                     Else
-                        leftQuote = DataTable.LeftDelimiter + ColData.ColumnName + DataTable.RightDelimiter
+                        columnExpr = DataTable.LeftDelimiter + ColData.ColumnName + DataTable.RightDelimiter
                     End If
-                    command.CommandText = "Select count(distinct " + leftQuote + ") from " + ColData.ValueQuery
+                    command.CommandText = "Select count(distinct " + columnExpr + ") from " + ColData.ValueQuery
                     ColData.DistinctCount = Convert.ToInt32(command.ExecuteScalar())
 
                     command.CommandText = "SELECT count(*) from " + ColData.ValueQuery
                     ColData.TotalCount = Convert.ToInt32(command.ExecuteScalar())
 
-                    command.CommandText = "SELECT " + leftQuote + ", count(" + leftQuote _
-                        + ") from " + ColData.ValueQuery + " group by " + leftQuote
+                    command.CommandText = "SELECT " + columnExpr + ", count(" + columnExpr _
+                        + ") from " + ColData.ValueQuery + " group by " + columnExpr
 
                     dataAdapter = New OracleDataAdapter(command)
                     Dim recordsAffected As Integer = dataAdapter.Fill(ColData.ColValues)
@@ -1515,7 +1515,7 @@ Public Class DataUtils
                            Optional ByVal bDateOnly As Boolean = False)
         Dim command As New MySqlCommand()
         Dim dataAdapter As New MySqlDataAdapter()
-        Dim leftQuote As String = ""
+        Dim columnExpr As String = ""
         Try
             Try
                 Dim CallBackData As Integer = 0
@@ -1526,18 +1526,18 @@ Public Class DataUtils
                     command.Connection = connection
                     If Callback IsNot Nothing Then CallBackData = 35 : If Callback(CallBackData, "Opening table:" + DataTable.DisplayName) Then Return
                     If ColData.IsDate And bDateOnly Then
-                        leftQuote = "DATE(" + DataTable.LeftDelimiter + ColData.ColumnName + DataTable.RightDelimiter + ")"
+                        columnExpr = "DATE(" + DataTable.LeftDelimiter + ColData.ColumnName + DataTable.RightDelimiter + ")"
                     Else
-                        leftQuote = DataTable.LeftDelimiter + ColData.ColumnName + DataTable.RightDelimiter
+                        columnExpr = DataTable.LeftDelimiter + ColData.ColumnName + DataTable.RightDelimiter
                     End If
-                    command.CommandText = "Select count(distinct " + leftQuote + ") from " + ColData.ValueQuery
+                    command.CommandText = "Select count(distinct " + columnExpr + ") from " + ColData.ValueQuery
                     ColData.DistinctCount = Convert.ToInt32(command.ExecuteScalar())
 
                     command.CommandText = "SELECT count(*) from " + ColData.ValueQuery
                     ColData.TotalCount = Convert.ToInt32(command.ExecuteScalar())
 
-                    command.CommandText = "SELECT " + leftQuote + ", count(" + leftQuote _
-                        + ") from " + ColData.ValueQuery + " group by " + leftQuote
+                    command.CommandText = "SELECT " + columnExpr + ", count(" + columnExpr _
+                        + ") from " + ColData.ValueQuery + " group by " + columnExpr
 
                     dataAdapter = New MySqlDataAdapter(command)
                     Dim recordsAffected As Integer = dataAdapter.Fill(ColData.ColValues)
@@ -1644,8 +1644,8 @@ Public Class DataUtils
             Case ConnectionTypeEnum.MySQL
                 ' Same MySQL factory row as in GetSchemaTableList, with the same assembly-version
                 ' rule.
-                Dim MySqlUtils As New DataTable
-                With MySqlUtils
+                Dim mySqlFactoryTable As New DataTable
+                With mySqlFactoryTable
                     .Columns.Add("InvariantName")
                     With .Columns.Add("Description")
                     End With
@@ -1654,7 +1654,7 @@ Public Class DataUtils
                     .Columns.Add("AssemblyQualifiedName")
                     .Rows.Add("MySql.Data.MySqlClient", "MySql.Data.MySqlClient.MySqlClientFactory", "MySql Data Provider", "MySql.Data.MySqlClient.MySqlClientFactory, MySql.Data, Version=26.10.0.0, Culture=neutral, PublicKeyToken=c5687fc88969c44d")
                 End With
-                dbProviderFactory = DbProviderFactories.GetFactory(MySqlUtils.Rows(0))
+                dbProviderFactory = DbProviderFactories.GetFactory(mySqlFactoryTable.Rows(0))
             Case ConnectionTypeEnum.OLE
                 dbProviderFactory = DbProviderFactories.GetFactory("System.Data.OleDb")
             Case ConnectionTypeEnum.ODBC
@@ -1674,20 +1674,20 @@ Public Class DataUtils
             If ProductInformationTable IsNot Nothing Then
 
                 If ProductInformationTable.Rows.Count > 0 Then
-                    Dim pis As DataRow = ProductInformationTable.Rows(0)
+                    Dim productInfoRow As DataRow = ProductInformationTable.Rows(0)
                     Dim sqlCommandBuilder1 As New SqlCommandBuilder
                     ' Blank values keep whatever the DataSource already held.
-                    If pis("DataSourceProductName").ToString <> "" Then DataSource.ProductName = pis("DataSourceProductName").ToString
-                    If pis("DataSourceProductVersion").ToString <> "" Then DataSource.ProductVersion = pis("DataSourceProductVersion").ToString
-                    pis = Nothing
+                    If productInfoRow("DataSourceProductName").ToString <> "" Then DataSource.ProductName = productInfoRow("DataSourceProductName").ToString
+                    If productInfoRow("DataSourceProductVersion").ToString <> "" Then DataSource.ProductVersion = productInfoRow("DataSourceProductVersion").ToString
+                    productInfoRow = Nothing
                 End If
             End If
-            Dim quoteSuffix As String
+            Dim quotedIdentifier As String
             ' Initialize variables.
             Dim providerCommand As DbCommand
             Dim providerAdapter As DbDataAdapter
             Dim providerCommandBuilder As DbCommandBuilder
-            quoteSuffix = ""
+            quotedIdentifier = ""
             ' Create the DbCommand and DbAdapter object.
             providerCommand = connection.CreateCommand()
             providerAdapter = dbProviderFactory.CreateDataAdapter()
@@ -1700,16 +1700,16 @@ Public Class DataUtils
             ' Associates the data adapter object with the command builder object.
             providerCommandBuilder.DataAdapter = providerAdapter
             ' Returns a delimited identifier.
-            quoteSuffix = providerCommandBuilder.QuoteIdentifier("Test")
+            quotedIdentifier = providerCommandBuilder.QuoteIdentifier("Test")
 
             ' With a single-character quote on each side, the quoted word Test is six characters
             ' long: [Test] gives [ and ], and `Test` gives a backtick on both sides. Any other
             ' length, such as an unquoted Test of four characters, leaves the source with no
             ' delimiters.
-            If quoteSuffix.Length = 6 Then
+            If quotedIdentifier.Length = 6 Then
                 DataSource.DelimiterStyle = DBDelimiterStyleEnum.Custom
-                DataSource.LeftDelimiter = quoteSuffix.Substring(0, 1)
-                DataSource.RightDelimiter = quoteSuffix.Substring(5, 1)
+                DataSource.LeftDelimiter = quotedIdentifier.Substring(0, 1)
+                DataSource.RightDelimiter = quotedIdentifier.Substring(5, 1)
             Else
                 DataSource.DelimiterStyle = DBDelimiterStyleEnum.None
             End If
