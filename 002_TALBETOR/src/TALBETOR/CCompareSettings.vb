@@ -85,10 +85,10 @@ Public Class CCompareSettings
     ''' </summary>
     Default Public Property StepStatus(ByVal CompareStep As CompareStepsEnum) As CompareStepStatusEnum
         Get
-            Return CType(iStepStatus(CInt(CompareStep)), CompareStepStatusEnum)
+            Return iStepStatus(CInt(CompareStep))
         End Get
         Set(ByVal Value As CompareStepStatusEnum)
-            iStepStatus(CInt(CompareStep)) = CType(Value, CompareStepStatusEnum)
+            iStepStatus(CInt(CompareStep)) = Value
         End Set
     End Property
     ''' <summary>

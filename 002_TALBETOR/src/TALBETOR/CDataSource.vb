@@ -424,8 +424,7 @@ Public Class CDataSource
     ''' </summary>
     Public ReadOnly Property Clone() As CDataSource
         Get
-            Dim oReturnValue As New CDataSource
-            oReturnValue = CType(Me.MemberwiseClone, CDataSource)
+            Dim oReturnValue As CDataSource = CType(Me.MemberwiseClone, CDataSource)
             With oReturnValue
                 ' Each cast assumes the settings class matches the type, as the DataSourceType
                 ' setter creates it. An object of another class assigned through
