@@ -112,7 +112,7 @@ Namespace Selvirix
                             .Links.Add(New C1.Win.C1Command.C1TopicLink(_mainResources.GetString("tmDataSource"), _mainResources.GetString("tmPromptYouDoesNotHaveAnyRecentDataSources") & vbCr + vbCr + Chr(gucCtrlMod) + Chr(gucCtrlOpen) + "." + vbCr + vbCr + Chr(gucCtrlMod) + _mainResources.GetString("tmNew") + vbCr + vbCr + Chr(gucCtrlMod) + Chr(gucCtrlOpen) + "." + vbCr + vbCr + Chr(gucCtrlMod), Images16.Images.IndexOfKey("Information"), Nothing))
 
                         Else
-                            .ImageList = CType(Images16, ImageList)
+                            .ImageList = Images16
 
                             ' Newer entries are appended at the end, so walking backwards puts the
                             ' most recent link at the top of the page.

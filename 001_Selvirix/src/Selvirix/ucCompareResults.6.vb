@@ -28,7 +28,7 @@ Partial Public Class ucCompareResults
         ' A CultureInfo built from the name is writable, while the NumberFormat of the thread's
         ' own culture is read-only, so setting NumberDecimalDigits on that one would throw. It
         ' follows the UI culture, not the formatting culture.
-        myNFI = New Globalization.CultureInfo(Threading.Thread.CurrentThread.CurrentUICulture.Name.ToString).NumberFormat
+        myNFI = New Globalization.CultureInfo(Threading.Thread.CurrentThread.CurrentUICulture.Name).NumberFormat
         ' Counts are whole numbers. This only changes the output of formats that use the default
         ' decimal digits.
         myNFI.NumberDecimalDigits = 0
@@ -56,7 +56,7 @@ Partial Public Class ucCompareResults
         objNodeResults = New CCompareNodeResults
         objNodeResults.ResultCategory = ENUM_CDU_NODES.CompareResults
         ' The node key is built from the same constant, so it gets the same text.
-        objNodeResults.DataSetTable = CStr(ENUM_CDU_NODES.CompareResults)
+        objNodeResults.DataSetTable = ENUM_CDU_NODES.CompareResults
         nodCompareResults.Tag = objNodeResults
 
         'Add the Not Matched header node
@@ -94,8 +94,8 @@ Partial Public Class ucCompareResults
                 tmpNode = nodGroup.Nodes.Add(ENUM_GENERAL_NODES.Equal, _
                         _formResources.MainResources.GetString("strEqual") & _
                         strSpace & "(" & _
-                        CStr(_compareResults.EqualCount.ToString( _
-                        ENUM_DT_NUMBER.COUNT_ABBREVIATE, myNFI)) & _
+                        _compareResults.EqualCount.ToString( _
+                        ENUM_DT_NUMBER.COUNT_ABBREVIATE, myNFI) & _
                         ")", ENUM_GENERAL_IMAGE_NUMBER.INSERT_NODE, _
                         ENUM_GENERAL_IMAGE_NUMBER.NODE)
                 objNodeResults = New CCompareNodeResults
@@ -111,8 +111,8 @@ Partial Public Class ucCompareResults
                 tmpNode = nodGroup.Nodes.Add(ENUM_CDU_NODES.Source1Only, _
                         _formResources.MainResources.GetString("strSource1Only") & _
                         strSpace & "(" & _
-                        CStr(_compareResults.Source1OnlyCount.ToString( _
-                        ENUM_DT_NUMBER.COUNT_ABBREVIATE, myNFI)) & _
+                        _compareResults.Source1OnlyCount.ToString( _
+                        ENUM_DT_NUMBER.COUNT_ABBREVIATE, myNFI) & _
                         ")", ENUM_GENERAL_IMAGE_NUMBER.INSERT_NODE, _
                         ENUM_GENERAL_IMAGE_NUMBER.NODE)
                 objNodeResults = New CCompareNodeResults
@@ -126,8 +126,8 @@ Partial Public Class ucCompareResults
                 tmpNode = nodGroup.Nodes.Add(ENUM_CDU_NODES.Source2Only, _
                         _formResources.MainResources.GetString("strSource2Only") & _
                         strSpace & "(" & _
-                        CStr(_compareResults.Source2OnlyCount.ToString( _
-                        ENUM_DT_NUMBER.COUNT_ABBREVIATE, myNFI)) & _
+                        _compareResults.Source2OnlyCount.ToString( _
+                        ENUM_DT_NUMBER.COUNT_ABBREVIATE, myNFI) & _
                         ")", ENUM_GENERAL_IMAGE_NUMBER.INSERT_NODE, _
                         ENUM_GENERAL_IMAGE_NUMBER.NODE)
                 objNodeResults = New CCompareNodeResults
@@ -141,8 +141,8 @@ Partial Public Class ucCompareResults
                 tmpNode = nodGroup.Nodes.Add(ENUM_CDU_NODES.Unequal, _
                         _formResources.MainResources.GetString("strUnequal") & _
                         strSpace & "(" & _
-                        CStr(_compareResults.UnequalCount.ToString( _
-                        ENUM_DT_NUMBER.COUNT_ABBREVIATE, myNFI)) & _
+                        _compareResults.UnequalCount.ToString( _
+                        ENUM_DT_NUMBER.COUNT_ABBREVIATE, myNFI) & _
                         ")", ENUM_GENERAL_IMAGE_NUMBER.INSERT_NODE, _
                         ENUM_GENERAL_IMAGE_NUMBER.NODE)
                 objNodeResults = New CCompareNodeResults
@@ -167,8 +167,8 @@ Partial Public Class ucCompareResults
                 tmpNode = nodErrors.Nodes.Add(ENUM_CDU_NODES.ErrorsAll, _
                         _formResources.MainResources.GetString("strErrorsAll") & _
                         strSpace & "(" & _
-                        CStr(_compareResults.ErrorCount.ToString( _
-                        ENUM_DT_NUMBER.COUNT_ABBREVIATE, myNFI)) & _
+                        _compareResults.ErrorCount.ToString( _
+                        ENUM_DT_NUMBER.COUNT_ABBREVIATE, myNFI) & _
                         ")", ENUM_GENERAL_IMAGE_NUMBER.ERROR_IMAGE, _
                         ENUM_GENERAL_IMAGE_NUMBER.NODE)
                 objNodeResults = New CCompareNodeResults
@@ -182,8 +182,8 @@ Partial Public Class ucCompareResults
                     tmpNode = nodErrors.Nodes.Add(ENUM_CDU_NODES.BothDuplicateKeys, _
                             _formResources.MainResources.GetString("strBothDuplicateKeys") & _
                             strSpace & "(" & _
-                            CStr(_compareResults.BothDuplicateKeyCount.ToString( _
-                            ENUM_DT_NUMBER.COUNT_ABBREVIATE, myNFI)) & _
+                            _compareResults.BothDuplicateKeyCount.ToString( _
+                            ENUM_DT_NUMBER.COUNT_ABBREVIATE, myNFI) & _
                             ")", ENUM_GENERAL_IMAGE_NUMBER.ERROR_IMAGE, _
                             ENUM_GENERAL_IMAGE_NUMBER.NODE)
                     objNodeResults = New CCompareNodeResults
@@ -196,8 +196,8 @@ Partial Public Class ucCompareResults
                     tmpNode = nodErrors.Nodes.Add(ENUM_CDU_NODES.BothMissingKeys, _
                             _formResources.MainResources.GetString("strBothMissingKeys") & _
                             strSpace & "(" & _
-                            CStr(_compareResults.BothMissingKeyCount.ToString( _
-                            ENUM_DT_NUMBER.COUNT_ABBREVIATE, myNFI)) & _
+                            _compareResults.BothMissingKeyCount.ToString( _
+                            ENUM_DT_NUMBER.COUNT_ABBREVIATE, myNFI) & _
                             ")", ENUM_GENERAL_IMAGE_NUMBER.ERROR_IMAGE, _
                             ENUM_GENERAL_IMAGE_NUMBER.NODE)
                     objNodeResults = New CCompareNodeResults
@@ -210,8 +210,8 @@ Partial Public Class ucCompareResults
                     tmpNode = nodErrors.Nodes.Add(ENUM_CDU_NODES.Source1DuplicateKeys, _
                             _formResources.MainResources.GetString("strSource1DuplicateKeys") & _
                             strSpace & "(" & _
-                            CStr(_compareResults.Source1DuplicateKeyCount.ToString( _
-                            ENUM_DT_NUMBER.COUNT_ABBREVIATE, myNFI)) & _
+                            _compareResults.Source1DuplicateKeyCount.ToString( _
+                            ENUM_DT_NUMBER.COUNT_ABBREVIATE, myNFI) & _
                             ")", ENUM_GENERAL_IMAGE_NUMBER.ERROR_IMAGE, _
                             ENUM_GENERAL_IMAGE_NUMBER.NODE)
                     objNodeResults = New CCompareNodeResults
@@ -224,8 +224,8 @@ Partial Public Class ucCompareResults
                     tmpNode = nodErrors.Nodes.Add(ENUM_CDU_NODES.Source1MissingKeys, _
                             _formResources.MainResources.GetString("strSource1MissingKeys") & _
                             strSpace & "(" & _
-                            CStr(_compareResults.Source1MissingKeyCount.ToString( _
-                            ENUM_DT_NUMBER.COUNT_ABBREVIATE, myNFI)) & _
+                            _compareResults.Source1MissingKeyCount.ToString( _
+                            ENUM_DT_NUMBER.COUNT_ABBREVIATE, myNFI) & _
                             ")", ENUM_GENERAL_IMAGE_NUMBER.ERROR_IMAGE, _
                             ENUM_GENERAL_IMAGE_NUMBER.NODE)
                     objNodeResults = New CCompareNodeResults
@@ -238,8 +238,8 @@ Partial Public Class ucCompareResults
                     tmpNode = nodErrors.Nodes.Add(ENUM_CDU_NODES.Source1OneToMany, _
                             _formResources.MainResources.GetString("strSource1OneToMany") & _
                             strSpace & "(" & _
-                            CStr(_compareResults.Source1OneToManyCount.ToString( _
-                            ENUM_DT_NUMBER.COUNT_ABBREVIATE, myNFI)) & _
+                            _compareResults.Source1OneToManyCount.ToString( _
+                            ENUM_DT_NUMBER.COUNT_ABBREVIATE, myNFI) & _
                             ")", ENUM_GENERAL_IMAGE_NUMBER.ERROR_IMAGE, _
                             ENUM_GENERAL_IMAGE_NUMBER.NODE)
                     objNodeResults = New CCompareNodeResults
@@ -252,8 +252,8 @@ Partial Public Class ucCompareResults
                     tmpNode = nodErrors.Nodes.Add(ENUM_CDU_NODES.Source2DuplicateKeys, _
                             _formResources.MainResources.GetString("strSource2DuplicateKeys") & _
                             strSpace & "(" & _
-                            CStr(_compareResults.Source2DuplicateKeyCount.ToString( _
-                            ENUM_DT_NUMBER.COUNT_ABBREVIATE, myNFI)) & _
+                            _compareResults.Source2DuplicateKeyCount.ToString( _
+                            ENUM_DT_NUMBER.COUNT_ABBREVIATE, myNFI) & _
                             ")", ENUM_GENERAL_IMAGE_NUMBER.ERROR_IMAGE, _
                             ENUM_GENERAL_IMAGE_NUMBER.NODE)
                     objNodeResults = New CCompareNodeResults
@@ -266,8 +266,8 @@ Partial Public Class ucCompareResults
                     tmpNode = nodErrors.Nodes.Add(ENUM_CDU_NODES.Source2MissingKeys, _
                             _formResources.MainResources.GetString("strSource2MissingKeys") & _
                             strSpace & "(" & _
-                            CStr(_compareResults.Source2MissingKeyCount.ToString( _
-                            ENUM_DT_NUMBER.COUNT_ABBREVIATE, myNFI)) & _
+                            _compareResults.Source2MissingKeyCount.ToString( _
+                            ENUM_DT_NUMBER.COUNT_ABBREVIATE, myNFI) & _
                             ")", ENUM_GENERAL_IMAGE_NUMBER.ERROR_IMAGE, _
                             ENUM_GENERAL_IMAGE_NUMBER.NODE)
                     objNodeResults = New CCompareNodeResults
@@ -280,8 +280,8 @@ Partial Public Class ucCompareResults
                     tmpNode = nodErrors.Nodes.Add(ENUM_CDU_NODES.Source2OneToMany, _
                             _formResources.MainResources.GetString("strSource2OneToMany") & _
                             strSpace & "(" & _
-                            CStr(_compareResults.Source2OneToManyCount.ToString( _
-                            ENUM_DT_NUMBER.COUNT_ABBREVIATE, myNFI)) & _
+                            _compareResults.Source2OneToManyCount.ToString( _
+                            ENUM_DT_NUMBER.COUNT_ABBREVIATE, myNFI) & _
                             ")", ENUM_GENERAL_IMAGE_NUMBER.ERROR_IMAGE, _
                             ENUM_GENERAL_IMAGE_NUMBER.NODE)
                     objNodeResults = New CCompareNodeResults

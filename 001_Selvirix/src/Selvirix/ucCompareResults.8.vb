@@ -237,8 +237,7 @@ Partial Public Class ucCompareResults
                 ' A new CultureInfo is built from the UI culture's name because its NumberFormat
                 ' can be changed. The current culture's own format may be read-only.
                 Dim fmtNumber As Globalization.NumberFormatInfo = _
-                    New Globalization.CultureInfo(System.Threading.Thread.CurrentThread.CurrentUICulture.Name. _
-                        ToString()).NumberFormat
+                    New Globalization.CultureInfo(System.Threading.Thread.CurrentThread.CurrentUICulture.Name).NumberFormat
                 fmtNumber.NumberDecimalDigits = 0
 
                 With ResultChart
