@@ -15,7 +15,7 @@ Namespace My
     End Class
 End Namespace
 
-Namespace A
+Namespace My
     <Global.Microsoft.VisualBasic.HideModuleNameAttribute(), _
      Global.System.Diagnostics.DebuggerNonUserCodeAttribute()> _
     Friend Module MySettingsProperty
