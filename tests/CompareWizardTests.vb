@@ -2,7 +2,7 @@ Imports System.Drawing
 Imports Selvirix
 Imports Compare
 
-' The compare wizard (issue 11) as the program builds it, behind the licence check, on the MariaDB
+' The compare wizard as the program builds it, behind the licence check, on the MariaDB
 ' tables customers and customers_b (tests/db/init.sql): id 2 differs in name, id 4 is only in
 ' customers, id 6 only in customers_b, ids 1, 3 and 5 are equal.
 Public Class CompareWizardTests

@@ -1,6 +1,6 @@
 Imports Selvirix
 
-' The data explorer inside a data tab as the program creates it (issue 9): each test opens a data
+' The data explorer inside a data tab as the program creates it: each test opens a data
 ' tab from its application-menu item and uses its connection editor, source tree, grid, SQL editor,
 ' ribbon and export dialog as the user does, against the MariaDB test database.
 Public Class DataExplorerTests

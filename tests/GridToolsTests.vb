@@ -2,7 +2,7 @@ Imports C1.Win.C1FlexGrid
 Imports System.Drawing
 Imports Selvirix
 
-' The grid's tools on a table loaded in a data tab from MariaDB (issue 10): each test opens a data
+' The grid's tools on a table loaded in a data tab from MariaDB: each test opens a data
 ' tab from its application-menu item, connects the test database, selects the customers table
 ' node (the tab's worker loads it) and then uses the tool as the user does: the ribbon command the
 ' Data Explorer tab dispatches to, or the buttons, boxes and trees of the tab's own panels.

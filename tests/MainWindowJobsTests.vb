@@ -4,7 +4,7 @@ Imports System.Threading
 Imports C1.Win.C1Ribbon
 Imports Selvirix
 
-' The main window's own jobs (issue 8), each started from the item the user clicks in the window as
+' The main window's own jobs, each started from the item the user clicks in the window as
 ' the program builds it behind the licence check. The settings folder (SettingsFolder, made from the
 ' local application data folder, which Mono takes from XDG_DATA_HOME) is a temporary folder of the
 ' test. Web, mail and tool starts run with an empty PATH: Mono then finds no program to open the
