@@ -533,9 +533,9 @@ Partial Public Class ucCompareResults
 
                 Case Else
                     ' The key columns are hidden again here after every grid category has
-                    ' captioned them. DataKeysCol stays visible only while _showDataKeysColumn is True, and
-                    ' the other three key columns only while _showKeyIssueColumns is True, so the captions
-                    ' set above show only in those states.
+                    ' captioned them. DataKeysCol stays visible only while _showDataKeysColumn is
+                    ' True, and the other three key columns only while _showKeyIssueColumns is True,
+                    ' so the captions set above show only in those states.
                     If _showDataKeysColumn = False Then ResultGrid.Cols(_compareResults.DataKeysCol).Visible = False
                     If _showKeyIssueColumns = False Then
                         ResultGrid.Cols(_compareResults.DuplicateKeysCol).Visible = False
