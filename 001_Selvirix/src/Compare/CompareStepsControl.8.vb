@@ -34,8 +34,8 @@ Partial Friend Class CompareStepsControl
         End Select
 
         If data IsNot Nothing Then
-            ' Ribbon tabs, groups and items are looked up by position, with TableRibbonIndex values cast
-            ' to Integer. The ribbon's item order must match those enum values, or inserting a
+            ' Ribbon tabs, groups and items are looked up by position, with TableRibbonIndex values
+            ' cast to Integer. The ribbon's item order must match those enum values, or inserting a
             ' control shifts every lookup after it.
             With MainForm.MainRibbon
                 '--- Table Ribbon Section ---

@@ -2,8 +2,8 @@ Namespace Compare
 ''' <summary>
 ''' Positions of the ribbon's table tab, its groups and their controls, as UpdateRibbonState
 ''' looks them up. The tab follows the Home tab; the groups follow the first group of the tab in
-''' the order BuildDataExplorerTab adds them. A control's position counts its group's menus, buttons,
-''' toggles and combos in the order the ribbon builders add them, those inside the group's toolbars
+''' the order BuildDataExplorerTab adds them. A control's position counts its group's menus,
+''' buttons, toggles and combos in the order the ribbon builders add them, those inside the group's toolbars
 ''' and toggle groups included and separators left out; a menu's items count within the menu.
 ''' </summary>
 Friend Enum TableRibbonIndex

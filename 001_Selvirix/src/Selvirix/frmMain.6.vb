@@ -125,8 +125,8 @@ Partial Class frmMain
     End Sub
 
     ''' <summary>
-    ''' Builds the data explorer tab with its own group followed by the shared groups, appended after
-    ''' any tabs already on MainRibbon.
+    ''' Builds the data explorer tab with its own group followed by the shared groups, appended
+    ''' after any tabs already on MainRibbon.
     ''' </summary>
     Private Sub BuildDataExplorerTab()
         Dim rbgTemp As C1.Win.C1Ribbon.RibbonGroup

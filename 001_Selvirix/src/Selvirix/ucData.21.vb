@@ -192,8 +192,8 @@ Partial Public Class ucData
                                         ' Only a match after the first character cuts the text. A
                                         ' match at index 0 takes the Else branch, the same as no
                                         ' match. With "key=value", search "=" and the keep-match
-                                        ' flag F, matchIndex is 3, moves past the match to 4, and the cell
-                                        ' shows "value". With the flag T it shows "=value".
+                                        ' flag F, matchIndex is 3, moves past the match to 4, and the
+                                        ' cell shows "value". With the flag T it shows "=value".
                                         If matchIndex > 0 Then
                                             If keepMatch = False Then matchIndex = matchIndex + msgParts(0).Length
                                             e.Text = e.Text.Substring(matchIndex, e.Text.Length - matchIndex)

@@ -174,8 +174,8 @@ Partial Public Class ucData
 
                     'If Selct requires updating;
                     If SearchBox.Text <> strToParse Then
-                        ' _suppressEditorEvents is raised only while the box is rewritten in code. The
-                        ' Finally block lowers it again even if a later step throws.
+                        ' _suppressEditorEvents is raised only while the box is rewritten in code.
+                        ' The Finally block lowers it again even if a later step throws.
                         _suppressEditorEvents = True
                         SearchBox.Text = strToParse
                         _suppressEditorEvents = False

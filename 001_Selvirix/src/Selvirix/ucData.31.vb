@@ -111,7 +111,8 @@ Partial Public Class ucData
             dlgResponse = MessageBox.Show(FormResources.MainResources.GetString(Compare.StringLookup.GetString(66724)), FormResources.MainResources.GetString(Compare.StringLookup.GetString(53658)), MessageBoxButtons.YesNo, MessageBoxIcon.Question, MessageBoxDefaultButton.Button1)
             If dlgResponse = Windows.Forms.DialogResult.Yes Then
 
-                ' _suppressEditorEvents is not set here, so the Text change raises the edited-text handling.
+                ' _suppressEditorEvents is not set here, so the Text change raises the edited-text
+                ' handling.
                 ' With an empty list, UpdateNavigationButtons forces _sqlHistoryIndex to -1 either
                 ' way.
                 Me._dataSettings.SQLEditor.SQLStatements.Clear()

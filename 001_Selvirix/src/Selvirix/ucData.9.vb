@@ -20,8 +20,8 @@ Partial Public Class ucData
             ' The three editor and designer views leave StatusBar, NavigationBar, TitleLabel and
             ' DescriptionBox as the previous view left them.
             Case "WK_DataEditor", "StatusBar", StringLookup.GetString(11866)
-                ' _suppressEditorEvents is True only while the panels and navigation buttons are being
-                ' rearranged. Anything that reads it during UpdateNavigationButtons sees True, and
+                ' _suppressEditorEvents is True only while the panels and navigation buttons are
+                ' being rearranged. Anything that reads it during UpdateNavigationButtons sees True, and
                 ' it is already False again before the splitter and settings are restored.
                 _suppressEditorEvents = True
                 SourcePanel.Visible = False
@@ -144,7 +144,8 @@ Partial Public Class ucData
                 CType(NavigationBar.Panels(5), Control).Enabled = False
             Case "WK_GetCounts", LBL_LOADALL, StringLookup.GetString(55446), "btnSearchEnabled"
                 DescriptionBox.Top = descriptionTopWithButton
-                ' The button loads the selected node: OnActionButtonClick and SetDataLoadManual read this Tag.
+                ' The button loads the selected node: OnActionButtonClick and SetDataLoadManual read
+                ' this Tag.
                 ActionButton.Text = FormResources.MainResources.GetString(LBL_LOADALL)
                 ActionButton.Tag = LBL_LOADALL
                 ActionButton.Visible = True

@@ -38,8 +38,8 @@ Partial Class ucDataSources
             If value Is Nothing Then
                 DataSourceList.Enabled = True
                 oDataSource = New TALBETOR.CDataSource()
-                ' Unknown marks "no type chosen yet"; any other value keeps the last type and reloads
-                ' that type's remembered settings.
+                ' Unknown marks "no type chosen yet"; any other value keeps the last type and
+                ' reloads that type's remembered settings.
                 If _dataSourceType <> TALBETOR.DataSourceTypeEnum.Unknown Then
                     oDataSource.DataSourceType = _dataSourceType
                     RestoreLastSourceSettings(_dataSourceType)
