@@ -304,35 +304,35 @@ Partial Class CompareStepsControl
     ''' Each relay forwards the event unchanged to MatchView, which must be assigned before any of
     ''' these handlers fire.
     ''' </summary>
-    Friend Sub RelayEventOne(ByVal sender As Object, ByVal e As System.EventArgs)
+    Friend Sub ImportFromStep1(ByVal sender As Object, ByVal e As System.EventArgs)
         MatchView.OnImportFromStep1Clicked(sender, e)
     End Sub
 
-    Friend Sub RelayEventTwo(ByVal sender As Object, ByVal e As System.EventArgs)
+    Friend Sub ImportFromStep1Simple(ByVal sender As Object, ByVal e As System.EventArgs)
         MatchView.OnImportFromStep1Simple(sender, e)
     End Sub
 
-    Friend Sub RelayEventThree(ByVal sender As Object, ByVal e As System.EventArgs)
+    Friend Sub ImportFromStep2(ByVal sender As Object, ByVal e As System.EventArgs)
         MatchView.OnImportFromStep2Clicked(sender, e)
     End Sub
 
-    Friend Sub RelayEventFour(ByVal sender As Object, ByVal e As System.EventArgs)
+    Friend Sub RemoveEmptyMapRows(ByVal sender As Object, ByVal e As System.EventArgs)
         MatchView.OnRemoveEmptyRowsClicked(sender, e)
     End Sub
 
-    Friend Sub RelayEventFive(ByVal sender As Object, ByVal e As System.EventArgs)
+    Friend Sub SetNewFlag(ByVal sender As Object, ByVal e As System.EventArgs)
         MatchView.OnSetNewFlagClicked(sender, e)
     End Sub
 
-    Friend Sub RelayEventSix(ByVal sender As Object, ByVal e As System.EventArgs)
+    Friend Sub ClearNewFlag(ByVal sender As Object, ByVal e As System.EventArgs)
         MatchView.OnClearNewFlagClicked(sender, e)
     End Sub
 
-    Friend Sub RelayEventSeven(ByVal sender As Object, ByVal e As System.EventArgs)
+    Friend Sub DeleteSelectedMapRows(ByVal sender As Object, ByVal e As System.EventArgs)
         MatchView.OnDeleteSelectedRowsClicked(sender, e)
     End Sub
 
-    Friend Sub RelayEventEight(ByVal sender As Object, ByVal e As System.EventArgs)
+    Friend Sub DeleteAllMapRows(ByVal sender As Object, ByVal e As System.EventArgs)
         MatchView.OnDeleteAllRowsClicked(sender, e)
     End Sub
 

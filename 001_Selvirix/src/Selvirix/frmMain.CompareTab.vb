@@ -22,17 +22,17 @@ Partial Class frmMain
 
         'Map Group: fill the column map from the two sources
         rbgTemp = AddCompareGroup(rbrTemp, 24870)
-        AddCompareButton(rbgTemp, "RelayEventOne", AddressOf _compareView.RelayEventOne)
-        AddCompareButton(rbgTemp, "RelayEventTwo", AddressOf _compareView.RelayEventTwo)
-        AddCompareButton(rbgTemp, "RelayEventThree", AddressOf _compareView.RelayEventThree)
+        AddCompareButton(rbgTemp, "RelayEventOne", AddressOf _compareView.ImportFromStep1)
+        AddCompareButton(rbgTemp, "RelayEventTwo", AddressOf _compareView.ImportFromStep1Simple)
+        AddCompareButton(rbgTemp, "RelayEventThree", AddressOf _compareView.ImportFromStep2)
 
         'Map Rows Group: flags and deletion of map rows
         rbgTemp = AddCompareGroup(rbrTemp, 24923)
-        AddCompareButton(rbgTemp, "RelayEventFour", AddressOf _compareView.RelayEventFour)
-        AddCompareButton(rbgTemp, "RelayEventFive", AddressOf _compareView.RelayEventFive)
-        AddCompareButton(rbgTemp, "RelayEventSix", AddressOf _compareView.RelayEventSix)
-        AddCompareButton(rbgTemp, "RelayEventSeven", AddressOf _compareView.RelayEventSeven)
-        AddCompareButton(rbgTemp, "RelayEventEight", AddressOf _compareView.RelayEventEight)
+        AddCompareButton(rbgTemp, "RelayEventFour", AddressOf _compareView.RemoveEmptyMapRows)
+        AddCompareButton(rbgTemp, "RelayEventFive", AddressOf _compareView.SetNewFlag)
+        AddCompareButton(rbgTemp, "RelayEventSix", AddressOf _compareView.ClearNewFlag)
+        AddCompareButton(rbgTemp, "RelayEventSeven", AddressOf _compareView.DeleteSelectedMapRows)
+        AddCompareButton(rbgTemp, "RelayEventEight", AddressOf _compareView.DeleteAllMapRows)
 
         ' The shared groups, in the order BuildDataExplorerTab adds them; each view sets their state
         ' when it is shown.
