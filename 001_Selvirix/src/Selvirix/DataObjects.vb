@@ -7,12 +7,12 @@ Public Module DataObjects
     ''' <summary>
     ''' Line break between the parts of a window title or a message box caption.
     ''' </summary>
-    Public Const SCAPE As String = vbCrLf
+    Public Const LINE_BREAK As String = vbCrLf
 
     ''' <summary>
     ''' Separator between the product name and a resource text in captions and dialog titles.
     ''' </summary>
-    Public Const ErrMsgAddth As String = " "
+    Public Const CAPTION_SEPARATOR As String = " "
 
     ''' <summary>
     ''' Character codes written into the placeholder link of the topic bar: the Ctrl modifier key

@@ -70,11 +70,11 @@ Namespace Selvirix
 
                 Select Case saveType
                     Case SaveTypeEnum.Save
-                        strItemName = _mainResources.GetString("tmDatasheet") & ErrMsgAddth & _mainResources.GetString("tmDataDoc")
+                        strItemName = _mainResources.GetString("tmDatasheet") & CAPTION_SEPARATOR & _mainResources.GetString("tmDataDoc")
                     Case SaveTypeEnum.SaveAs
-                        strItemName = _mainResources.GetString("tmDatasheet") & ErrMsgAddth & _mainResources.GetString("tmDataDocCopy")
+                        strItemName = _mainResources.GetString("tmDatasheet") & CAPTION_SEPARATOR & _mainResources.GetString("tmDataDocCopy")
                     Case Else
-                        strItemName = _mainResources.GetString("tmDatasheet") & ErrMsgAddth & _mainResources.GetString("tmDataDoc")
+                        strItemName = _mainResources.GetString("tmDatasheet") & CAPTION_SEPARATOR & _mainResources.GetString("tmDataDoc")
                 End Select
 
                 dlgFile.Title = strItemName
@@ -161,7 +161,7 @@ Namespace Selvirix
                 ' continue.
                 LastError = "Recent Data Source: " + ex.ToString()
                 'assume can recover and keep running by ignoring errors
-                Dim rtnVal As System.Windows.Forms.DialogResult = MessageBox.Show(ErrorFormat(_errorResources.GetString("tmErrorWhileCreatingGridList"), ex.Message, ""), Application.ProductName + ErrMsgAddth + _errorResources.GetString("tmError"), MessageBoxButtons.OK, MessageBoxIcon.Information)
+                Dim rtnVal As System.Windows.Forms.DialogResult = MessageBox.Show(ErrorFormat(_errorResources.GetString("tmErrorWhileCreatingGridList"), ex.Message, ""), Application.ProductName + CAPTION_SEPARATOR + _errorResources.GetString("tmError"), MessageBoxButtons.OK, MessageBoxIcon.Information)
                 'rollout
                 With TopicBar
                     With .Pages(0)
@@ -201,7 +201,7 @@ Namespace Selvirix
             Catch ex As Exception
                 LastError = "Recent Compare: " + ex.ToString()
                 'assume can recover and keep running by ignoring errors
-                Dim rtnVal As System.Windows.Forms.DialogResult = MessageBox.Show(ErrorFormat(_errorResources.GetString("tmErrorWhileCreatingGridList"), ex.Message, ""), Application.ProductName + ErrMsgAddth + _errorResources.GetString("tmError"), MessageBoxButtons.OK, MessageBoxIcon.Information)
+                Dim rtnVal As System.Windows.Forms.DialogResult = MessageBox.Show(ErrorFormat(_errorResources.GetString("tmErrorWhileCreatingGridList"), ex.Message, ""), Application.ProductName + CAPTION_SEPARATOR + _errorResources.GetString("tmError"), MessageBoxButtons.OK, MessageBoxIcon.Information)
                 'rollout
                 With TopicBar
                     With .Pages(1)
@@ -255,7 +255,7 @@ Namespace Selvirix
             Catch ex As Exception
                 LastError = "Set Recent Data Source: " + ex.ToString()
                 'assume can recover and keep running by ignoring errors
-                Dim rtnVal As System.Windows.Forms.DialogResult = MessageBox.Show(ErrorFormat(_errorResources.GetString("tmErrorWhileSettingRecentDataSource"), ex.Message, ""), Application.ProductName + ErrMsgAddth + _errorResources.GetString("tmError"), MessageBoxButtons.OK, MessageBoxIcon.Information)
+                Dim rtnVal As System.Windows.Forms.DialogResult = MessageBox.Show(ErrorFormat(_errorResources.GetString("tmErrorWhileSettingRecentDataSource"), ex.Message, ""), Application.ProductName + CAPTION_SEPARATOR + _errorResources.GetString("tmError"), MessageBoxButtons.OK, MessageBoxIcon.Information)
             End Try
         End Sub
 
@@ -295,7 +295,7 @@ Namespace Selvirix
             Catch ex As Exception
                 LastError = "Set Recent Compare: " + ex.ToString()
                 'assume can recover and keep running by ignoring errors
-                Dim rtnVal As System.Windows.Forms.DialogResult = MessageBox.Show(ErrorFormat(_errorResources.GetString("tmErrorWhileSettingRecentComparison"), ex.Message, ""), Application.ProductName + ErrMsgAddth + _errorResources.GetString("tmError"), MessageBoxButtons.OK, MessageBoxIcon.Information)
+                Dim rtnVal As System.Windows.Forms.DialogResult = MessageBox.Show(ErrorFormat(_errorResources.GetString("tmErrorWhileSettingRecentComparison"), ex.Message, ""), Application.ProductName + CAPTION_SEPARATOR + _errorResources.GetString("tmError"), MessageBoxButtons.OK, MessageBoxIcon.Information)
             End Try
         End Sub
 

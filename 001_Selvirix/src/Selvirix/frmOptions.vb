@@ -32,7 +32,7 @@ Public Class frmOptions
     '-----------------------------------------------------------------------------------------------
     Private Sub Optionsform_Load(sender As System.Object, e As System.EventArgs) Handles Me.Load
         'Copy localized resource string into main form text field
-        Me.Text = My.Application.Info.Title & SCAPE & SCAPE & Resources.MainResources.GetString(STR_OPTIONSFORM_TITLE)
+        Me.Text = My.Application.Info.Title & LINE_BREAK & LINE_BREAK & Resources.MainResources.GetString(STR_OPTIONSFORM_TITLE)
         '------------------------------------------------------------------------------
         '       initialize variables
         '------------------------------------------------------------------------------
@@ -56,7 +56,7 @@ Public Class frmOptions
         Try
             'get tab text
             If GeneralRadio.Checked Then
-                GroupLabel.Text = GeneralRadio.Text & SCAPE & SCAPE & Resources.MainResources.GetString(STR_OPTIONSFORM_TITLE)
+                GroupLabel.Text = GeneralRadio.Text & LINE_BREAK & LINE_BREAK & Resources.MainResources.GetString(STR_OPTIONSFORM_TITLE)
                 GroupPicture.Image = Resources.ImageResources.imgStd32.Images("Settings")
                 '-----------------------------------------------------------------------------------------------
                 'make fresh properties category grid object and sort
@@ -68,7 +68,7 @@ Public Class frmOptions
             ' ex.Message.
             AppGlobal.LastError = "Error:" & ex.ToString
             MessageBox.Show(AppGlobal.ErrorFormat(Resources.ErrorResources.GetString(ERR_OPTIONTYPE_ACCESS_FORM), ex.Message, ""), Application.ProductName _
-                            & SCAPE & SCAPE & Resources.ErrorResources.GetString(STR_SELVIRIX), MessageBoxButtons.OK, MessageBoxIcon.Information)
+                            & LINE_BREAK & LINE_BREAK & Resources.ErrorResources.GetString(STR_SELVIRIX), MessageBoxButtons.OK, MessageBoxIcon.Information)
         End Try
 
 
@@ -80,7 +80,7 @@ Public Class frmOptions
         Try
             'get tab text
             If DataExplorerRadio.Checked Then
-                GroupLabel.Text = DataExplorerRadio.Text & SCAPE & SCAPE & Resources.MainResources.GetString(STR_OPTIONSFORM_TITLE)
+                GroupLabel.Text = DataExplorerRadio.Text & LINE_BREAK & LINE_BREAK & Resources.MainResources.GetString(STR_OPTIONSFORM_TITLE)
                 GroupPicture.Image = Resources.ImageResources.imgStd32.Images("Database")
                 '-----------------------------------------------------------------------------------------------
                 'make fresh properties category grid object and sort
@@ -90,7 +90,7 @@ Public Class frmOptions
         Catch ex As Exception
             AppGlobal.LastError = "Error:" & ex.ToString
             MessageBox.Show(AppGlobal.ErrorFormat(Resources.ErrorResources.GetString(ERR_OPTIONTYPE_ACCESS_DATA), ex.Message, ""), Application.ProductName _
-                            & SCAPE & SCAPE & Resources.ErrorResources.GetString(STR_SELVIRIX), MessageBoxButtons.OK, MessageBoxIcon.Information)
+                            & LINE_BREAK & LINE_BREAK & Resources.ErrorResources.GetString(STR_SELVIRIX), MessageBoxButtons.OK, MessageBoxIcon.Information)
         End Try
     End Sub
 
@@ -101,7 +101,7 @@ Public Class frmOptions
         Try
             'tab
             If CompareRadio.Checked Then
-                GroupLabel.Text = CompareRadio.Text & SCAPE & SCAPE & Resources.MainResources.GetString(STR_OPTIONSFORM_TITLE)
+                GroupLabel.Text = CompareRadio.Text & LINE_BREAK & LINE_BREAK & Resources.MainResources.GetString(STR_OPTIONSFORM_TITLE)
                 GroupPicture.Image = Resources.ImageResources.imgStd32.Images(STR_OPTIONSFORM_TAB2)
 
                 '-----------------------------------------------------------------------------------------------
@@ -113,7 +113,7 @@ Public Class frmOptions
         Catch ex As Exception
             AppGlobal.LastError = "Error:" & ex.ToString
             MessageBox.Show(AppGlobal.ErrorFormat(Resources.ErrorResources.GetString(ERR_OPTIONTYPE_ACCESS_COMPARE), ex.Message, ""), Application.ProductName _
-                            & SCAPE & SCAPE & Resources.ErrorResources.GetString(STR_SELVIRIX), MessageBoxButtons.OK, MessageBoxIcon.Information)
+                            & LINE_BREAK & LINE_BREAK & Resources.ErrorResources.GetString(STR_SELVIRIX), MessageBoxButtons.OK, MessageBoxIcon.Information)
         End Try
     End Sub
 
@@ -161,7 +161,7 @@ Public Class frmOptions
         Catch ex As Exception
             AppGlobal.LastError = "Error:" & ex.ToString
             MessageBox.Show(AppGlobal.ErrorFormat(Resources.ErrorResources.GetString(ERR_OPTIONTYPE_CHANGE), ex.Message, ""), Application.ProductName _
-                            & SCAPE & SCAPE & Resources.ErrorResources.GetString(STR_SELVIRIX), MessageBoxButtons.OK, MessageBoxIcon.Information)
+                            & LINE_BREAK & LINE_BREAK & Resources.ErrorResources.GetString(STR_SELVIRIX), MessageBoxButtons.OK, MessageBoxIcon.Information)
         End Try
     End Sub
 
@@ -238,7 +238,7 @@ Public Class frmOptions
         Catch ex As Exception
             AppGlobal.LastError = "Error:" & ex.ToString
             MessageBox.Show(AppGlobal.ErrorFormat(Resources.ErrorResources.GetString(ERR_OPTIONTYPE_GET_DEFAULTS), ex.Message, ""), Application.ProductName _
-                            & SCAPE & SCAPE & Resources.ErrorResources.GetString(STR_SELVIRIX), MessageBoxButtons.OK, MessageBoxIcon.Information)
+                            & LINE_BREAK & LINE_BREAK & Resources.ErrorResources.GetString(STR_SELVIRIX), MessageBoxButtons.OK, MessageBoxIcon.Information)
         End Try
     End Sub
 
@@ -290,7 +290,7 @@ Public Class frmOptions
         Catch ex As Exception
             AppGlobal.LastError = "Error:" & ex.ToString
             MessageBox.Show(AppGlobal.ErrorFormat(Resources.ErrorResources.GetString(ERR_OPTIONTYPE_GET_ALL_DEFAULTS), ex.Message, ""), Application.ProductName _
-                             & SCAPE & SCAPE & Resources.ErrorResources.GetString(STR_SELVIRIX), MessageBoxButtons.OK, MessageBoxIcon.Information)
+                             & LINE_BREAK & LINE_BREAK & Resources.ErrorResources.GetString(STR_SELVIRIX), MessageBoxButtons.OK, MessageBoxIcon.Information)
         End Try
     End Sub
 
