@@ -36,33 +36,16 @@ Public Class CompareTables
     Public Overloads Function Add(ByVal name As String, ByVal beforeTableName As String, _
                                   ByVal afterTableName As String, ByVal keyColumns As TALBETOR.ColumnMap, _
                                   ByVal compareColumns As TALBETOR.ColumnMap) As Int32
-        ' The parameterless constructor first creates empty maps and sets "|" on them. The maps
-        ' passed in replace those maps, so the table's separator and delimiter are written into
-        ' them directly below.
-        Dim ctTable As New CompareTable
-        ctTable.Name = name
-        ctTable.Before = beforeTableName
-        ctTable.After = afterTableName
-        ctTable.KeyColumns = keyColumns
-        ctTable.CompareColumns = compareColumns
+        ' The constructor writes the table's separator and delimiter into the maps passed in, and
+        ' the collection's separator below replaces the separator where it differs.
+        Dim ctTable As New CompareTable(name, beforeTableName, afterTableName, keyColumns, compareColumns)
         ctTable.KeySeparator = Me.KeySeparator
-        keyColumns.KeySeparator = ctTable.KeySeparator
-        keyColumns.ColumnStringDelimiter = ctTable.ColumnStringDelimiter
-        compareColumns.ColumnStringDelimiter = ctTable.ColumnStringDelimiter
         MyBase.Dictionary.Add(name, ctTable)
     End Function
     Public Overloads Function Add(ByVal name As String, ByVal keyColumns As TALBETOR.ColumnMap, _
                                   ByVal compareColumns As TALBETOR.ColumnMap) As Int32
-        Dim ctTable As New CompareTable
-        ctTable.Name = name
-        ctTable.Before = name
-        ctTable.After = name
-        ctTable.KeyColumns = keyColumns
-        ctTable.CompareColumns = compareColumns
+        Dim ctTable As New CompareTable(name, keyColumns, compareColumns)
         ctTable.KeySeparator = Me.KeySeparator
-        keyColumns.KeySeparator = ctTable.KeySeparator
-        keyColumns.ColumnStringDelimiter = ctTable.ColumnStringDelimiter
-        compareColumns.ColumnStringDelimiter = ctTable.ColumnStringDelimiter
         MyBase.Dictionary.Add(name, ctTable)
     End Function
 	
