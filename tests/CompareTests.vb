@@ -69,6 +69,40 @@ Public Class CompareTests
         Assert.Equal({1, 1, 0}, {r.EqualCount, r.Source1OnlyCount, r.ErrorCount})
     End Sub
 
+    ' Only one source has rows that the other lacks, and no row is equal: each direction reports
+    ' them with their source.
+    <Fact>
+    Public Sub OnlyOneSourceHasUnmatchedRows_TheyAreReportedWithTheirSource_InEitherDirection()
+        Dim s = MakeSettings(MakeTable({1, "a"}), MakeTable())
+        Dim r = New CCompare(s).CompareData(Nothing)
+        Assert.Equal("1", r.Results.Select(r.Source1OnlyWhere)(0)(r.DataKeysCol))
+        Assert.Equal("UI_Compare_Results_Source1", r.Results.Rows(0)(r.SourceCol))
+        s = MakeSettings(MakeTable(), MakeTable({2, "b"}))
+        s.CompareDirection1To2 = False
+        r = New CCompare(s).CompareData(Nothing)
+        Assert.Equal("2", r.Results.Select(r.Source2OnlyWhere)(0)(r.DataKeysCol))
+        Assert.Equal("b", r.Results.Rows(0)("Name"))
+    End Sub
+
+    ' A column rule (the grid column's format) of source 1 changes its values before they are
+    ' compared: the ruled value equals source 2's value.
+    <Theory>
+    <InlineData("ID", "TRIM", "7", "7")>
+    <InlineData("Name", "LEFT(1,2)", "abcd", "bc")>
+    <InlineData("Name", "LPAD(4,*)", "ab", "**ab")>
+    <InlineData("Name", "RPAD(4,*)", "ab", "ab**")>
+    <InlineData("Name", "REMOVEAFTER(:,FALSE,FALSE,FALSE,FALSE)", "ab:cd", "ab")>
+    <InlineData("Name", "SUBSTRING(ID:,FALSE,FALSE,FALSE,FALSE)", "ID:42", "42")>
+    Public Sub ColumnRule_ChangesSource1sValuesBeforeTheComparison(column As String, rule As String, value As String, expected As String)
+        Dim t1 = MakeTable({7, "n"}), t2 = MakeTable({7, "n"})
+        t1.Rows(0)(column) = value
+        t2.Rows(0)(column) = expected
+        t1.ExtendedProperties("ColumnHasSQLFunctions") = True
+        t1.Columns(column).ExtendedProperties("SQLFunctions") = rule
+        Dim r = New CCompare(MakeSettings(t1, t2)).CompareData(Nothing)
+        Assert.Equal({1, 0}, {r.EqualCount, r.UnequalCount})
+    End Sub
+
     <Fact>
     Public Sub MapWithoutKeyColumn_EndsInNoKeyDefined()
         Dim s = MakeSettings(MakeTable({1, "a"}), MakeTable({1, "a"}), "1")

@@ -231,6 +231,7 @@ Public Class CCompare
         '///////////////////////
         Dim strSourceTable As String
         Dim strExtendedProperty As String
+        Dim blnIsNamedRule As Boolean
         Dim dataKeys() As String
 
         Dim blnAllColumnsAreImportant As Boolean
@@ -304,23 +305,23 @@ Public Class CCompare
                                 ' any rule is parsed; the argument handling below turns doubled
                                 ' single quotes back into one.
                                 strExtendedProperty = strExtendedProperty.Replace("2000", "''")
+                                blnIsNamedRule = strExtendedProperty.Contains("XXXX") OrElse System.Text.RegularExpressions.Regex.IsMatch(strExtendedProperty.ToUpper(), "^(UPPER|LOWER|TRIM|REVERSE)$|^(LEFT|REPLACE|LPAD|RPAD|REMOVE|INSERT|SUBSTRING)")
 
                                 For Each dr1 As DataRow In dtWorkingTable.Rows
                                     Try
                                         ' DBNull renders as empty text, so null and empty values
                                         ' are never rewritten by any rule.
                                         If dr1(cx.ColumnName).ToString() <> "" Then
-                                            ' The numeric and date tests run before the named
-                                            ' rules, so a value that parses as a number or date
-                                            ' always goes through Format with the rule text as the
-                                            ' format string, whatever the rule is; the named rules
-                                            ' only ever reach other text. Parsing and formatting
-                                            ' follow the current culture: rule "0.00" turns "3.5"
-                                            ' into "3.50" where the decimal separator is a period.
-                                            If IsNumeric(dr1(cx.ColumnName).ToString) Then
+                                            ' Unless the rule is a named rule or a template, a
+                                            ' value that parses as a number or date goes through
+                                            ' Format with the rule text as the format string.
+                                            ' Parsing and formatting follow the current culture:
+                                            ' rule "0.00" turns "3.5" into "3.50" where the
+                                            ' decimal separator is a period.
+                                            If Not blnIsNamedRule AndAlso IsNumeric(dr1(cx.ColumnName).ToString) Then
                                                 dr1(cx.ColumnName) = Format(CDec(dr1(cx.ColumnName).ToString), strExtendedProperty)
 
-                                            ElseIf IsDate(dr1(cx.ColumnName).ToString()) Then
+                                            ElseIf Not blnIsNamedRule AndAlso IsDate(dr1(cx.ColumnName).ToString()) Then
                                                 dr1(cx.ColumnName) = Format(CDate(dr1(cx.ColumnName).ToString), strExtendedProperty)
 
                                             ElseIf strExtendedProperty.Contains("XXXX") Then
@@ -339,7 +340,7 @@ Public Class CCompare
                                                 dr1(cx.ColumnName) = dr1(cx.ColumnName).ToString().Trim()
 
                                             ElseIf strExtendedProperty.ToUpper().StartsWith("LEFT") Then
-                                                Dim strColSettings As String : strColSettings = strExtendedProperty.Remove(strExtendedProperty.LastIndexOf(")")).Substring(10)
+                                                Dim strColSettings As String : strColSettings = strExtendedProperty.Remove(strExtendedProperty.LastIndexOf(")")).Substring(5)
                                                 dataKeys = strColSettings.Split(CChar(","))
 
                                                 If dataKeys.GetUpperBound(0) = 0 Then
@@ -369,7 +370,7 @@ Public Class CCompare
                                                 End If
 
                                             ElseIf strExtendedProperty.ToUpper().StartsWith("LPAD") Then
-                                                Dim strColSettings As String : strColSettings = strExtendedProperty.Remove(strExtendedProperty.LastIndexOf(")")).Substring(8)
+                                                Dim strColSettings As String : strColSettings = strExtendedProperty.Remove(strExtendedProperty.LastIndexOf(")")).Substring(5)
                                                 dataKeys = strColSettings.Split(CChar(","))
 
                                                 If dataKeys.GetUpperBound(0) = 0 Then
@@ -380,7 +381,7 @@ Public Class CCompare
                                                 End If
 
                                             ElseIf strExtendedProperty.ToUpper().StartsWith("RPAD") Then
-                                                Dim strColSettings As String : strColSettings = strExtendedProperty.Remove(strExtendedProperty.LastIndexOf(")")).Substring(9)
+                                                Dim strColSettings As String : strColSettings = strExtendedProperty.Remove(strExtendedProperty.LastIndexOf(")")).Substring(5)
                                                 dataKeys = strColSettings.Split(CChar(","))
 
                                                 If dataKeys.GetUpperBound(0) = 0 Then
@@ -390,7 +391,7 @@ Public Class CCompare
                                                     dr1(cx.ColumnName) = dr1(cx.ColumnName).ToString.PadRight(CInt(dataKeys(0).Trim), CChar(dataKeys(1)))
                                                 End If
 
-                                            ElseIf strExtendedProperty.ToUpper().StartsWith("REMOVE") Then
+                                            ElseIf strExtendedProperty.ToUpper().StartsWith("REMOVE(") Then
                                                 ' One argument keeps the first N characters, two
                                                 ' remove a run from a start index: REMOVE(3) turns
                                                 ' "ABCDEF" into "ABC", and REMOVE(1,2) turns it into
@@ -492,15 +493,15 @@ Public Class CCompare
                                                             intSubstringStartingLocalLocal = dr1(cx.ColumnName).ToString.ToUpper.IndexOf(dataKeys(0).ToUpper)
                                                         End If
 
-                                                        ' A marker at position 0 is handled like one that is
-                                                        ' not found. When the third argument is false the
+                                                        ' A marker at position 0 is found like any other.
+                                                        ' When the third argument is false the
                                                         ' result starts after the marker, when it is true it
                                                         ' starts at the marker: for marker "ID:" in "X
                                                         ' ID:42", IndexOf gives 2, so the result is "42" or
                                                         ' "ID:42". The fourth argument empties the value
                                                         ' when the marker is not found, and the fifth trims
                                                         ' the result.
-                                                        If intSubstringStartingLocalLocal > 0 Then
+                                                        If intSubstringStartingLocalLocal >= 0 Then
                                                             If Not blnAllJoinsApplyToSourcetable Then
                                                                 intSubstringStartingLocalLocal = intSubstringStartingLocalLocal + dataKeys(0).Length
                                                             End If
@@ -516,7 +517,7 @@ Public Class CCompare
                                                 End If
 
                                             ElseIf strExtendedProperty.ToUpper().StartsWith("REMOVEAFTER") Then
-                                                Dim strColSettings As String : strColSettings = strExtendedProperty.Remove(strExtendedProperty.LastIndexOf(")")).Substring(11)
+                                                Dim strColSettings As String : strColSettings = strExtendedProperty.Remove(strExtendedProperty.LastIndexOf(")")).Substring(12)
                                                 dataKeys = strColSettings.Split(CChar(","))
 
                                                 If dataKeys.GetUpperBound(0) = 4 Then
@@ -581,7 +582,7 @@ Public Class CCompare
                                                             intSubstringStartingLocalLocal = dr1(cx.ColumnName).ToString.ToUpper.IndexOf(dataKeys(0).ToUpper)
                                                         End If
 
-                                                        If intSubstringStartingLocalLocal > 0 Then
+                                                        If intSubstringStartingLocalLocal >= 0 Then
                                                             If blnAllJoinsApplyToSourcetable Then
                                                                 intSubstringStartingLocalLocal = intSubstringStartingLocalLocal + dataKeys(0).Length
                                                             End If
@@ -655,14 +656,15 @@ Public Class CCompare
                             If cx.ExtendedProperties.ContainsKey("SQLFunctions") Then
                                 strExtendedProperty = cx.ExtendedProperties("SQLFunctions").ToString()
                                 strExtendedProperty = strExtendedProperty.Replace("2000", "''")
+                                blnIsNamedRule = strExtendedProperty.Contains("XXXX") OrElse System.Text.RegularExpressions.Regex.IsMatch(strExtendedProperty.ToUpper(), "^(UPPER|LOWER|TRIM|REVERSE)$|^(LEFT|REPLACE|LPAD|RPAD|REMOVE|INSERT|SUBSTRING)")
 
                                 For Each dr1 As DataRow In dtWorkingTable.Rows
                                     Try
                                         If dr1(cx.ColumnName).ToString() <> "" Then
-                                            If IsNumeric(dr1(cx.ColumnName).ToString) Then
+                                            If Not blnIsNamedRule AndAlso IsNumeric(dr1(cx.ColumnName).ToString) Then
                                                 dr1(cx.ColumnName) = Format(CDec(dr1(cx.ColumnName).ToString), strExtendedProperty)
 
-                                            ElseIf IsDate(dr1(cx.ColumnName).ToString()) Then
+                                            ElseIf Not blnIsNamedRule AndAlso IsDate(dr1(cx.ColumnName).ToString()) Then
                                                 dr1(cx.ColumnName) = Format(CDate(dr1(cx.ColumnName).ToString), strExtendedProperty)
 
                                             ElseIf strExtendedProperty.Contains("XXXX") Then
@@ -678,7 +680,7 @@ Public Class CCompare
                                                 dr1(cx.ColumnName) = dr1(cx.ColumnName).ToString().Trim()
 
                                             ElseIf strExtendedProperty.ToUpper().StartsWith("LEFT") Then
-                                                Dim strColSettings As String : strColSettings = strExtendedProperty.Remove(strExtendedProperty.LastIndexOf(")")).Substring(10)
+                                                Dim strColSettings As String : strColSettings = strExtendedProperty.Remove(strExtendedProperty.LastIndexOf(")")).Substring(5)
                                                 dataKeys = strColSettings.Split(CChar(","))
 
                                                 If dataKeys.GetUpperBound(0) = 0 Then
@@ -701,7 +703,7 @@ Public Class CCompare
                                                 End If
 
                                             ElseIf strExtendedProperty.ToUpper().StartsWith("LPAD") Then
-                                                Dim strColSettings As String : strColSettings = strExtendedProperty.Remove(strExtendedProperty.LastIndexOf(")")).Substring(8)
+                                                Dim strColSettings As String : strColSettings = strExtendedProperty.Remove(strExtendedProperty.LastIndexOf(")")).Substring(5)
                                                 dataKeys = strColSettings.Split(CChar(","))
 
                                                 If dataKeys.GetUpperBound(0) = 0 Then
@@ -712,7 +714,7 @@ Public Class CCompare
                                                 End If
 
                                             ElseIf strExtendedProperty.ToUpper().StartsWith("RPAD") Then
-                                                Dim strColSettings As String : strColSettings = strExtendedProperty.Remove(strExtendedProperty.LastIndexOf(")")).Substring(9)
+                                                Dim strColSettings As String : strColSettings = strExtendedProperty.Remove(strExtendedProperty.LastIndexOf(")")).Substring(5)
                                                 dataKeys = strColSettings.Split(CChar(","))
 
                                                 If dataKeys.GetUpperBound(0) = 0 Then
@@ -722,7 +724,7 @@ Public Class CCompare
                                                     dr1(cx.ColumnName) = dr1(cx.ColumnName).ToString.PadRight(CInt(dataKeys(0).Trim), CChar(dataKeys(1)))
                                                 End If
 
-                                            ElseIf strExtendedProperty.ToUpper().StartsWith("REMOVE") Then
+                                            ElseIf strExtendedProperty.ToUpper().StartsWith("REMOVE(") Then
                                                 Dim strColSettings As String : strColSettings = strExtendedProperty.Remove(strExtendedProperty.LastIndexOf(")")).Substring(7)
                                                 dataKeys = strColSettings.Split(CChar(","))
 
@@ -807,7 +809,7 @@ Public Class CCompare
                                                             intSubstringStartingLocalLocal = dr1(cx.ColumnName).ToString.ToUpper.IndexOf(dataKeys(0).ToUpper)
                                                         End If
 
-                                                        If intSubstringStartingLocalLocal > 0 Then
+                                                        If intSubstringStartingLocalLocal >= 0 Then
                                                             If Not blnAllJoinsApplyToSourcetable Then
                                                                 intSubstringStartingLocalLocal = intSubstringStartingLocalLocal + dataKeys(0).Length
                                                             End If
@@ -823,7 +825,7 @@ Public Class CCompare
                                                 End If
 
                                             ElseIf strExtendedProperty.ToUpper().StartsWith("REMOVEAFTER") Then
-                                                Dim strColSettings As String : strColSettings = strExtendedProperty.Remove(strExtendedProperty.LastIndexOf(")")).Substring(11)
+                                                Dim strColSettings As String : strColSettings = strExtendedProperty.Remove(strExtendedProperty.LastIndexOf(")")).Substring(12)
                                                 dataKeys = strColSettings.Split(CChar(","))
 
                                                 If dataKeys.GetUpperBound(0) = 4 Then
@@ -888,7 +890,7 @@ Public Class CCompare
                                                             intSubstringStartingLocalLocal = dr1(cx.ColumnName).ToString.ToUpper.IndexOf(dataKeys(0).ToUpper)
                                                         End If
 
-                                                        If intSubstringStartingLocalLocal > 0 Then
+                                                        If intSubstringStartingLocalLocal >= 0 Then
                                                             If blnAllJoinsApplyToSourcetable Then
                                                                 intSubstringStartingLocalLocal = intSubstringStartingLocalLocal + dataKeys(0).Length
                                                             End If
@@ -1523,7 +1525,9 @@ Public Class CCompare
                     dcStatusColumnLocal = New DataColumn(c_CompareResultsCol, GetType(String))
                     dcStatusColumnLocal.Caption = "Compare Result"
                     dtResults.Columns.Add(dcStatusColumnLocal)
-                    dtResults.Columns(c_CompareResultsCol).SetOrdinal(0)
+                    dtResults.Columns(c_CompareResultsCol).SetOrdinal(1)
+                    dtResults.Columns.Add(New DataColumn(c_SourceCol, GetType(String)))
+                    dtResults.Columns(c_SourceCol).SetOrdinal(1)
                     drInitialRowLocal = dtResults.NewRow
                     drInitialRowLocal(c_CompareResultsCol) = "Init"
                     dtResults.Rows.Add(drInitialRowLocal)
@@ -1547,7 +1551,9 @@ Public Class CCompare
                     dcStatusColumnLocal = New DataColumn(c_CompareResultsCol, GetType(String))
                     dcStatusColumnLocal.Caption = "Compare Result"
                     dtResults.Columns.Add(dcStatusColumnLocal)
-                    dtResults.Columns(c_CompareResultsCol).SetOrdinal(0)
+                    dtResults.Columns(c_CompareResultsCol).SetOrdinal(1)
+                    dtResults.Columns.Add(New DataColumn(c_SourceCol, GetType(String)))
+                    dtResults.Columns(c_SourceCol).SetOrdinal(1)
                     drInitialRowLocal = dtResults.NewRow
                     drInitialRowLocal(c_CompareResultsCol) = "Init"
                     dtResults.Rows.Add(drInitialRowLocal)
