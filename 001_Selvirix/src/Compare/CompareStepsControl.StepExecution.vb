@@ -233,7 +233,7 @@ Partial Friend Class CompareStepsControl
                             _compareSettings.StepStatus(CompareStepsEnum.DataSource2) = CompareStepStatusEnum.StepHasErrors
                             _compareSettings.StepStatusMsg(CompareStepsEnum.DataSource2) = FormResources.MainResources.GetString(ResourceLookup.GetString(43946))
                             UpdateStepIcon(CompareStepsEnum.DataSource2, CompareStepStatusEnum.StepHasErrors)
-                            Return True
+                            Return False
                         End If
                     Else
                         _compareSettings.StepStatus(CompareStepsEnum.DataSource2) = CompareStepStatusEnum.StepHasErrors
@@ -243,7 +243,7 @@ Partial Friend Class CompareStepsControl
                             _compareSettings.StepStatusMsg(CompareStepsEnum.DataSource2) = FormResources.MainResources.GetString(ResourceLookup.GetString(42809))
                         End If
                         UpdateStepIcon(CompareStepsEnum.DataSource2, CompareStepStatusEnum.StepHasErrors)
-                        Return True
+                        Return False
                     End If
 
                 Case CompareStepsEnum.MapData

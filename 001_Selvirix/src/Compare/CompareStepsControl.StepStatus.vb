@@ -208,7 +208,12 @@ Partial Friend Class CompareStepsControl
                 _compareSettings.StepStatus(TALBETOR.CompareStepsEnum.DataSource2) = TALBETOR.CompareStepStatusEnum.StepValidated
                 UpdateStepIcon(TALBETOR.CompareStepsEnum.DataSource2, TALBETOR.CompareStepStatusEnum.StepValidated)
                 Return True
-
+            Case TALBETOR.CompareStepsEnum.MapData
+                ' As in TryRunStep, the key step's status comes from MatchView.
+                Dim msg As String = ""
+                _compareSettings.StepStatus(TALBETOR.CompareStepsEnum.MapData) = MatchView.ComputeCompareStatus(msg)
+                UpdateStepIcon(TALBETOR.CompareStepsEnum.MapData, _compareSettings.StepStatus(TALBETOR.CompareStepsEnum.MapData))
+                Return _compareSettings.StepStatus(TALBETOR.CompareStepsEnum.MapData) = TALBETOR.CompareStepStatusEnum.StepValidated
 
         End Select
     End Function
