@@ -67,11 +67,11 @@ Public Class DataExplorerTests
         Ui.Call_(target, "OnKeyDown", New KeyEventArgs(keys))
     End Sub
 
-    ' Chooses the file in a file dialog the program opened, as the user types it and confirms.
+    ' Chooses the file in a file dialog the program opened, as the user types it and clicks Open.
     Private Shared Sub PickFile(f As Form, path As String)
-        Dim owner = f.GetType().GetFields(BindingFlags.Instance Or BindingFlags.NonPublic Or BindingFlags.Public).First(Function(x) GetType(CommonDialog).IsAssignableFrom(x.FieldType))
-        CType(owner.GetValue(f), FileDialog).FileName = path
-        f.Close()
+        Dim label = Ui.AllControls(f).OfType(Of Label)().First(Function(x) x.Text = "File name:")
+        Ui.AllControls(f).Where(Function(x) x.GetType() Is GetType(ComboBox)).OrderBy(Function(x) Math.Abs(x.Top - label.Top)).First().Text = path
+        Ui.AllControls(f).OfType(Of Button)().First(Function(x) x.Text = "Open").PerformClick()
     End Sub
 
 #End Region
@@ -167,18 +167,21 @@ Public Class DataExplorerTests
     ' for a text source the chosen file's folder.
     <Fact>
     Public Sub Browse_PutsTheChosenFileInTheFileBox()
-        For Each kind In {(DataSourceTypeEnum.Access, "FileOpen_Token1", "/data/files/sales.mdb"), (DataSourceTypeEnum.Text, "FileOpen_Token5", "/data/files")}
+        Dim file = Path.Combine(Path.GetTempPath(), "sales.mdb")
+        IO.File.WriteAllText(file, "")
+        For Each kind In {(DataSourceTypeEnum.Access, "FileOpen_Token1", file), (DataSourceTypeEnum.Text, "FileOpen_Token5", Path.GetDirectoryName(file))}
             ChooseType(kind.Item1)
             Dim title As String = Nothing
             Dim seen = Ui.Answer(Sub() Editor.SaveButton.PerformClick(),
                                  Sub(f)
                                      title = f.Text
-                                     PickFile(f, "/data/files/sales.mdb")
+                                     PickFile(f, file)
                                  End Sub)
             Assert.Equal({"dialog: DialogForm"}, seen)
             Assert.Equal(kind.Item2, title)
             Assert.Equal(kind.Item3, Editor.FileNameBox.Text)
         Next
+        IO.File.Delete(file)
     End Sub
 
     ' The remembered file and Oracle database lists fill their boxes when the box gets focus.
@@ -461,6 +464,10 @@ Public Class DataExplorerTests
                                      Dim export = TryCast(f, frmExport)
                                      If export IsNot Nothing Then
                                          shown.Add(export.ExportMode & If(export.FormatOptionsGroup.Visible, " format", "") & If(export.DelimiterOptionsGroup.Visible, " delimiters", "") & If(export.XmlNamesGroup.Visible, " " & export.XmlTableNameBox.Text, ""))
+                                         ' Backspace in the table name box is let through.
+                                         Dim backspace As New KeyPressEventArgs(ControlChars.Back)
+                                         Ui.Call_(export.XmlTableNameBox, "OnKeyPress", backspace)
+                                         If export.XmlNamesGroup.Visible Then shown.Add("key " & AscW(backspace.KeyChar))
                                          export.BeginInvoke(New Action(Sub() export.OkButton.PerformClick()))
                                      Else
                                          shown.Add(AppGlobal.LastError.Split(ControlChars.Lf)(0))
@@ -472,7 +479,7 @@ Public Class DataExplorerTests
             Assert.Equal(2, seen.Count)
         Next
         Dim filterError = "7345System.ArgumentException: The provided filter string is invalid."
-        Assert.Equal({"6927 format", filterError, "6938 format", filterError, "6953 delimiters", filterError, "6962 customers", filterError}, shown.Select(Function(t) If(t.StartsWith("7345"), t.Substring(0, filterError.Length), t)).ToArray())
+        Assert.Equal({"6927 format", filterError, "6938 format", filterError, "6953 delimiters", filterError, "6962 customers", "key 8", filterError}, shown.Select(Function(t) If(t.StartsWith("7345"), t.Substring(0, filterError.Length), t)).ToArray())
     End Sub
 
     ' The custom connection-string kind over ODBC. Test and Save in the editor end in the code's

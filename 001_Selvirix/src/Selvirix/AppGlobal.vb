@@ -313,11 +313,8 @@ Namespace Selvirix
                     dlgOpen.InitialDirectory = strDirRecent
                 End If
 
-                ' display the file open dialog
-                dlgOpen.ShowDialog()
-
-                'check if the user didn't hit the cancel button
-                If Not dlgOpen.FileName = "" Then
+                ' display the file open dialog and check if the user didn't hit the cancel button
+                If dlgOpen.ShowDialog() = DialogResult.OK Then
                     'finds the directory of the existing file and set the initial directory to it.
                     strDirRecent = Path.GetDirectoryName(dlgOpen.FileName)
                     ' Returns the folder, not the file name, and remembers it for the next call.
@@ -359,11 +356,11 @@ Namespace Selvirix
                 Case SetCharacterEnum.Alpha
 
                     ' Setting KeyChar to ChrW(0) swallows the keystroke. Besides letters, the
-                    ' period and apostrophe are also accepted. An option not listed in this Select
-                    ' leaves every key untouched.
+                    ' period, apostrophe and Backspace are also accepted. An option not listed
+                    ' in this Select leaves every key untouched.
                     If Not (kp.KeyChar Like ("[a-z]") Or kp.KeyChar Like ("[A-Z]") Or _
                             kp.KeyChar Like ("[.]") Or _
-                            kp.KeyChar = "'") Then
+                            kp.KeyChar = "'" Or kp.KeyChar = ControlChars.Back) Then
 
                         ' Do not allow the key to be pressed.
                         kp.KeyChar = ChrW(0)
@@ -373,11 +370,11 @@ Namespace Selvirix
                 ' Only allow alpha and numeric character values.
                 Case SetCharacterEnum.AlphaNumeric
 
-                    ' Letters, digits, the period and the apostrophe are accepted; every other
-                    ' character is swallowed.
+                    ' Letters, digits, the period, the apostrophe and Backspace are accepted;
+                    ' every other character is swallowed.
                     If Not (kp.KeyChar Like ("[a-z]") Or kp.KeyChar Like ("[A-Z]") Or kp.KeyChar Like ("[0-9]") Or _
                             kp.KeyChar Like ("[.]") Or _
-                            kp.KeyChar = "'") Then
+                            kp.KeyChar = "'" Or kp.KeyChar = ControlChars.Back) Then
 
                         ' Do not allow the key to be pressed.
                         kp.KeyChar = ChrW(0)
@@ -387,10 +384,10 @@ Namespace Selvirix
                 ' Only allow numeric character values.
                 Case SetCharacterEnum.Numeric
 
-                    ' Numeric also accepts the period and apostrophe, so typed text is not
-                    ' guaranteed to be digits only. RemoveCharacters gives that guarantee.
+                    ' Numeric also accepts the period, apostrophe and Backspace, so typed text is
+                    ' not guaranteed to be digits only. RemoveCharacters gives that guarantee.
                     If Not (kp.KeyChar Like ("[0-9]") Or kp.KeyChar = "'" Or _
-                            kp.KeyChar Like ("[.]")) Then
+                            kp.KeyChar Like ("[.]") Or kp.KeyChar = ControlChars.Back) Then
 
                         ' Do not allow the key to be pressed.
                         kp.KeyChar = ChrW(0)
@@ -837,7 +834,7 @@ Namespace Selvirix
                                 ' In the scenario where a show value is empty will treat this a specific operator
                                 If strValue = "" Then
 
-                                    strTempOperand = "<> "
+                                    strTempOperand = "IS NULL"
 
                                 Else
 
