@@ -131,6 +131,11 @@ Public Class GridToolsTests
         FindPanel("ROME", 1, "city", False)
         Assert.Contains("ROME", Assert.Single(Ui.Boxes(Sub() _data.CancelButton.PerformClick())))
         Assert.Equal(1, Grid.Row)
+        ' Across all columns too, a text found nowhere says so, on find-next and on mark-all.
+        FindPanel("ROME", 1, "city", True)
+        Assert.Contains("ROME", Assert.Single(Ui.Boxes(Sub() _data.CancelButton.PerformClick())))
+        Assert.Contains("ROME", Assert.Single(Ui.Boxes(Sub() _data.BrowseButton.PerformClick())))
+        Assert.Equal(1, Grid.Row)
         _data.CaseSensitiveOption.Checked = False
         _data.CancelButton.PerformClick()
         Assert.Equal(5, Grid.Row)

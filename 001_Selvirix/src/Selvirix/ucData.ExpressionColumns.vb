@@ -72,7 +72,8 @@ Partial Public Class ucData
         If _focusedControl = DataFocusControlEnum.Tree Then
             ' The full type names are compared, so only nodes tagged exactly with CDataColumn are
             ' copied.
-            If NavigationTree.SelectedNode.Tag.GetType.FullName = GetType(CDataColumn).FullName Then Clipboard.SetText(BuildColumnTooltip(NavigationTree.SelectedNode))
+            If NavigationTree.SelectedNode IsNot Nothing AndAlso NavigationTree.SelectedNode.Tag IsNot Nothing AndAlso _
+               NavigationTree.SelectedNode.Tag.GetType.FullName = GetType(CDataColumn).FullName Then Clipboard.SetText(BuildColumnTooltip(NavigationTree.SelectedNode))
             Return
         End If
         Dim obRange As String

@@ -146,9 +146,10 @@ Partial Public Class ucData
                         startRow = foundLine + 1
                     End If
                 Loop
-                ' foundLine becomes the first hit of the scan, not necessarily the visible one
-                ' that set bFound.
-                If (initialLine <> -2) Then
+                ' Without a visible hit, foundLine becomes the first hit of the scan, or the
+                ' cursor row.
+                If bFound Then
+                ElseIf (initialLine <> -2) Then
                     foundLine = initialLine
                 Else
                     foundLine = DataGrid.Row
@@ -212,7 +213,7 @@ Partial Public Class ucData
                 foundLine = nextPositionY
                 col = nextColY
                 bFound = True
-            ElseIf CaseSensitiveOption.Checked Then
+            ElseIf CaseSensitiveOption.Checked AndAlso nextPositionYX <> -1 Then
                 foundLine = nextPositionYX
                 col = nextColYX
                 bFound = True
@@ -342,7 +343,7 @@ Partial Public Class ucData
                 foundLine = nextPositionY
                 col = nextColY
                 bFound = True
-            ElseIf CaseSensitiveOption.Checked Then
+            ElseIf CaseSensitiveOption.Checked AndAlso nextPositionYX <> -1 Then
                 foundLine = nextPositionYX
                 col = nextColYX
                 bFound = True
