@@ -209,11 +209,8 @@ Partial Friend Class CompareStepsControl
                 UpdateStepIcon(TALBETOR.CompareStepsEnum.DataSource2, TALBETOR.CompareStepStatusEnum.StepValidated)
                 Return True
             Case TALBETOR.CompareStepsEnum.MapData
-                ' As in TryRunStep, the key step's status comes from MatchView.
-                Dim msg As String = ""
-                _compareSettings.StepStatus(TALBETOR.CompareStepsEnum.MapData) = MatchView.ComputeCompareStatus(msg)
-                UpdateStepIcon(TALBETOR.CompareStepsEnum.MapData, _compareSettings.StepStatus(TALBETOR.CompareStepsEnum.MapData))
-                Return _compareSettings.StepStatus(TALBETOR.CompareStepsEnum.MapData) = TALBETOR.CompareStepStatusEnum.StepValidated
+                ' The key step's status, icon and message come from MatchView, as when it runs.
+                Return TryRunStep(TALBETOR.CompareStepsEnum.MapData)
 
         End Select
     End Function

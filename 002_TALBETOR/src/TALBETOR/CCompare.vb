@@ -214,6 +214,14 @@ Public Class CCompare
     End Function
 
     ''' <summary>
+    ''' True for a column rule that PreProcessData applies by its name (UPPER, LEFT(...), ...) or
+    ''' as an XXXX template, so that it is never used as a number or date format.
+    ''' </summary>
+    Private Shared Function IsNamedRule(ByVal rule As String) As Boolean
+        Return rule.Contains("XXXX") OrElse System.Text.RegularExpressions.Regex.IsMatch(rule.ToUpper(), "^(UPPER|LOWER|TRIM|REVERSE)$|^(LEFT|REPLACE|LPAD|RPAD|REMOVE|INSERT|SUBSTRING)")
+    End Function
+
+    ''' <summary>
     ''' This function applies the preprocessing rules (SQL String Functions)
     ''' to the original data, removes the columns that are not mapped and
     ''' adds the key and flag columns.
@@ -305,7 +313,7 @@ Public Class CCompare
                                 ' any rule is parsed; the argument handling below turns doubled
                                 ' single quotes back into one.
                                 strExtendedProperty = strExtendedProperty.Replace("2000", "''")
-                                blnIsNamedRule = strExtendedProperty.Contains("XXXX") OrElse System.Text.RegularExpressions.Regex.IsMatch(strExtendedProperty.ToUpper(), "^(UPPER|LOWER|TRIM|REVERSE)$|^(LEFT|REPLACE|LPAD|RPAD|REMOVE|INSERT|SUBSTRING)")
+                                blnIsNamedRule = IsNamedRule(strExtendedProperty)
 
                                 For Each dr1 As DataRow In dtWorkingTable.Rows
                                     Try
@@ -494,8 +502,8 @@ Public Class CCompare
                                                         End If
 
                                                         ' A marker at position 0 is found like any other.
-                                                        ' When the third argument is false the
-                                                        ' result starts after the marker, when it is true it
+                                                        ' When the third argument is false the result
+                                                        ' starts after the marker, when it is true it
                                                         ' starts at the marker: for marker "ID:" in "X
                                                         ' ID:42", IndexOf gives 2, so the result is "42" or
                                                         ' "ID:42". The fourth argument empties the value
@@ -656,7 +664,7 @@ Public Class CCompare
                             If cx.ExtendedProperties.ContainsKey("SQLFunctions") Then
                                 strExtendedProperty = cx.ExtendedProperties("SQLFunctions").ToString()
                                 strExtendedProperty = strExtendedProperty.Replace("2000", "''")
-                                blnIsNamedRule = strExtendedProperty.Contains("XXXX") OrElse System.Text.RegularExpressions.Regex.IsMatch(strExtendedProperty.ToUpper(), "^(UPPER|LOWER|TRIM|REVERSE)$|^(LEFT|REPLACE|LPAD|RPAD|REMOVE|INSERT|SUBSTRING)")
+                                blnIsNamedRule = IsNamedRule(strExtendedProperty)
 
                                 For Each dr1 As DataRow In dtWorkingTable.Rows
                                     Try
